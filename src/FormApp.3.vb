@@ -1,0 +1,6 @@
+Imports Elegant.Ui
+
+Partial Public Class FormApp
+    Inherits System.Windows.Forms.Form
+
+End Class

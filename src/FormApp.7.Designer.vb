@@ -1,0 +1,66 @@
+Partial Class FormApp
+	Inherits System.Windows.Forms.Form
+
+    Friend WithEvents gramguideBtn As Elegant.Ui.Button
+    Friend WithEvents synguideBtn As Elegant.Ui.Button
+    Friend WithEvents poncguideBtn As Elegant.Ui.Button
+    Friend WithEvents styleguideBtn As Elegant.Ui.Button
+    Friend WithEvents redacguideBtn As Elegant.Ui.Button
+    Friend WithEvents typeguideBtn As Elegant.Ui.Button
+    Friend WithEvents rectiguideBtn As Elegant.Ui.Button
+    Friend WithEvents pointsguideBtn As Elegant.Ui.Button
+    Friend WithEvents ribHomeCustomCode As Elegant.Ui.Button
+    Friend WithEvents ribWebRemoveBrowser As Elegant.Ui.DropDown
+    Friend WithEvents ribWebEditBrowser As Elegant.Ui.DropDown
+    Friend WithEvents PopupMenu5 As Elegant.Ui.PopupMenu
+    Friend WithEvents ImageListBrowsers As System.Windows.Forms.ImageList
+	Friend WithEvents BackstageViewSeparator3 As Elegant.Ui.BackstageViewSeparator
+	Friend WithEvents ribTabPageProject As Elegant.Ui.TabPage
+    Friend WithEvents ribFileNewProject As Elegant.Ui.Button
+    Friend WithEvents BackstageViewSeparator1 As Elegant.Ui.BackstageViewSeparator
+    Friend WithEvents ribFilePrint2 As Elegant.Ui.BackstageViewButton
+    Friend WithEvents ListViewRecent As System.Windows.Forms.ListView
+    Friend WithEvents NavigationBarGroupItemsContainer7 As Elegant.Ui.NavigationBarGroupItemsContainer
+    Friend WithEvents ImageListRecent As System.Windows.Forms.ImageList
+    Friend WithEvents ribButOpenOK As Elegant.Ui.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+	Friend WithEvents ListView1 As System.Windows.Forms.ListView
+	Friend WithEvents UcExplorerBrowser1 As LMWebCreatorKernelRes10.UCExplorerBrowser
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Private WithEvents ImageListBrowse As System.Windows.Forms.ImageList
+    Friend WithEvents ContextMenuExtenderProvider1 As Elegant.Ui.ContextMenuExtenderProvider
+    Friend WithEvents ribFileNewProject2 As Elegant.Ui.BackstageViewButton
+    Friend WithEvents ribFileNewPage2 As Elegant.Ui.BackstageViewButton
+    Friend WithEvents ribWebMetatags As Elegant.Ui.Button
+    Friend WithEvents ribObjLabel As Elegant.Ui.NavigationBarItem
+    Friend WithEvents ribObjPopup As Elegant.Ui.NavigationBarItem
+    Private WithEvents ImageList As System.Windows.Forms.ImageList
+    Private WithEvents ImageIcons As System.Windows.Forms.ImageList
+
+    Friend WithEvents C1CmdHolder As C1.Win.C1Command.C1CommandHolder
+    Friend WithEvents C1CmdOpen As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdClose As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdSave As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdSaveAs As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdNewProject As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdProjectProp As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdDistributeProject As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdPrint As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdPreferences As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdLibManager As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdExit As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdUndo As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdCut As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdCopy As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdPaste As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdDelete As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdSelectAll As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdLink As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdActivateGrid As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdShowGrid As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdRefresh As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdOutline As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdImage As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdAnim As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdText As C1.Win.C1Command.C1Command
+End Class

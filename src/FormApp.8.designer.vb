@@ -1,0 +1,75 @@
+Partial Class FormApp
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents C1CmdSound As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdFlash As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdButton As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdCounter As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdEstat As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdForm As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdFormField As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdPassword As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdToFront As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdToBack As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdAlignTop As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdAlignBottom As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdAlignLeft As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdAlignRight As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdEnlargeTop As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdEnlargeBottom As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdEnlargeLeft As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdEnlargeRight As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdTileVert As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdCascade As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdIcons As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdHelp As C1.Win.C1Command.C1Command
+
+    Friend WithEvents C1CmdFAQ As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdAbout As C1.Win.C1Command.C1Command
+
+    Friend WithEvents C1CmdHowTemplates As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdHowForm As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdHowHTML As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdHowUploadSite As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdHowHostSite As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdHowStats As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdWC3Online As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdUpdate As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CmdNewPage As C1.Win.C1Command.C1Command
+    Friend WithEvents C1MnuFile As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1CommandLink2 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1MnuEdit As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1CommandLink4 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1MnuView As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1MnuInsert As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1MnuFormat As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1CommandLink10 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1MnuWindow As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1CommandLink16 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink17 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink18 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink19 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink20 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink22 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1SubRecent As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1CommandLink27 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink26 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink29 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink30 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink31 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink32 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink33 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink35 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink38 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink39 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink40 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink41 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink8 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink42 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink43 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink52 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink53 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1SubAlign As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents C1CommandLink54 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink55 As C1.Win.C1Command.C1CommandLink
+End Class
