@@ -24,7 +24,7 @@ Partial Public Class FormApp
             ofi = New FileInfo(System.Windows.Forms.Application.ExecutablePath)
             ' A DemoBar folder next to the executable selects the demo dialog instead of the
             ' activation dialog.
-            If Not Directory.Exists(ofi.Directory.FullName & "\DemoBar") Then
+            If Not Directory.Exists(Path.Combine(ofi.Directory.FullName, "DemoBar")) Then
                 Dim fa As FormActivation2
                 fa = New FormActivation2(Me.m_licence, Me.m_bidonkernel)
                 fa.ShowDialog()

@@ -412,6 +412,10 @@ Partial Public Class FormApp
   End Sub
 
   Private Sub FormApp_Load(ByVal sender As Object, ByVal e As EventArgs)
+    If IsLimited(formload) Then
+      FormApp_CloseOnStart(Me, e)
+      Exit Sub
+    End If
 
     ' The comparison is exact, so every other culture, including other French ones such as
     ' "fr-CA", hides the statistics insert and its help entry.

@@ -41,7 +41,7 @@ Public Class BackupManager
         'Because we have been assuming that the destination is a FILE, while XCopyBranch deals with folders
         'we need to rename the file we just copied to match the user's file suggestion
 
-        Dim fiNewFile As New System.IO.FileInfo(fiTo.DirectoryName & "\" & fiFrom.Name)
+        Dim fiNewFile As New System.IO.FileInfo(Path.Combine(fiTo.DirectoryName, fiFrom.Name))
         ' Example: C:\A\site.prj to D:\B\copy.prj copies C:\A into D:\B, then moves D:\B\site.prj
         ' to D:\B\copy.prj. This also runs after a cancel.
         If fiNewFile.Exists AndAlso fiNewFile.FullName <> destFile Then fiNewFile.MoveTo(destFile)
@@ -80,7 +80,7 @@ Public Class BackupManager
             m_frmProg.PushFilename(fiSrc.FullName)
             If m_frmProg.UserCancelled Then Return result
 
-            Dim strDstFile As String = dst & "\" & fiSrc.Name
+            Dim strDstFile As String = Path.Combine(dst, fiSrc.Name)
 
             If File.Exists(strDstFile) Then
                 'Destination file exists. Is it older (or different) than the source file?
@@ -104,7 +104,7 @@ Public Class BackupManager
 
         For Each diSub As DirectoryInfo In diSrc.GetDirectories
             ' Subfolders are handled after this folder's files, depth first.
-            result += XCopyBranch(diSub.FullName, dst & "\" & diSub.Name)
+            result += XCopyBranch(diSub.FullName, Path.Combine(dst, diSub.Name))
         Next
         Return result
     End Function

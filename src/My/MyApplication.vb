@@ -8,6 +8,10 @@ Namespace My
         Private m_globalkernel As New LMHypKernelWrp10.CLMKernel
         Public m_startTime As DateTime
 
+        Private Sub MyApplication_Startup(sender As Object, e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
+            m_startTime = DateTime.Now
+        End Sub
+
         Private Sub MyApplication_Shutdown(sender As Object, e As EventArgs) Handles Me.Shutdown
             m_globalkernel.DllExit()
             m_globalkernel.Dispose()
