@@ -7,6 +7,11 @@ Partial Public Class CrashReport
     ''' Shared by all instances. It is set only after a response body has been read.
     ''' </summary>
     Public Shared allDone As New ManualResetEvent(False)
+    ''' <summary>
+    ''' Where reports go; the CrashReportUrl setting of the program's .config, when given,
+    ''' replaces it.
+    ''' </summary>
+    Public Const CRASH_REPORT_URL As String = "https://crashreport.vendor.example/crashreport"
     Dim m_globalkernel As New LMHypKernelWrp10.CLMKernel
     Dim m_globalkernelDocument As New LMHypAppWRP10.CLMDocument
     Private Class CrashReportRequestState
@@ -109,6 +114,33 @@ Partial Public Class CrashReport
 
     End Sub
 
+
+    ''' <summary>
+    ''' POSTs the report, form-urlencoded with the program's version and language, to the
+    ''' crash-report address, then waits at most 5 s for the server's answer (allDone). Sending
+    ''' never throws: a failure only means the report is lost.
+    ''' </summary>
+    Private Sub SendCrashReport(ByVal errorDescription As String)
+        Try
+            Dim url As String = System.Configuration.ConfigurationManager.AppSettings("CrashReportUrl")
+            If String.IsNullOrEmpty(url) Then url = CrashReport.CRASH_REPORT_URL
+            Dim language As String = "en"
+            m_globalkernel.GetAppliactionLanguage(language)
+            Dim postData As String = "version=" & System.Web.HttpUtility.UrlEncode(GetType(CrashReport).Assembly.GetName().Version.ToString()) _
+                & "&language=" & System.Web.HttpUtility.UrlEncode(language) _
+                & "&report=" & System.Web.HttpUtility.UrlEncode(errorDescription)
+
+            Dim request As WebRequest = WebRequest.Create(url)
+            request.Method = "POST"
+            request.ContentType = "application/x-www-form-urlencoded"
+            Dim timeoutDelay As Integer = 5000
+            request.Timeout = timeoutDelay
+            allDone.Reset()
+            request.BeginGetRequestStream(AddressOf GetRequestStreamCallBackSendCrashReport, New CrashReportRequestState(request, postData))
+            allDone.WaitOne(timeoutDelay)
+        Catch
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Every exception is swallowed. On failure allDone is never set for this request.

@@ -9,7 +9,9 @@ Public Class FormActivation2
     ''' <summary>
     ''' Milliseconds since system start; only differences from m_start are used.
     ''' </summary>
-    Private Declare Function GetTickCount Lib "Kernel32" () As Integer
+    Private Shared Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     ''' <summary>
     ''' In milliseconds. CHK_TIMEOUT also serves as the progress bar Maximum.
@@ -229,7 +231,10 @@ Public Class FormActivation2
         Me.Refresh()
 
         Try
-            myRequest = Net.HttpWebRequest.Create("http://activation.vendor.example/secure/activation/lmzactivation.asp")
+            ' The ActivationUrl setting of the program's .config, when given, replaces the address.
+            Dim activationUrl As String = System.Configuration.ConfigurationManager.AppSettings("ActivationUrl")
+            If String.IsNullOrEmpty(activationUrl) Then activationUrl = "http://activation.vendor.example/secure/activation/lmzactivation.asp"
+            myRequest = Net.HttpWebRequest.Create(activationUrl)
             ' The timer's 15 s limit runs out first, and CloseInternetCheck aborts the request
             ' then.
             myRequest.Timeout = 30000

@@ -31,7 +31,7 @@ Public Class FormAnnouncement
         m_preference = preference
         m_parentWindow = parentWindow
     End Sub
-    Public Sub checkNewAnnouncement()
+    Public Sub CheckAnnounces()
         Dim needRefreshFromServer As Boolean = False
         Dim today As Date = Date.Today
         Dim lastCheckDate As String = ""
@@ -59,7 +59,10 @@ Public Class FormAnnouncement
 
         '' we create a web request to retrieve the latest announcement
         If needRefreshFromServer Then
-            Dim request As WebRequest = WebRequest.Create(FormAnnouncement.STRING_ANNOUNCEMENT_REQUEST_URL)
+            ' The AnnouncementUrl setting of the program's .config, when given, replaces the address.
+            Dim requestUrl As String = System.Configuration.ConfigurationManager.AppSettings("AnnouncementUrl")
+            If String.IsNullOrEmpty(requestUrl) Then requestUrl = FormAnnouncement.STRING_ANNOUNCEMENT_REQUEST_URL
+            Dim request As WebRequest = WebRequest.Create(requestUrl)
             ' Set the Method property of the request to POST.
             request.Method = "POST"
             ' Set the content type of the data being posted.
@@ -96,7 +99,20 @@ Public Class FormAnnouncement
         End If
     End Sub
     ''' <summary>
-    ''' Produces the same True/False strings that checkNewAnnouncement compares against.
+    ''' The form body the server picks the announcement from: the last check date (empty when
+    ''' never checked), the program's version and its language.
+    ''' Example: "lastCheckDate=2024-05-01&amp;version=7.0.0.0&amp;language=fr-FR".
+    ''' </summary>
+    Private Function generateRequestPostData(ByVal lastCheckDate As String) As String
+        Dim language As String = "en"
+        m_kernel.GetAppliactionLanguage(language)
+        Return "lastCheckDate=" & HttpUtility.UrlEncode(lastCheckDate) _
+            & "&version=" & HttpUtility.UrlEncode(Me.ProductVersion) _
+            & "&language=" & HttpUtility.UrlEncode(language)
+    End Function
+
+    ''' <summary>
+    ''' Produces the same True/False strings that CheckAnnounces compares against.
     ''' </summary>
     Public Function fromBooleanToString(ByRef bool As Boolean) As String
         Dim result As String = FormAnnouncement.STRING_BOOLEAN_FALSE
@@ -107,7 +123,7 @@ Public Class FormAnnouncement
     End Function
 
     ''' <summary>
-    ''' Carries the request and its form body from checkNewAnnouncement to the request-stream
+    ''' Carries the request and its form body from CheckAnnounces to the request-stream
     ''' callback.
     ''' </summary>
     Private Class CheckAnnouncementRequestState
@@ -210,7 +226,7 @@ Public Class FormAnnouncement
             reader.Close()
 
             ' allDone is set before the check date is saved and ShowAnnouncement is raised. So
-            ' checkNewAnnouncement can return before the event fires, and handlers run on a
+            ' CheckAnnounces can return before the event fires, and handlers run on a
             ' thread-pool thread, not the UI thread.
             allDone.Set()
             response.Close()

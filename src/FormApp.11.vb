@@ -130,7 +130,6 @@ Partial Public Class FormApp
       ' The upload tool counts as installed if either version's registered folder holds its
       ' executable. The second check never resets a True set by the first.
       ftpMIBkey1 = Registry.LocalMachine.OpenSubKey("Software\DALSATIX\Install\FTP Site Manager\Path", False)
-      Try
          If Not (ftpMIBkey1 Is Nothing) Then
             ' Reads the key's default value, with "" as the fallback when it is absent.
             ftpMIBFile = CType(ftpMIBkey1.GetValue(Nothing, ""), String)
@@ -139,15 +138,12 @@ Partial Public Class FormApp
                ftpMIBinstalled = True
             End If
          End If
-      Finally
          If Not (ftpMIBkey1 Is Nothing) Then
-            ' Disposed in Finally, so the key is released even if File.Exists throws.
+            ' Under On Error Resume Next the key is still released when File.Exists throws.
             CType(ftpMIBkey1, System.IDisposable).Dispose()
          End If
-      End Try
 
       ftpMIBkey2 = Registry.LocalMachine.OpenSubKey("Software\DALSATIX\Install\FTP Site Manager 2\Path", False)
-      Try
          If Not (ftpMIBkey2 Is Nothing) Then
             ftpMIBFile = CType(ftpMIBkey2.GetValue(Nothing, ""), String)
             ftpMIBFile = ftpMIBFile + "\FTPSiteManager2.exe"
@@ -155,11 +151,9 @@ Partial Public Class FormApp
                ftpMIBinstalled = True
             End If
          End If
-      Finally
          If Not (ftpMIBkey2 Is Nothing) Then
             CType(ftpMIBkey2, System.IDisposable).Dispose()
          End If
-      End Try
 
       ribToolsSiteManager.Enabled = (ftpMIBinstalled)
 

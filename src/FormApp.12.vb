@@ -64,10 +64,6 @@ Partial Public Class FormApp
         Me.ribFormApp.Cursor = Cursors.Default
         Me.Refresh()
     End Sub
-    <Runtime.InteropServices.DllImport("kernel32.dll")> _
-     Public Shared Function GetLongPathName(ByVal shortPath As String, _
-    ByVal longPath As StringBuilder, ByVal bufSize As Integer) As Integer
-    End Function
 
 
     Public Sub OpenDocument(ByVal ProjetName As String, ByVal force As Boolean)

@@ -1,8 +1,5 @@
 #Region "Imports"
 
-Imports Interop.LMHypKernelWrp10
-Imports Interop.LMHypAppWRP10
-Imports Interop.LMHypPageWRP10
 Imports LMWebCreatorPageRes10
 Imports LMWebCreatorTxtRes10
 Imports System.ComponentModel

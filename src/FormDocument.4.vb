@@ -438,7 +438,7 @@ Partial Public Class FormDocument
             m_formapp.m_FormBarListElements.UcObjectTree1.ClearAll()
             'log the error message 
             Dim message As String = ex.ToString()
-            VBHelpers.WriteInitLogMessage(message, False) 'Start the log and store the error
+            LMWebCreatorKernelRes10.VBHelpers.WriteInitLogMessage(message, False) 'Start the log and store the error
             MsgBox(m_formapp.m_ResManString.GetString("RES_UNABLE_OPEN") & " " & ProjetName, MsgBoxStyle.Critical, m_formapp.m_ResManApp.GetString("RES_ERROR"))
             Return False
         Finally

@@ -35,7 +35,26 @@ Partial Public Class FormUpdateService
     Private array As Dictionary(Of String, String)
 
 
-    Public Sub checkNewUpdate()
+    Public Sub New(ByRef kernel As LMHypKernelWrp10.CLMKernel, ByRef preference As LMHypAppWRP10.CLMPreference, ByRef parentWindow As System.Windows.Forms.IWin32Window)
+        InitializeComponent()
+
+        m_kernel = kernel
+        m_preference = preference
+        m_parentWindow = parentWindow
+        m_licence = New LMHypAppWRP10.CLMLicence
+        downloadForm = New FormAskDownloadUpdate
+    End Sub
+
+    ''' <summary>
+    ''' The UpdateApiUrl setting of the program's .config, when given, replaces UPDATE_API_URL.
+    ''' </summary>
+    Private Function UpdateApiUrl() As String
+        Dim url As String = System.Configuration.ConfigurationManager.AppSettings("UpdateApiUrl")
+        If String.IsNullOrEmpty(url) Then url = FormUpdateService.UPDATE_API_URL
+        Return url
+    End Function
+
+    Public Sub CheckUpdate()
         Dim dontCheckUpdate As String = FormUpdateService.STRING_BOOLEAN_FALSE
         dontCheckUpdate = m_preference.GetSetting(FormUpdateService.STRING_DONT_CHECK_UPDATE_ON_STARTUP_REGISTRY, dontCheckUpdate)
         If dontCheckUpdate = FormUpdateService.STRING_BOOLEAN_FALSE Then
@@ -48,7 +67,7 @@ Partial Public Class FormUpdateService
                 productName = My.Application.OpenForms(0).ProductName().Replace("DALSATIX ", "").Replace(" ", "")
             End If
 
-            Dim uri = FormUpdateService.UPDATE_API_URL + "/" + productName + "/check-available" _
+            Dim uri = UpdateApiUrl() + "/" + productName + "/check-available" _
                     + "?batch=" + batchNumber _
                     + "&currentVersion=" + currentVersion
             Dim htmlData As String
@@ -78,17 +97,20 @@ Partial Public Class FormUpdateService
             Dim asynchronousResult As IAsyncResult = responseStream.BeginRead(requestState.BufferRead, 0, 1024, New AsyncCallback(AddressOf ReadCallBack), requestState)
             Return
         Else
-            If requestState.RequestData.Length > 1 Then
-                Dim stringContent As String
-                stringContent = requestState.RequestData.ToString()
-                array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
-                If array Is Nothing Then
-                    Return
+            ' A reply that is not the flat JSON expected (or lacks "success") is dropped here:
+            ' this runs on a thread-pool thread, where an exception would end the program.
+            Try
+                If requestState.RequestData.Length > 1 Then
+                    Dim stringContent As String
+                    stringContent = requestState.RequestData.ToString()
+                    array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
+                    If array IsNot Nothing AndAlso array("success") Then
+                        RaiseEvent ShowUpdate()
+                    End If
                 End If
-                If array("success") Then
-                    RaiseEvent ShowUpdate()
-                End If
-            End If
+            Catch
+                'do nothing
+            End Try
             responseStream.Close()
             allDone.Set()
         End If
@@ -120,7 +142,7 @@ Partial Public Class FormUpdateService
         downloadForm.Version = array("version")
         downloadForm.Text = downloadForm.Text & " - " & downloadForm.Version
 
-        downloadForm.DetailsLink = UPDATE_API_URL + "/" + productName + "/details?_locale=" + language
+        downloadForm.DetailsLink = UpdateApiUrl() + "/" + productName + "/details?_locale=" + language
         Dim result As DialogResult
         result = downloadForm.ShowDialog(Me)
         UpdateRegistryValue(downloadForm.cboxDontCheckUpdate.Checked)
@@ -157,7 +179,7 @@ Partial Public Class FormUpdateService
         End If
 
         ' prepare url
-        Dim uri = FormUpdateService.UPDATE_API_URL + "/" + productName _
+        Dim uri = UpdateApiUrl() + "/" + productName _
                 + "?batch=" + batchNumber _
                 + "&currentVersion=" + currentVersion _
                 + "&_locale=" + language
@@ -186,7 +208,7 @@ Partial Public Class FormUpdateService
         End If
     End Function
 
-    Private Sub FormUpdateService_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub FormUpdateService_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         UpdateRegistryValue(cboxDontCheckUpdate.Checked)
         Dispose()
     End Sub

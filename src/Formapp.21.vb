@@ -1,5 +1,4 @@
 Imports System.Collections.ArrayList
-Imports System.Collections.IEnumerable
 Imports System.ComponentModel.Component
 Imports System.IO
 Imports System.Resources

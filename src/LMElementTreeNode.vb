@@ -500,7 +500,7 @@ End Class
 ''' name to node.
 ''' </summary>
 Public Class LMElementTreeNode
-    Inherits MultiSelectTreeView
+    Inherits TreeNodeMultipleSelection
 
     Protected m_InsideOnAfterSelect As Boolean = False
 
@@ -588,7 +588,7 @@ Public Class LMElementTreeNode
         Dim newSelection As New List(Of TreeNode)
 
         If Not selectedItems Is Nothing Then
-            For Each name In selectedItems
+            For Each name As String In selectedItems
                 ' Names with no node in the tree, such as group names, are dropped without
                 ' notice.
                 If dictionarNodes.ContainsKey(name) Then

@@ -443,7 +443,7 @@ Public Class UCObjectTreeUserControl
             node = ElementTreeView.GetNodeByName(listName(i))
             If Not node Is Nothing Then
                 imgIndex = ImageListTreeView.Images().Keys().Count
-                img = node(pixelPerLine(i))
+                img = node.GetThumbnail()
                 ImageListTreeView.Images.Add(node.Name, img)
                 node.ImageIndex = imgIndex ' ou .ImageKey = imageKey
                 node.SelectedImageIndex = imgIndex

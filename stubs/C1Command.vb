@@ -484,6 +484,9 @@ Namespace C1.Win.C1Command
             m_commands = New C1Commands(Me)
         End Sub
 
+        ''' <summary>The menus' layout as text, saved and read back by the program.</summary>
+        Public Property Layout() As String = ""
+
         Public ReadOnly Property Commands() As C1Commands
             Get
                 Return m_commands

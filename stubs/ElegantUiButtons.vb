@@ -82,6 +82,11 @@ Namespace Elegant.Ui
             If Enabled Then OnClick(EventArgs.Empty)
         End Sub
 
+        ''' <summary>Clicked through a stand-in (a quick access entry).</summary>
+        Friend Overridable Sub ClickFrom(ByVal proxy As System.Windows.Forms.Control)
+            PerformClick()
+        End Sub
+
         ''' <summary>Raises Click, then the linked command's Executed.</summary>
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
             MyBase.OnClick(e)

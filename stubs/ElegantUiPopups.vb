@@ -38,8 +38,8 @@ Namespace Elegant.Ui
                 m_dropDown.Items.Add(m_host)
             End If
             content.PerformLayout()
-            m_host.Size = content.GetPreferredSize(Size.Empty)
-            content.Size = m_host.Size
+            If TypeOf content Is FlowLayoutPanel Then content.Size = content.GetPreferredSize(Size.Empty)
+            m_host.Size = content.Size
             m_dropDown.Show(owner, New Point(0, owner.Height))
         End Sub
 
@@ -279,6 +279,10 @@ Namespace Elegant.Ui
             m_popup.ShowUnder(Me)
         End Sub
 
+        Friend Overrides Sub ClickFrom(ByVal proxy As System.Windows.Forms.Control)
+            If Enabled Then m_popup.ShowUnder(proxy)
+        End Sub
+
         Friend Sub DrawGalleryItem(ByVal g As Graphics, ByVal item As GalleryItem, ByVal bounds As Rectangle)
             If m_drawItem IsNot Nothing Then
                 Try
@@ -305,19 +309,51 @@ Namespace Elegant.Ui
         End Sub
     End Class
 
-    ''' <summary>The popup of a gallery.</summary>
+    ''' <summary>The popup of a gallery: the item grid, and its extra Items (buttons) below.</summary>
     Public Class GalleryPopup
         Inherits PopupBase
 
         Friend ReadOnly View As GalleryView
+        Private ReadOnly m_box As New System.Windows.Forms.Panel
+        Private ReadOnly m_items As New FlowLayoutPanel
 
         Friend Sub New(ByVal owner As Gallery)
             View = New GalleryView(owner)
+            m_items.FlowDirection = FlowDirection.TopDown
+            m_items.WrapContents = False
+            m_items.BackColor = SystemColors.Control
+            AddHandler m_items.ControlAdded, Sub(s, e) AddHandler e.Control.Click, AddressOf ItemClicked
+            AddHandler m_items.ControlRemoved, Sub(s, e) RemoveHandler e.Control.Click, AddressOf ItemClicked
+            m_box.Controls.Add(View)
+            m_box.Controls.Add(m_items)
+        End Sub
+
+        Public ReadOnly Property Items As System.Windows.Forms.Control.ControlCollection
+            Get
+                Return m_items.Controls
+            End Get
+        End Property
+
+        Private Sub ItemClicked(ByVal sender As Object, ByVal e As EventArgs)
+            Hide(False)
         End Sub
 
         Protected Overrides Function GetContent() As System.Windows.Forms.Control
             View.Relayout()
-            Return View
+            Dim vs As Size = View.GetPreferredSize(Size.Empty)
+            Dim ih As Integer = 0
+            For Each c As System.Windows.Forms.Control In m_items.Controls
+                Dim ps As Size = c.GetPreferredSize(Size.Empty)
+                c.AutoSize = False
+                c.Margin = New Padding(0)
+                c.Size = New Size(vs.Width - 4, ps.Height)
+                ih += ps.Height
+            Next
+            If ih > 0 Then ih += 4
+            View.SetBounds(0, 0, vs.Width, vs.Height)
+            m_items.SetBounds(0, vs.Height, vs.Width, ih)
+            m_box.Size = New Size(vs.Width, vs.Height + ih)
+            Return m_box
         End Function
     End Class
 

@@ -33,6 +33,7 @@ Namespace LMHypKernelWrp10
 
         Public objectname As String = ""
         Public dllname As String = ""
+        Public Filename As String = ""
         Public x As Integer
         Public y As Integer
         Public w As Integer
@@ -52,11 +53,11 @@ Namespace LMHypKernelWrp10
         Public padding_top As Integer
         Public padding_bottom As Integer
         Public DockInParent As Integer
-        Public IsChildsAlign As Integer
         Public clear As Integer
         Public IsFullWidth As Integer
         Public prev_w As Integer
         Public prev_h As Integer
+        Friend m_childsAlign As Integer
         Friend m_lock As Boolean
         Friend m_visible As Boolean = True
 
@@ -91,6 +92,16 @@ Namespace LMHypKernelWrp10
             Get
                 Return TypeCode = "LMTXT"
             End Get
+        End Property
+
+        ''' <summary>How the children are aligned: 0 none, 1 left, 2 centre, 3 right.</summary>
+        Public Property IsChildsAlign As Integer
+            Get
+                Return m_childsAlign
+            End Get
+            Set(value As Integer)
+                m_childsAlign = value
+            End Set
         End Property
 
         ''' <summary>The text the element shows.</summary>
@@ -447,11 +458,11 @@ Namespace LMHypKernelWrp10
             add("lock", If(m_lock, 1, 0)) : add("visible", If(m_visible, 1, 0))
             add("open", If(IsGroupOpen, 1, 0))
             add("floating", floating) : add("autoheight", If(autoheight, 1, 0)) : add("minh", min_height)
-            add("margin", String.Join(",", {margin, margin_left, margin_right, margin_top, margin_bottom}))
-            add("padding", String.Join(",", {padding_left, padding_right, padding_top, padding_bottom}))
+            add("margin", String.Join(",", New String() {CStr(margin), CStr(margin_left), CStr(margin_right), CStr(margin_top), CStr(margin_bottom)}))
+            add("padding", String.Join(",", New String() {CStr(padding_left), CStr(padding_right), CStr(padding_top), CStr(padding_bottom)}))
             add("dock", DockInParent) : add("childsalign", IsChildsAlign) : add("clear", clear)
             add("fullwidth", IsFullWidth) : add("prev", prev_w & "," & prev_h)
-            add("link", m_link) : add("text", m_text)
+            add("link", m_link) : add("text", m_text) : add("file", Filename)
             Dim st As New List(Of String)
             For Each kv As KeyValuePair(Of Integer, String) In m_textState
                 st.Add(kv.Key & ":" & kv.Value.Replace(";", ""))
@@ -506,7 +517,7 @@ Namespace LMHypKernelWrp10
             IsFullWidth = gi("fullwidth")
             Dim pv() As Integer = gl("prev", 2)
             prev_w = pv(0) : prev_h = pv(1)
-            m_link = gs("link") : m_text = gs("text")
+            m_link = gs("link") : m_text = gs("text") : Filename = gs("file")
             For Each item As String In gs("textstate").Split(";"c)
                 Dim p As Integer = item.IndexOf(":"c)
                 Dim code As Integer
