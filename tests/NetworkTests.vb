@@ -7,6 +7,7 @@ Imports System.Linq
 Imports System.Net
 Imports System.Reflection
 Imports System.Threading
+Imports System.Threading.Tasks
 Imports StubServers
 
 Public Class NetworkTests
@@ -122,6 +123,49 @@ Public Class NetworkTests
         Return Date.Today.ToString("yyyy-MM-dd")
     End Function
 
+    ' ---- from the main window ----
+
+    ''' <summary>
+    ''' The main window, built behind the licence check, asks for the announcement and the update
+    ''' when shown (FormApp_Shown); both dialogs come up and are closed as a user would.
+    ''' </summary>
+    <Fact>
+    Public Sub TheMainWindowShowsTheNewAnnouncementAndOffersTheUpdate()
+        m_servers.Announcements.Add(Date.Today, "Main window news", "")
+        m_servers.Updates.LatestVersion = "9999.0.0.0"
+        Dim pref As New LMHypAppWRP10.CLMPreference
+        pref.SaveSetting(DalriTia.FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, "")
+        pref.SaveSetting(DalriTia.FormUpdateService.STRING_DONT_CHECK_UPDATE_ON_STARTUP_REGISTRY, "False")
+
+        Dim seen As New List(Of String)
+        Dim closer As New System.Windows.Forms.Timer()
+        closer.Interval = 100
+        AddHandler closer.Tick, Sub()
+                                    For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                                        Dim f As Form = Application.OpenForms(i)
+                                        If f.Visible AndAlso (TypeOf f Is DalriTia.FormAnnouncement OrElse TypeOf f Is DalriTia.FormAskDownloadUpdate) Then
+                                            seen.Add(f.GetType().Name)
+                                            f.Close()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim until As Date = Date.Now.AddSeconds(10)
+            While seen.Count < 2 AndAlso Date.Now < until
+                Pump()
+            End While
+        Finally
+            closer.Stop()
+            app.Close()
+        End Try
+        Assert.Contains("FormAnnouncement", seen)
+        Assert.Contains("FormAskDownloadUpdate", seen)
+        Assert.Equal(Today(), New LMHypAppWRP10.CLMPreference().GetSetting(DalriTia.FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, ""))
+    End Sub
+
     ' ---- J6 startup announcement ----
 
     <Fact>
@@ -140,7 +184,7 @@ Public Class NetworkTests
                                                           linkUrl = CStr(announcement.m_announcement("linkUrl"))
                                                           shown.Set()
                                                       End Sub
-            announcement.CheckAnnounces()
+            Task.Run(AddressOf announcement.CheckAnnounces)
             Assert.True(shown.WaitOne(5000))
 
             Assert.True(isNew)
@@ -166,7 +210,7 @@ Public Class NetworkTests
             Dim announcement As New DalriTia.FormAnnouncement(m_kernel, pref, owner)
             Dim oldLink As String = Nothing
             AddHandler announcement.ShowOldAnnouncement, Sub(ByRef link As String) oldLink = link
-            announcement.CheckAnnounces()
+            Task.Run(AddressOf announcement.CheckAnnounces).Wait()
             ' No request: the last announcement is shown again instead.
             Assert.Empty(m_servers.Announcements.Requests)
             Assert.Equal("http://127.0.0.1/last", oldLink)
@@ -186,8 +230,8 @@ Public Class NetworkTests
                 Dim announcement As New DalriTia.FormAnnouncement(m_kernel, pref, owner)
                 Dim raised As Boolean = False
                 AddHandler announcement.ShowAnnouncement, Sub() raised = True
-                announcement.CheckAnnounces()
-                Thread.Sleep(1000)
+                Task.Run(AddressOf announcement.CheckAnnounces).Wait()
+                Thread.Sleep(500)
                 Assert.False(raised)
                 ' Not saved, so the next start asks again.
                 Assert.Equal("", pref.GetSetting(DalriTia.FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, ""))
@@ -201,7 +245,7 @@ Public Class NetworkTests
     ' ---- J7 update check ----
 
     ''' <summary>
-    ''' Runs the check as the main window does, with a window of the program open (the check sends
+    ''' Runs the check as the main window does (on the thread pool), with a window of the program open (the check sends
     ''' that window's version), and tells whether an update was offered.
     ''' </summary>
     Private Function CheckUpdateOffered(ByVal latestVersion As Func(Of String, String)) As Boolean
@@ -215,7 +259,7 @@ Public Class NetworkTests
                 Dim offered As Boolean = False
                 AddHandler service.ShowUpdate, Sub() offered = True
                 DalriTia.FormUpdateService.allDone.Reset()
-                service.CheckUpdate()
+                Task.Run(AddressOf service.CheckUpdate)
                 Assert.True(DalriTia.FormUpdateService.allDone.WaitOne(5000))
                 Assert.Equal(window.ProductVersion, m_servers.Updates.Requests.Last()("currentVersion"))
                 window.Close()
@@ -246,7 +290,7 @@ Public Class NetworkTests
                     Dim offered As Boolean = False
                     AddHandler service.ShowUpdate, Sub() offered = True
                     DalriTia.FormUpdateService.allDone.Reset()
-                    service.CheckUpdate()
+                    Task.Run(AddressOf service.CheckUpdate)
                     Assert.True(DalriTia.FormUpdateService.allDone.WaitOne(5000))
                     Assert.False(offered)
                 End Using

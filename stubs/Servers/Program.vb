@@ -32,6 +32,7 @@ Namespace StubServers
             If File.Exists(announcementsFile) Then servers.Announcements.LoadFile(announcementsFile)
             servers.Updates.LatestVersion = latest
             servers.CrashReports.Folder = crashFolder
+            servers.Log = Console.Out
             servers.Start()
 
             Console.WriteLine("Stand-in servers listening on " & servers.BaseUrl)

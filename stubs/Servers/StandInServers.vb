@@ -27,6 +27,9 @@ Namespace StubServers
         Public ReadOnly CrashReports As New CrashReportServer()
         Public ReadOnly Activation As New ActivationServer()
 
+        ''' <summary>When set, one line per request served (method, path, status).</summary>
+        Public Log As TextWriter
+
         ''' <summary>
         ''' port 0 takes a free loopback port.
         ''' </summary>
@@ -106,6 +109,7 @@ Namespace StubServers
                         End If
                     Next
                     If Not served Then Reply(ctx, 404, "text/plain", "not found")
+                    If Log IsNot Nothing Then Log.WriteLine(Date.Now.ToString("HH:mm:ss") & " " & ctx.Request.HttpMethod & " " & ctx.Request.Url.PathAndQuery & " -> " & ctx.Response.StatusCode)
                 Catch ex As Exception
                     Try
                         Reply(ctx, 500, "text/plain", ex.Message)

@@ -1,0 +1,62 @@
+' The program's main window built behind the licence check, and a project made from the template,
+' for the tests of the jobs that run from that window.
+Imports System.Reflection
+
+Public Class TestFormApp
+    Inherits DalriTia.FormApp
+
+    ' The licence check runs from Load: the tests start behind it.
+    Protected Overrides Sub OnLoad(e As EventArgs)
+    End Sub
+
+    ''' <summary>Without a window manager no window is activated: the tests raise it.</summary>
+    Public Sub RaiseActivated()
+        OnActivated(EventArgs.Empty)
+    End Sub
+End Class
+
+Public Module AppHarness
+
+    ''' <summary>Shows the main window and lets it build its panels.</summary>
+    Public Function StartApp() As TestFormApp
+        Dim app As New TestFormApp()
+        app.Show()
+        app.RaiseActivated()
+        Pump(50)
+        Return app
+    End Function
+
+    ''' <summary>Lets the window handle its pending messages and timers.</summary>
+    Public Sub Pump(Optional ByVal rounds As Integer = 10)
+        For i As Integer = 1 To rounds
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Next
+    End Sub
+
+    ''' <summary>A copy of the template project in a new folder; answers its project file.</summary>
+    Public Function NewProject() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "dalritia-test-" & Guid.NewGuid().ToString("N"))
+        Dim template As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Lib", "Materials", "Projects")
+        Directory.CreateDirectory(dir)
+        For Each f As String In Directory.GetFiles(template)
+            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        Next
+        Return Path.Combine(dir, "Project.lwc")
+    End Function
+
+    ''' <summary>Opens the project in the main window as the program does; answers its document.</summary>
+    Public Function OpenProject(ByVal app As TestFormApp, ByVal projectFile As String) As DalriTia.FormDocument
+        app.OpenDocument(projectFile, True)
+        Pump()
+        Return CType(app.ActiveMdiChild, DalriTia.FormDocument)
+    End Function
+
+    ''' <summary>Calls a non-public method of an object, as the program's own events do.</summary>
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.FlattenHierarchy)
+        If m Is Nothing Then m = target.GetType().BaseType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Return m.Invoke(target, args)
+    End Function
+
+End Module
