@@ -89,7 +89,7 @@ Partial Public Class FormApp
       Dim exeFile As New System.IO.FileInfo(Application.ExecutablePath)
       ' Gives ApplicationData\DALSATIX\<exe file name>\, which is created if missing before
       ' MAGIC.XML is written there.
-      Dim path As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & exeFile.Name & "\"
+      Dim path As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "DALSATIX", exeFile.Name) & System.IO.Path.DirectorySeparatorChar
       If System.IO.Directory.Exists(path) = False Then
           System.IO.Directory.CreateDirectory(path)
       End If

@@ -413,6 +413,8 @@ Partial Public Class FormApp
 
   Private Sub FormApp_Load(ByVal sender As Object, ByVal e As EventArgs)
     If IsLimited(formload) Then
+      ' The window closes before it is ever shown.
+      RemoveHandler Me.Shown, AddressOf FormApp_Shown
       FormApp_CloseOnStart(Me, e)
       Exit Sub
     End If

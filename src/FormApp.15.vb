@@ -305,7 +305,10 @@ Partial Public Class FormApp
         ' The UI thread pumps messages until CallBack fills webResp. Only the four listed
         ' replies show a message, and any other text shows nothing.
         webResp = ""
-        Dim sURl As String = "http://www.vendor.example/secure/keycheck.asp?Serial=1111-1111-25&Name=Tester&Email=test@vendor.example"
+        ' The KeyCheckUrl setting of the program's .config, when given, replaces the address.
+        Dim keyCheckUrl As String = System.Configuration.ConfigurationManager.AppSettings("KeyCheckUrl")
+        If String.IsNullOrEmpty(keyCheckUrl) Then keyCheckUrl = "http://www.vendor.example/secure/keycheck.asp"
+        Dim sURl As String = keyCheckUrl & "?Serial=1111-1111-25&Name=Tester&Email=test@vendor.example"
         If Not myRequest Is Nothing Then myRequest.Abort()
         myRequest = System.Net.WebRequest.Create(sURl)
         myRequest.BeginGetResponse(AddressOf CallBack, myRequest)

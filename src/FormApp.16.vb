@@ -297,7 +297,7 @@ Partial Public Class FormApp
 
         Dim strPathName As String
 
-        strPathName = myfileinfo.DirectoryName + "\FTP Site Uploader.exe"
+        strPathName = Path.Combine(myfileinfo.DirectoryName, "FTP Site Uploader.exe")
         If (File.Exists(strPathName)) Then
             Process.Start(strPathName)
         End If
@@ -308,7 +308,7 @@ Partial Public Class FormApp
 
         Dim strPathName As String
 
-        strPathName = myfileinfo.DirectoryName + "\RSSEditor.exe"
+        strPathName = Path.Combine(myfileinfo.DirectoryName, "RSSEditor.exe")
         If (File.Exists(strPathName)) Then
             Process.Start(strPathName)
         End If
@@ -323,7 +323,7 @@ Partial Public Class FormApp
 
         Dim strPathName As String
 
-        strPathName = myfileinfo.DirectoryName + "\FlashVideoCreator.exe"
+        strPathName = Path.Combine(myfileinfo.DirectoryName, "FlashVideoCreator.exe")
         If (File.Exists(strPathName)) Then
             Process.Start(strPathName)
         End If
@@ -338,17 +338,11 @@ Partial Public Class FormApp
 
         myFormDoc = CType(ActiveMdiChild, FormDocument)
 
-        Dim myHBitmap As Integer
-
         Dim image As System.Drawing.Bitmap
-        ' The kernel returns a GDI bitmap handle as an Integer, and it is converted to an IntPtr
-        ' for GDI+.
-        myHBitmap = myFormDoc.m_kernel.GetPageHBitmap
-        ' FromHbitmap builds a GDI+ Bitmap with its own copy of the pixels. This is why the handle
-        ' can be deleted on the next line and the image drawn afterwards.
-        image = System.Drawing.Bitmap.FromHbitmap(CType(myHBitmap, System.IntPtr))
-        ' Libère le HBitmap
-        DeleteObject(myHBitmap)
+        ' The page is taken as the document's drawing panel paints it (a GDI bitmap handle from
+        ' the kernel can't be read under Mono).
+        image = New System.Drawing.Bitmap(myFormDoc.panelPlay.Width, myFormDoc.panelPlay.Height)
+        myFormDoc.panelPlay.DrawToBitmap(image, New Rectangle(0, 0, image.Width, image.Height))
 
         ' The page is drawn at its natural size from the top-left corner of the printable
         ' graphics, with no scaling to margins. HasMorePages is never set, so every print job is
@@ -653,7 +647,7 @@ Partial Public Class FormApp
 
         Dim strPathName As String
 
-        strPathName = myfileinfo.DirectoryName + "\FlashVideoCreator.exe"
+        strPathName = Path.Combine(myfileinfo.DirectoryName, "FlashVideoCreator.exe")
         If (File.Exists(strPathName)) Then
             Process.Start(strPathName)
         End If
@@ -707,7 +701,7 @@ Partial Public Class FormApp
 
         Dim strPathName As String
 
-        strPathName = myfileinfo.DirectoryName + "\FTP Site Uploader.exe"
+        strPathName = Path.Combine(myfileinfo.DirectoryName, "FTP Site Uploader.exe")
         If (File.Exists(strPathName)) Then
             Process.Start(strPathName)
         End If

@@ -184,9 +184,8 @@ Partial Public Class FormApp
 
         Dim logFilename As String = clickedForm.m_project.Filename
         ' The log sits beside the project file, e.g. C:\Sites\a.wcp gives C:\Sites\WC7LOAD.LOG.
-        ' Filename must contain a backslash. The old log is deleted first so any log found after
-        ' loading was written by this load.
-        logFilename = logFilename.Remove(logFilename.LastIndexOf("\")) & "\WC7LOAD.LOG"
+        ' The old log is deleted first so any log found after loading was written by this load.
+        logFilename = Path.Combine(Path.GetDirectoryName(logFilename), "WC7LOAD.LOG")
         If File.Exists(logFilename) Then
             File.Delete(logFilename)
         End If

@@ -310,9 +310,9 @@ Partial Public Class FormApp
         newdoc.Visible = False
         info = New FileInfo(Application.ExecutablePath)
         If m_bidonkernel.isjQueryMobileVersion() Then
-            newdoc.LoadFile(info.Directory.FullName + "\Lib\Materials\Projects\Project.lmc", "")
+            newdoc.LoadFile(Path.Combine(info.Directory.FullName, "Lib", "Materials", "Projects", "Project.lmc"), "")
         Else
-            newdoc.LoadFile(info.Directory.FullName + "\Lib\Materials\Projects\Project.lwc", "")
+            newdoc.LoadFile(Path.Combine(info.Directory.FullName, "Lib", "Materials", "Projects", "Project.lwc"), "")
         End If
 
         If m_bidonkernel.GetOpenFileInitialDirectory("Path_Projects", projectfolder) Then
@@ -652,6 +652,7 @@ Partial Public Class FormApp
             b1.DefaultLargeImage = bmpLarge
             b1.DefaultSmallImage = bmp16
             AddHandler b1.Click, AddressOf ribBrowser2_Click
+            browserGrp.Controls.Add(b1)
 
             ' Each browser also gets a remove entry, an edit entry and a quick access button. All
             ' of them carry the executable path in Tag.

@@ -435,7 +435,7 @@ Partial Public Class FormApp
 			Dim fiAppfile As FileInfo = New FileInfo(Application.ExecutablePath)
 
 
-			Dim m_xmlPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & fiAppfile.Name & "\"
+			Dim m_xmlPath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DALSATIX", fiAppfile.Name) & Path.DirectorySeparatorChar
 
 			If Not Directory.Exists(m_xmlPath) Then
 				Directory.CreateDirectory(m_xmlPath)
@@ -520,6 +520,10 @@ Partial Public Class FormApp
 		If bNoLayout Then
 			ribHomeResetToolbars_Click(Nothing, Nothing)
 		End If
+
+		' The panels are built: the window is shown again where it was.
+		Me.Left = gformAppLeft
+		Me.Visible = True
 	End Sub
 
 	Private Sub FormApp_CloseOnStart(ByVal sender As Object, ByVal e As EventArgs)
@@ -544,7 +548,7 @@ Partial Public Class FormApp
 		' The installer name is cleared before the project opens, so a failed open is not retried
 		' on the next call.
 		m_preference.DeleteInstallerName()
-		OpenDocument(prjDir + "\" + templateName + "\projet.lwc", False)
+		OpenDocument(System.IO.Path.Combine(prjDir, templateName, "projet.lwc"), False)
 	End Function
 
 End Class

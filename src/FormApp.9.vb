@@ -68,7 +68,7 @@ Partial Public Class FormApp
 
                 ' The URL and the target folder both end in the same folder name. The download is
                 ' asynchronous, so the ribbon and window setup below runs before it finishes.
-                webdownloader.DownloadAndExtractAsync(urlprefix & templatefolder, pathprojectfolder & "\" & templatefolder, AddressOf LoadProjectAfterTemplateDownload, Nothing, Nothing)
+                webdownloader.DownloadAndExtractAsync(urlprefix & templatefolder, System.IO.Path.Combine(pathprojectfolder, templatefolder), AddressOf LoadProjectAfterTemplateDownload, Nothing, Nothing)
 
 
             ElseIf (m_preference.GetNbHistoryFiles > 0) AndAlso m_bidonkernel.GetAppSwitch("features", "openRecentProjectOnStartup", 1) = 1 Then

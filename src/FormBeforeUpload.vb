@@ -23,7 +23,7 @@ Public Class FormBeforeUpload
         ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
         Dim File As System.IO.FileInfo
         File = New System.IO.FileInfo(Application.ExecutablePath)
-        m_StartupURL = File.Directory.FullName + "\UploadInfo\index.htm"
+        m_StartupURL = System.IO.Path.Combine(File.Directory.FullName, "UploadInfo", "index.htm")
         AxWebBrowser.Navigate(m_StartupURL)
     End Sub
 

@@ -27,8 +27,8 @@ Public Class FormBlocs
         Else
             Dim Dt As FormDocument = m_app.ActiveMdiChild
             Dim File As New System.IO.FileInfo(Dt.m_project.Filename)
-            ' The folder keeps a trailing backslash, so a project file in C:\Site gives C:\Site\.
-            UserBlocs1.Init(Me.m_app.m_libraries, Dt, File.DirectoryName + "\")
+            ' The folder keeps a trailing separator, so a project file in C:\Site gives C:\Site\.
+            UserBlocs1.Init(Me.m_app.m_libraries, Dt, File.DirectoryName + System.IO.Path.DirectorySeparatorChar)
         End If
 
     End Sub

@@ -1,4 +1,4 @@
-Imports System.Text
+﻿Imports System.Text
 Imports System.IO
 Imports KernManage.CKernelManage
 Imports KernelManageObject
@@ -364,9 +364,8 @@ Partial Public Class FormDocument
             Dim LMDiffusionPath As String
 
             ' Strips the file name from the project path, so "C:\Sites\Demo\demo.lwc" gives
-            ' "C:\Sites\Demo". A path with no backslash throws, which ends in the error box
-            ' below.
-            LMPathTempPage = ProjetName.Remove(ProjetName.LastIndexOf("\"), ProjetName.Length - ProjetName.LastIndexOf("\"))
+            ' "C:\Sites\Demo".
+            LMPathTempPage = System.IO.Path.GetDirectoryName(ProjetName)
             Dim FullLMPathTempPage = LMPathTempPage & "\" & m_ResMan.GetString("DIFFUSION_PATH")
             LMDiffusionPath = LMPathTempPage & "\" & m_ResMan.GetString("DIFFUSION_PATH")
 

@@ -436,6 +436,8 @@ Partial Public Class FormDocument
             o = e.Data.GetData(DataFormats.UnicodeText)
             If Not (o Is Nothing) Then
                 If Not m_kernel.isjQueryMobileVersion Then
+                    ' A block dragged from the blocks panel: its "REPOSITORY:" text is pasted there.
+                    CType(m_formapp.m_cblocs.Control, FormBlocs).DoDropInDocument(o, e.X, e.Y)
                 End If
             End If
         End If
@@ -472,9 +474,9 @@ Partial Public Class FormDocument
     Public Sub UpdateListPages()
         Dim p As Integer
         ' Directory part of the project file. Example: "C:\web\site.prj" gives p = 7, so path =
-        ' "C:\web". The filename must contain a backslash; with p = 0, Mid gets a negative length
+        ' "C:\web". The filename must contain a separator; with p = 0, Mid gets a negative length
         ' and throws.
-        p = InStrRev(m_project.Filename, "\")
+        p = InStrRev(m_project.Filename, System.IO.Path.DirectorySeparatorChar)
         Dim path As String
         path = Mid(m_project.Filename, 1, p - 1)
         Me.Cursor = Cursors.WaitCursor

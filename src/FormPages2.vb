@@ -25,7 +25,7 @@ Public Class FormPages2
 #Region "List"
     Private Function ProjectFolder() As String
         Dim fn As String = m_doc.m_project.Filename
-        Return fn.Substring(0, fn.LastIndexOf("\"))
+        Return Path.GetDirectoryName(fn)
     End Function
 
     Private Sub AddPages(ByVal folder As String, ByVal pages As List(Of String))
@@ -134,7 +134,7 @@ Public Class FormPages2
 
     Private Function ThumbnailOf(ByVal pagefile As String) As String
         Dim fi As New FileInfo(pagefile)
-        Return fi.DirectoryName & "\~tn_" & Path.GetFileNameWithoutExtension(fi.Name) & ".gif"
+        Return Path.Combine(fi.DirectoryName, "~tn_" & Path.GetFileNameWithoutExtension(fi.Name) & ".gif")
     End Function
 
     ''' <summary>
@@ -151,7 +151,7 @@ Public Class FormPages2
             Return Nothing
         End If
         If name.ToLower().EndsWith(".pag") Then name = name.Substring(0, name.Length - 4)
-        Dim sn As String = New FileInfo(pagefile).DirectoryName & "\" & name & ".pag"
+        Dim sn As String = Path.Combine(New FileInfo(pagefile).DirectoryName, name & ".pag")
         If File.Exists(sn) Then
             MsgBox("A page with this name already exists.", MsgBoxStyle.Exclamation, Me.Text)
             Return Nothing

@@ -131,7 +131,7 @@ Public Class FormToolPages
         End If
 
         Dim coli As Integer
-        coli = InStrRev(pdoc.m_project.Filename, "\")
+        coli = InStrRev(pdoc.m_project.Filename, System.IO.Path.DirectorySeparatorChar)
 
         Dim scpath As String
 
@@ -366,11 +366,11 @@ Public Class FormToolPages
             ' The path is shown relative to the project folder, with ".\" added when the page sits
             ' in a subfolder. For project C:\site\p.lmp (coli = 8), item C:\site\sub\a.pag becomes
             ' ".\sub\a.pag" and C:\site\a.pag becomes "a.pag".
-            coli = InStrRev(pdoc.m_project.Filename, "\")
+            coli = InStrRev(pdoc.m_project.Filename, System.IO.Path.DirectorySeparatorChar)
 
             If coli > 0 Then
                 Dim filenameNoPath As String = Mid(ListBoxPages.Items(e.Index), coli + 1, Len(ListBoxPages.Items(e.Index)) - coli)
-                coli = InStrRev(filenameNoPath, "\")
+                coli = InStrRev(filenameNoPath, System.IO.Path.DirectorySeparatorChar)
                 If coli > 0 Then
                     filenameNoPath = ".\" & filenameNoPath
                 End If
@@ -599,7 +599,7 @@ Public Class FormToolPages
             ename = Mid(fi.Name, 1, Len(fi.Name) - Len(fi.Extension))
             ' The thumbnail sits beside the page as "~tn_" plus the name without extension plus
             ' ".gif". For example, C:\site\home.pag has the thumbnail C:\site\~tn_home.gif.
-            smn = smn & "\~tn_" & ename & ".gif"
+            smn = System.IO.Path.Combine(smn, "~tn_" & ename & ".gif")
             Kill(smn)
 
             ' This maps the scene file to its published file: make the path relative to ScnPath,
@@ -848,7 +848,7 @@ Public Class FormToolPages
 
         fi = New System.IO.FileInfo(ListBoxPages.SelectedItem)
 
-        Dim sn As String = fi.DirectoryName & "\" & TextBox1.Text & ".pag"
+        Dim sn As String = System.IO.Path.Combine(fi.DirectoryName, TextBox1.Text & ".pag")
 
         fi = New System.IO.FileInfo(sn)
 
@@ -1030,7 +1030,7 @@ Public Class FormToolPages
 
         Dim searchedCount As Integer = 0
         For fnd = fnd To ListBoxPages.Items.Count - 1
-            Dim zz = InStrRev(ListBoxPages.Items(fnd), "\")
+            Dim zz = InStrRev(ListBoxPages.Items(fnd), System.IO.Path.DirectorySeparatorChar)
             Dim filenameNoPath As String = Mid(ListBoxPages.Items(fnd), zz + 1, Len(ListBoxPages.Items(fnd)) - zz)
 
             If InStr(filenameNoPath.ToLower, txtFind.Text.ToLower) > 0 Then

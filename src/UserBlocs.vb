@@ -119,7 +119,7 @@ Public Class UserBlocs
         Dim txt As String
         ' Every block folder needs a meta.txt. A missing one throws out of this function; the
         ' custom list catches it per folder and skips that block.
-        tw = New StreamReader(dir & "\meta.txt", System.Text.Encoding.UTF8)
+        tw = New StreamReader(Path.Combine(dir, "meta.txt"), System.Text.Encoding.UTF8)
         txt = tw.ReadLine()
         tw.Close()
         'Ajoute image dans la listview
@@ -128,9 +128,9 @@ Public Class UserBlocs
         ' The Tag holds the block folder that drag, double-click, rename and delete all work from.
         item.Tag = New ListViewTag(name, dir)
         'Cherche la miniature
-        If System.IO.File.Exists(dir & "\thumbnail.png") = True Then
+        If System.IO.File.Exists(Path.Combine(dir, "thumbnail.png")) = True Then
 
-            bmpi = New LMUtilRes10.CBmp(dir & "\thumbnail.png")
+            bmpi = New LMUtilRes10.CBmp(Path.Combine(dir, "thumbnail.png"))
 
             'Cree une image pour la listview
             bitmap = New Bitmap(200, 200, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
@@ -230,7 +230,7 @@ Public Class UserBlocs
     '------------------------------------------------------------------------------------------------------------
     'Glisser-deposer des elements vers le document
     '------------------------------------------------------------------------------------------------------------
-    Private Sub ListView_DoDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs)
+    Private Sub ListView_DoDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles ListViewLibrary.ItemDrag, ListViewCustom.ItemDrag
         Dim chainpaste As String
         Dim lv As ListView
         Dim item As ListViewItem
@@ -270,7 +270,7 @@ Public Class UserBlocs
         'recupere coord
         If lv.SelectedIndices.Count = 1 Then
             item = lv.Items(lv.SelectedIndices(0))
-            slg = item.Tag.dir & "\meta.txt"
+            slg = Path.Combine(item.Tag.dir, "meta.txt")
             Dim inputfichier As Integer = FreeFile()
             FileOpen(inputfichier, slg, OpenMode.Binary, OpenAccess.Read, OpenShare.LockWrite)
             Dim st As String
@@ -411,7 +411,7 @@ Public Class UserBlocs
         olddir = item.Tag.dir
 
         newdir = item.Tag.dir
-        pos = newdir.LastIndexOf("\")
+        pos = newdir.LastIndexOf(Path.DirectorySeparatorChar)
         If pos < 0 Then
             Exit Sub
         End If

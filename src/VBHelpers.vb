@@ -83,9 +83,11 @@ Friend Module VBHelpers
 
     ''' <summary>
     ''' Opens url with the browser registered for HTTP; on an empty lookup it shows a message and
-    ''' does nothing.
+    ''' does nothing. Where the registry has no HTTP open command (not Windows), the shell opens the
+    ''' link.
     ''' </summary>
     Public Sub FireURL(ByVal url As String)
+        If Registry.ClassesRoot.OpenSubKey("HTTP\shell\open\command", False) Is Nothing Then Process.Start(url) : Return
         Dim default_browser As String = GetDefaultBrowser
         If default_browser = String.Empty Then
             MsgBox("Could not launch URL. Please reinstall your default browser, something is wrong with your Windows configuration.")

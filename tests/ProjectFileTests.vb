@@ -30,7 +30,10 @@ Public Class ProjectFileTests
         File.WriteAllText(Path.Combine(src, "other.txt"), "BBBB")
         File.WriteAllText(Path.Combine(dst, "same.txt"), "XXXX")
         File.WriteAllText(Path.Combine(dst, "other.txt"), "YYYY")
-        File.SetLastWriteTimeUtc(Path.Combine(dst, "same.txt"), File.GetLastWriteTimeUtc(Path.Combine(src, "same.txt")))
+        ' Both times are set: Mono stores a set time to the microsecond only, so copying the source's
+        ' 100 ns time onto the target would leave them unequal.
+        File.SetLastWriteTimeUtc(Path.Combine(src, "same.txt"), New DateTime(2020, 1, 1, 0, 0, 0, DateTimeKind.Utc))
+        File.SetLastWriteTimeUtc(Path.Combine(dst, "same.txt"), New DateTime(2020, 1, 1, 0, 0, 0, DateTimeKind.Utc))
         File.SetLastWriteTimeUtc(Path.Combine(dst, "other.txt"), New DateTime(2001, 1, 1))
         Using owner As New Form()
             Call New DalriTia.BackupManager(owner).SaveAs(Path.Combine(src, "site.lwc"), Path.Combine(dst, "site.lwc"))

@@ -1,4 +1,4 @@
-' Stands in for the maker's servers (announcements, updates, crash reports, activation), which
+' Stands in for the maker's servers (announcements, updates, crash reports, activation, key check), which
 ' can't be had here: one HttpListener bound to 127.0.0.1 only, handing each request to the
 ' stand-in whose address it is. Tests start it in-process (New StandInServers(0).Start()); by
 ' hand, StubServers.exe runs it (Program.vb).
@@ -26,6 +26,7 @@ Namespace StubServers
         Public ReadOnly Updates As New UpdateServer()
         Public ReadOnly CrashReports As New CrashReportServer()
         Public ReadOnly Activation As New ActivationServer()
+        Public ReadOnly KeyCheck As New KeyCheckServer()
 
         ''' <summary>When set, one line per request served (method, path, status).</summary>
         Public Log As TextWriter
@@ -61,6 +62,7 @@ Namespace StubServers
             d("UpdateApiUrl") = BaseUrl & "update"
             d("CrashReportUrl") = BaseUrl & "crashreport"
             d("ActivationUrl") = BaseUrl & "secure/activation/lmzactivation.asp"
+            d("KeyCheckUrl") = BaseUrl & "secure/keycheck.asp"
             Return d
         End Function
 
@@ -92,7 +94,7 @@ Namespace StubServers
         End Sub
 
         Private Sub Listen()
-            Dim servers As IStandInServer() = {Announcements, Updates, CrashReports, Activation}
+            Dim servers As IStandInServer() = {Announcements, Updates, CrashReports, Activation, KeyCheck}
             Do
                 Dim ctx As HttpListenerContext
                 Try

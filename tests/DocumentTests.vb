@@ -1,0 +1,546 @@
+' The document window and its panels: new, open, save, save as, close and exit a project, project
+' properties, print, the pages panel, grid, docking panels, the elements panel and the blocks.
+Imports System.Drawing
+Imports System.Reflection
+
+Public Class DocumentTests
+
+#Region "Helpers"
+    ''' <summary>Runs act on each shown modal window, from a timer, until act answers True.</summary>
+    Private Shared Function OnModal(ByVal act As Func(Of Form, Boolean)) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                                    Dim f As Form = Application.OpenForms(i)
+                                    If f.Visible AndAlso f.Modal AndAlso act(f) Then
+                                        tm.Stop()
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    Private Shared Function FindButton(ByVal c As Control, ByVal text As String) As Button
+        For Each k As Control In c.Controls
+            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = text Then Return CType(k, Button)
+            Dim b As Button = FindButton(k, text)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Presses the button with this text in the modal window (a message box).</summary>
+    Private Shared Function Press(ByVal text As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim b As Button = FindButton(f, text)
+                   If b Is Nothing Then Return False
+                   b.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Types the file name into a file dialog and presses its Save/Open button.</summary>
+    Private Shared Function ChooseFile(ByVal fileName As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim owner As FieldInfo = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)
+                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
+                   Dim dlg As Object = owner.GetValue(f)
+                   Dim combo As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox)
+                   combo.Text = fileName
+                   CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Raises the control's Click as a mouse click does (hidden panels included).</summary>
+    Private Shared Sub ClickOn(ByVal c As Control)
+        CallPrivate(c, "OnClick", EventArgs.Empty)
+        Pump()
+    End Sub
+
+    ''' <summary>Waits, pumping messages, until the condition holds or a few seconds pass.</summary>
+    Private Shared Sub WaitFor(ByVal cond As Func(Of Boolean))
+        For i As Integer = 1 To 300
+            If cond() Then Exit Sub
+            Pump(1)
+        Next
+    End Sub
+
+    Private Shared Function Pref(ByVal app As TestFormApp) As LMHypAppWRP10.CLMPreference
+        Return CType(GetType(DalriTia.FormApp).GetField("m_preference", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(app), LMHypAppWRP10.CLMPreference)
+    End Function
+
+    Private Shared Function Doc(ByVal app As TestFormApp) As DalriTia.FormDocument
+        Return CType(app.ActiveMdiChild, DalriTia.FormDocument)
+    End Function
+
+    ''' <summary>A new project with a second page "page2"; answers its project file.</summary>
+    Private Shared Function ProjectWithTwoPages() As String
+        Dim lwc As String = NewProject()
+        File.WriteAllText(Path.Combine(Path.GetDirectoryName(lwc), "page2.pag"), "PAGE {" & vbLf & "TT:Second" & vbLf & "SIZE:980,800" & vbLf & "}" & vbLf)
+        Return lwc
+    End Function
+
+    Private Shared Function AddText(ByVal d As DalriTia.FormDocument) As String
+        Dim name As String = d.m_kernel.AddObjectNoDlgDim0("LMTXT")
+        d.m_formapp.m_FormBarListElements.AddElement(name)
+        Return name
+    End Function
+#End Region
+
+#Region "Project"
+    <Fact>
+    Public Sub J8_NewProjectIsCopiedFromTheTemplateAndOpened()
+        Dim folder As String = Path.GetDirectoryName(NewProject())
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = OnModal(ChooseFile(Path.Combine(folder, "Site.lwc")))
+        Try
+            app.ribFileNewProject.PerformClick()
+            Pump()
+            Dim target As String = Path.Combine(folder, "Site", "Site.lwc")
+            Assert.True(File.Exists(target))
+            Assert.True(File.Exists(Path.Combine(folder, "Site", "index.pag")))
+            Assert.Equal(target, Doc(app).m_project.Filename)
+            Assert.Equal(Path.Combine(folder, "Site", "index.pag"), Doc(app).m_kernel.GetCurrentPageFilename())
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J9_ProjectsOpenFromTheCommandLineTheRecentListAndBrowse()
+        Dim a As String = NewProject(), b As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            app.OpenDocuments(New String() {a})
+            Pump()
+            Console.WriteLine("J9 1")
+            Assert.Equal(a, Doc(app).m_project.Filename)
+
+            app.OpenDocument(b, True)
+            Pump()
+            Assert.Equal(b, Doc(app).m_project.Filename)
+            ' Recent list: the first project, chosen and opened.
+            app.ribTabControlOpen.SelectedTabPage = app.ribTabPageRecent
+            Dim item As ListViewItem = app.ListViewRecent.Items.Cast(Of ListViewItem)().First(Function(i) CStr(i.Tag) = a)
+            item.Selected = True
+            app.ribButOpenOK.PerformClick()
+            Pump()
+            Console.WriteLine("J9 3")
+            Assert.Equal(a, Doc(app).m_project.Filename)
+            ' Browse: the folder of the second project, its project chosen and opened.
+            app.ribTabControlOpen.SelectedTabPage = app.ribTabPageBrowse
+            app.UcExplorerBrowser1.SetPath(Path.GetDirectoryName(b))
+            Pump()
+            Assert.Equal(1, app.ListView1.Items.Count)
+            app.ListView1.Items(0).Selected = True
+            app.ribButOpenOK.PerformClick()
+            Pump()
+            Assert.Equal(b, Doc(app).m_project.Filename)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J10_SaveWritesTheChangedPage()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            Dim name As String = AddText(d)
+            Assert.True(d.m_kernel.NeedSave)
+            app.ribFileSave2.PerformClick()
+            Pump()
+            Assert.False(d.m_kernel.NeedSave)
+            Assert.Contains(name, File.ReadAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag")))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J11_SaveAsCopiesTheProjectAndOpensTheCopy()
+        Dim lwc As String = NewProject()
+        Dim target As String = Path.Combine(Path.GetDirectoryName(NewProject()) & "-copy", "Copy.lwc")
+        Directory.CreateDirectory(Path.GetDirectoryName(target))
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = OnModal(ChooseFile(target))
+        Try
+            OpenProject(app, lwc)
+            app.ribFileSaveAs2.PerformClick()
+            Pump()
+            Assert.True(File.Exists(target))
+            Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(target), "index.pag")))
+            Assert.Equal(target, Doc(app).m_project.Filename)
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J12_CloseSavesTheChangedPage()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            Dim name As String = AddText(d)
+            app.ribFileClose2.PerformClick()
+            Pump()
+            Assert.Null(app.ActiveMdiChild)
+            Assert.Contains(name, File.ReadAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag")))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J13_ExitSavesTheChangedPageAndCloses()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim name As String = AddText(OpenProject(app, lwc))
+            app.ribFileExit2.PerformClick()
+            Pump()
+            Assert.True(app.IsDisposed)
+            Assert.Contains(name, File.ReadAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag")))
+        Finally
+            If Not app.IsDisposed Then app.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A document opened by the program is silent (its engine saves without asking); one that asks
+    ''' (SetSilent(0)) keeps the project and the window open when its question is cancelled.
+    ''' </summary>
+    <Fact>
+    Public Sub CancellingTheSaveQuestionStopsTheCloseAndTheExit()
+        Dim lwc As String = NewProject()
+        Dim page As String = Path.Combine(Path.GetDirectoryName(lwc), "index.pag")
+        Dim before As String = File.ReadAllText(page)
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = Nothing
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            d.m_kernel.SetSilent(0)
+            AddText(d)
+            tm = OnModal(Press("Cancel"))
+            app.ribFileClose2.PerformClick()
+            Pump()
+            Assert.Same(d, app.ActiveMdiChild)
+            tm.Stop()
+            tm = OnModal(Press("Cancel"))
+            app.ribFileExit2.PerformClick()
+            Pump()
+            Assert.False(app.IsDisposed)
+            Assert.Same(d, app.ActiveMdiChild)
+            tm.Stop()
+            tm = OnModal(Press("No"))
+            app.ribFileExit2.PerformClick()
+            Pump()
+            Assert.True(app.IsDisposed)
+            Assert.Equal(before, File.ReadAllText(page))
+        Finally
+            If tm IsNot Nothing Then tm.Stop()
+            If Not app.IsDisposed Then app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J14_ProjectPropertiesAreSavedInTheProjectFile()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim app As TestFormApp = StartApp()
+        Try
+            OpenProject(app, lwc)
+            app.ribProjectRight.Pressed = True
+            app.ribProjectAdminEnabled.Checked = True
+            app.ribProjectAdminUser.Text = "boss"
+            CallPrivate(app.ribProjectAdminUser, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+            Dim home As Object = app.ribProjectHomepage.Items.Cast(Of Object)().First(Function(i) i.ToString().Contains("page2"))
+            app.ribProjectHomepage.SelectedItem = home
+            Pump()
+            Dim text As String = File.ReadAllText(lwc)
+            Assert.Contains("projectAlignment=6", text)
+            Assert.Contains("UseAdmin=True", text)
+            Assert.Contains("boss", text)
+            Assert.Contains("page2.pag", text)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' There is no printer here: the page is printed into a bitmap, as the print document's page
+    ''' handler draws it for the printer.
+    ''' </summary>
+    <Fact>
+    Public Sub J15_PrintDrawsThePage()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            OpenProject(app, lwc)
+            Using bmp As New Bitmap(1200, 1000)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    Dim r As New Rectangle(0, 0, bmp.Width, bmp.Height)
+                    CallPrivate(app, "PrintDocument1_PrintPage", app.PrintDocument1, New Drawing.Printing.PrintPageEventArgs(g, r, r, Nothing))
+                End Using
+                Dim drawn As Boolean = False
+                For x As Integer = 0 To 300 Step 3
+                    For y As Integer = 0 To 300 Step 3
+                        If bmp.GetPixel(x, y).ToArgb() <> Color.White.ToArgb() Then drawn = True
+                    Next
+                Next
+                Assert.True(drawn)
+            End Using
+        Finally
+            app.Close()
+        End Try
+    End Sub
+#End Region
+
+#Region "Pages"
+    <Fact>
+    Public Sub J17_PagesPanelListsFindsAndGoesToAPage()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim page2 As String = Path.Combine(Path.GetDirectoryName(lwc), "page2.pag")
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            Dim pages As DalriTia.FormToolPages = app.m_FormBarPages
+            Assert.Equal(2, pages.ListBoxPages.Items.Count)
+            pages.txtFind.Text = "page2"
+            ClickOn(pages.butFindNext)
+            Assert.Equal(page2, pages.ListBoxPages.SelectedItem)
+            ClickOn(pages.butGotoPage)
+            Assert.Equal(page2, d.m_kernel.GetCurrentPageFilename())
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J20_DeletePageRemovesItsFile()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim page2 As String = Path.Combine(Path.GetDirectoryName(lwc), "page2.pag")
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = Nothing
+        Try
+            OpenProject(app, lwc)
+            Dim pages As DalriTia.FormToolPages = app.m_FormBarPages
+            pages.ListBoxPages.ClearSelected()
+            pages.ListBoxPages.SelectedItem = page2
+            tm = OnModal(Press("Yes"))
+            ClickOn(pages.butDeletePage)
+            Assert.False(File.Exists(page2))
+            Assert.DoesNotContain(page2, pages.ListBoxPages.Items.Cast(Of String)())
+        Finally
+            If tm IsNot Nothing Then tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Types name into the rename box of the selected page and presses Enter.</summary>
+    Private Shared Sub Rename(ByVal pages As DalriTia.FormToolPages, ByVal name As String)
+        ClickOn(pages.butRenamePage)
+        pages.TextBox1.Text = name
+        CallPrivate(pages, "TextBox1_LostFocus", pages.TextBox1, EventArgs.Empty)
+        Pump()
+    End Sub
+
+    <Fact>
+    Public Sub J21_RenamePageMovesItsFile()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim folder As String = Path.GetDirectoryName(lwc)
+        Dim app As TestFormApp = StartApp()
+        Try
+            OpenProject(app, lwc)
+            Dim pages As DalriTia.FormToolPages = app.m_FormBarPages
+            pages.ListBoxPages.ClearSelected()
+            pages.ListBoxPages.SelectedItem = Path.Combine(folder, "page2.pag")
+            Rename(pages, "contact")
+            Assert.True(File.Exists(Path.Combine(folder, "contact.pag")))
+            Assert.False(File.Exists(Path.Combine(folder, "page2.pag")))
+            Assert.Contains(Path.Combine(folder, "contact.pag"), pages.ListBoxPages.Items.Cast(Of String)())
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RenameRefusesBadNamesAndAnExistingPage()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim folder As String = Path.GetDirectoryName(lwc)
+        Dim app As TestFormApp = StartApp()
+        Dim refused As Integer = 0
+        Dim tm As Timer = Nothing
+        Try
+            OpenProject(app, lwc)
+            Dim pages As DalriTia.FormToolPages = app.m_FormBarPages
+            pages.ListBoxPages.ClearSelected()
+            pages.ListBoxPages.SelectedItem = Path.Combine(folder, "page2.pag")
+            For Each bad As String In New String() {"a/b", "a?b", "name.", "other.pag", "index"}
+                tm = OnModal(Function(f)
+                                 refused += 1
+                                 Return Press("OK")(f)
+                             End Function)
+                Rename(pages, bad)
+                tm.Stop()
+                Assert.True(File.Exists(Path.Combine(folder, "page2.pag")), bad)
+            Next
+            Assert.Equal(5, refused)
+        Finally
+            If tm IsNot Nothing Then tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J23_PagesSwitchFromTheRibbonAndTheManagePagesDialog()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim folder As String = Path.GetDirectoryName(lwc)
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = Nothing
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            Dim item As Elegant.Ui.GalleryItem = app.GallerySelectPage.Items.Cast(Of Elegant.Ui.GalleryItem)().First(Function(i) i.Text = "page2")
+            app.GallerySelectPage.SelectedItem = item
+            Pump()
+            Assert.Equal(Path.Combine(folder, "page2.pag"), d.m_kernel.GetCurrentPageFilename())
+            tm = OnModal(Function(f)
+                             If Not TypeOf f Is DalriTia.FormPages2 Then Return False
+                             Dim p As DalriTia.FormPages2 = CType(f, DalriTia.FormPages2)
+                             p.ListPages.Items.Cast(Of ListViewItem)().First(Function(i) CStr(i.Tag).EndsWith("index.pag")).Selected = True
+                             p.butOpen.PerformClick()
+                             Return True
+                         End Function)
+            app.ButtonManagePage.PerformClick()
+            Pump()
+            Assert.Equal(Path.Combine(folder, "index.pag"), d.m_kernel.GetCurrentPageFilename())
+        Finally
+            If tm IsNot Nothing Then tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+#End Region
+
+#Region "View"
+    <Fact>
+    Public Sub J36_GridIsDrawnInItsColourAndSize()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            app.ribHomeGridWidth.Text = "17"
+            CallPrivate(app, "ribHomeGridWidth_TextChanged")
+            app.ribHomeGridHeight.Text = "13"
+            CallPrivate(app, "ribHomeGridHeight_TextChanged")
+            app.ribHomeGridActive.Pressed = True
+            app.ribHomeGridVisible.Pressed = False
+            app.ribHomeGridVisible.Pressed = True
+            Pump()
+            Assert.Equal(17, Pref(app).GridW)
+            Assert.Equal(13, Pref(app).GridH)
+            Assert.NotEqual(0, Pref(app).GridActive)
+            Dim c As Color = Color.FromArgb(Pref(app).GridColorR, Pref(app).GridColorG, Pref(app).GridColorB)
+            Using bmp As New Bitmap(d.panelPlay.Width, d.panelPlay.Height)
+                d.panelPlay.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                Dim n As Integer = 0
+                For x As Integer = 0 To bmp.Width - 1
+                    For y As Integer = 0 To bmp.Height - 1 Step 7
+                        If bmp.GetPixel(x, y).ToArgb() = c.ToArgb() Then n += 1
+                    Next
+                Next
+                Assert.True(n > 0)
+            End Using
+            app.ribHomeGridVisible.Pressed = False
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J37_PanelsLayoutIsSavedAndRestoredAndTheViewCommandsWork()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Assert.True(app.Visible)
+            OpenProject(app, lwc)
+            app.ribToolsToggleNavbar.Pressed = False
+            Assert.False(app.Panel3.Visible)
+            app.ribToolsToggleNavbar.Pressed = True
+            Assert.True(app.Panel3.Visible)
+            app.ribFormApp.Minimized = True
+            Assert.Equal("True", Pref(app).GetSetting("AutoHideRibbon", "False"))
+            app.ribFormApp.Minimized = False
+            app.C1CmdTileHorz.PerformClick()
+            app.C1CmdCascade.PerformClick()
+            app.ribHomeRefresh.PerformClick()
+            app.ribHomeResetToolbars.PerformClick()
+            Assert.True(app.m_ctpages.Visible)
+            app.m_manager.HideContent(app.m_cblocs)
+        Finally
+            app.Close()
+        End Try
+        Dim layout As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DALSATIX", Path.GetFileName(Application.ExecutablePath), "MAGIC.XML")
+        Assert.True(File.Exists(layout))
+        app = StartApp()
+        Try
+            Assert.False(app.m_cblocs.Visible)
+            app.ribHomeResetToolbars.PerformClick()
+            Assert.True(app.m_cblocs.Visible)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+#End Region
+
+#Region "Elements and blocks"
+    <Fact>
+    Public Sub J33_ElementsPanelFollowsThePageBothWays()
+        Dim lwc As String = NewProject()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            Dim a As String = AddText(d), b As String = AddText(d)
+            Dim tree As DalriTia.UCObjectTreeUserControl = app.m_FormBarListElements.UcObjectTree1
+            Assert.NotNull(tree.ElementTreeView.GetNodeByName(a))
+            Assert.NotNull(tree.ElementTreeView.GetNodeByName(b))
+            ' Page to panel, then panel to page.
+            d.m_kernel.SetListNameSelect(New String() {a})
+            Pump()
+            Assert.Equal(a, tree.ElementTreeView.SelectedNodes.Single().Name)
+            tree.ElementTreeView.SelectedNode = tree.ElementTreeView.GetNodeByName(b)
+            Pump()
+            Dim sel() As String = Nothing
+            d.m_kernel.GetListNameSelect(sel)
+            Assert.Equal(New String() {b}, sel)
+            ' Hide, lock, move down, find.
+            Dim elem As LMHypKernelWrp10.CLMObject = Nothing
+            d.m_kernel.GetObjectFromName(b, elem)
+            ClickOn(tree.VisibleButton)
+            Assert.False(elem.IsEditVisible)
+            ClickOn(tree.VisibleButton)
+            ClickOn(tree.LockButton)
+            Assert.True(elem.IsLock)
+            ClickOn(tree.LockButton)
+            Dim names() As String = Nothing
+            d.m_kernel.SetListNameSelect(New String() {b})
+            d.m_kernel.GetListObjectName(names)
+            Dim before As Integer = Array.IndexOf(names, b)
+            ClickOn(tree.butDown)
+            d.m_kernel.GetListObjectName(names)
+            Assert.NotEqual(before, Array.IndexOf(names, b))
+            tree.txtFind.Text = a
+            Assert.Equal(a, CStr(GetType(DalriTia.UCObjectTreeUserControl).GetField("m_foundNode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(tree)))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+#End Region
+
+End Class

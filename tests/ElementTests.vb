@@ -1,0 +1,526 @@
+' Jobs on the pages and elements of an open project, run from the main window: new and copied
+' pages, the palette, the insert commands and gallery, selection, clipboard, undo, arranging,
+' groups, links, properties, text formatting and the colour palette.
+Imports System.Linq
+Imports LMHypKernelWrp10
+
+Public Class ElementTests
+
+    ' ---- helpers ----
+
+    ''' <summary>Opens a copy of the template project; answers its document once it is active.</summary>
+    Private Shared Function OpenDoc(ByVal app As TestFormApp) As DalriTia.FormDocument
+        OpenProject(app, NewProject())
+        For i As Integer = 1 To 50
+            If app.ActiveMdiChild IsNot Nothing Then Exit For
+            Pump(2)
+        Next
+        Return CType(app.ActiveMdiChild, DalriTia.FormDocument)
+    End Function
+
+    Private Shared Function Names(ByVal doc As DalriTia.FormDocument) As List(Of String)
+        Dim l As Object = Nothing
+        doc.m_kernel.GetListObjectName(l)
+        Dim r As New List(Of String)
+        If l IsNot Nothing Then
+            For Each n As Object In l
+                If CStr(n) <> doc.m_kernel.GetPageObjectName() Then r.Add(CStr(n))
+            Next
+        End If
+        Return r
+    End Function
+
+    Private Shared Function Obj(ByVal doc As DalriTia.FormDocument, ByVal name As String) As CLMObject
+        Dim o As CLMObject = Nothing
+        doc.m_kernel.GetObjectFromName(name, o)
+        Return o
+    End Function
+
+    Private Shared Function Selected(ByVal doc As DalriTia.FormDocument) As String()
+        Dim l() As String = Nothing
+        doc.m_kernel.GetListNameSelect(l)
+        Return If(l, New String() {})
+    End Function
+
+    Private Shared Function InPanel(ByVal app As TestFormApp, ByVal name As String) As Boolean
+        Return app.m_FormBarListElements.UcObjectTree1.ElementTreeView.GetNodeByName(name) IsNot Nothing
+    End Function
+
+    ''' <summary>Presses and clicks a palette item as the mouse does; answers the new element.</summary>
+    Private Shared Function Press(ByVal app As TestFormApp, ByVal item As Control) As String
+        Dim doc As DalriTia.FormDocument = CType(app.ActiveMdiChild, DalriTia.FormDocument)
+        Dim before As List(Of String) = Names(doc)
+        CallPrivate(item, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        CType(item, Elegant.Ui.Control).PerformClick()
+        CallPrivate(item, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Pump(2)
+        Return Names(doc).Except(before).SingleOrDefault()
+    End Function
+
+    ''' <summary>
+    ''' Answers each modal dialog from a timer: an input box gets the next text of the list and OK,
+    ''' any other dialog is closed; each dialog's type name and text are recorded.
+    ''' </summary>
+    Private Class Answerer
+        Public ReadOnly Seen As New List(Of String)
+        Private ReadOnly m_inputs As Queue(Of String)
+        Private ReadOnly m_timer As New Timer With {.Interval = 150}
+
+        Public Sub New(ParamArray inputs() As String)
+            m_inputs = New Queue(Of String)(inputs)
+            AddHandler m_timer.Tick, AddressOf Tick
+            m_timer.Start()
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+            For Each f As Form In Application.OpenForms
+                If Not (f.Modal AndAlso f.Visible) Then Continue For
+                Seen.Add(f.GetType().Name & ":" & f.Text & ":" & TextOf(f))
+                Dim box As TextBox = FindBox(f)
+                If box IsNot Nothing AndAlso m_inputs.Count > 0 AndAlso TypeOf f.AcceptButton Is Button Then
+                    box.Text = m_inputs.Dequeue()
+                    CType(f.AcceptButton, Button).PerformClick()
+                Else
+                    f.DialogResult = DialogResult.Cancel
+                    f.Close()
+                End If
+                Exit For
+            Next
+        End Sub
+
+        Private Shared Function FindBox(ByVal c As Control) As TextBox
+            For Each ch As Control In c.Controls
+                If TypeOf ch Is TextBox Then Return CType(ch, TextBox)
+                Dim b As TextBox = FindBox(ch)
+                If b IsNot Nothing Then Return b
+            Next
+            Return Nothing
+        End Function
+
+        Private Shared Function TextOf(ByVal c As Control) As String
+            Dim s As String = ""
+            For Each ch As Control In c.Controls
+                s &= ch.Text & " " & TextOf(ch)
+            Next
+            Return s
+        End Function
+
+        Public Sub [Stop]()
+            m_timer.Stop()
+        End Sub
+    End Class
+
+    ' ---- J24 palette, C1 commands and gallery ----
+
+    <Fact>
+    Public Sub EachPaletteItemInsertsItsElementOnThePageInThePanelAndInTheSavedPage()
+        Dim app As TestFormApp = StartApp()
+        Dim ans As New Answerer()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim items As New Dictionary(Of Control, String) From {
+                {app.ribObjText, "LMTXT"}, {app.ribObjImage, "LMIMG"}, {app.ribObjButton, "LMBUTTON"},
+                {app.ribObjButtonOld, "LMBUTTON"}, {app.ribObjMenu, "LMMENU"}, {app.ribObjMenuDeprecated, "LMMENUSYSTEM"},
+                {app.ribObjBox, "LMBOX"}, {app.ribObjPanel, "LMPANEL"}, {app.ribObjGallery, "LMGALERIE"},
+                {app.ribObjBlog, "LMRSS"}, {app.ribObjWeb, "LMWEB"}, {app.ribObjForm, "LMFORM"},
+                {app.ribObjFormDeprecated, "LMFORM"}, {app.ribObjGoogleTranslate, "LMGOOGLETRANSLATE"},
+                {app.ribObjFacebook, "LMSOCIAL"}, {app.ribObjTwitter, "LMSOCIAL"}, {app.ribObjLabel, "LMLABEL"},
+                {app.ribObjDiaporama, "LMDIAPORAMA"}, {app.ribObjYoutube, "LMYOUTUBE"}, {app.ribObjCloudElement, "LMCLOUD"}}
+            Dim added As New List(Of String)
+            For Each kv In items
+                Dim name As String = Press(app, kv.Key)
+                Assert.True(name IsNot Nothing, kv.Key.Name)
+                Assert.Equal(kv.Value & ".DLL", Obj(doc, name).dllname)
+                Assert.True(InPanel(app, name), name)
+                added.Add(name)
+            Next
+            ' The mobile edition's items are disabled here: they are reached as the gallery does.
+            For Each kv In New Dictionary(Of Control, String) From {{app.ribObjHeader, "LMHEADER"}, {app.ribObjFooter, "LMFOOTER"}, {app.ribObjNavBar, "LMNAVBAR"}, {app.ribObjListView, "LMLISTVIEW"}}
+                Dim before As List(Of String) = Names(doc)
+                CallPrivate(kv.Key, "OnClick", New Object() {Nothing})
+                Dim name As String = Names(doc).Except(before).Single()
+                Assert.Equal(kv.Value & ".DLL", Obj(doc, name).dllname)
+                added.Add(name)
+            Next
+            app.C1CmdSave.PerformClick()
+            Dim saved As String = File.ReadAllText(doc.m_kernel.GetCurrentPageFilename())
+            For Each name As String In added
+                Assert.Contains(name, saved)
+            Next
+        Finally
+            ans.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APaletteClickCountsOnlyAfterAPressOnTheItem()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim n As Integer = Names(doc).Count
+            app.ribObjText.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+            CallPrivate(app.ribObjText, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            app.ribObjText.PerformClick()
+            app.ribObjText.PerformClick()
+            Assert.Equal(n + 1, Names(doc).Count)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnInsertCommandAndAGalleryItemAddTheirElements()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim before As List(Of String) = Names(doc)
+            doc.C1CmdButton.PerformClick()
+            Dim name As String = Names(doc).Except(before).Single()
+            Assert.Equal("LMBUTTON.DLL", Obj(doc, name).dllname)
+            Assert.True(InPanel(app, name))
+
+            before = Names(doc)
+            Dim item As Elegant.Ui.GalleryItem = app.GalleryElements.Items.Cast(Of Elegant.Ui.GalleryItem).First(Function(i) i.Data Is app.ribObjBox)
+            CallPrivate(app, "GalleryElements_ItemClick", app.GalleryElements, New Elegant.Ui.GalleryItemClickEventArgs(item))
+            For i As Integer = 1 To 100
+                If Names(doc).Count > before.Count Then Exit For
+                Pump(2)
+            Next
+            name = Names(doc).Except(before).Single()
+            Assert.Equal("LMBOX.DLL", Obj(doc, name).dllname)
+            Assert.True(InPanel(app, name))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    ' ---- J18, J19 pages ----
+
+    <Fact>
+    Public Sub EachNewPageEntryMakesAPageAndShowsIt()
+        Dim app As TestFormApp = StartApp()
+        Dim ans As New Answerer("p1", "p2", "p3", "p4", "p5")
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim folder As String = Path.GetDirectoryName(doc.m_project.Filename)
+            Dim entries As New List(Of Action) From {
+                Sub() app.ButtonNewPage.PerformClick(), Sub() app.C1CmdNewPage.PerformClick(),
+                Sub() app.ribFileNewPage2.PerformClick(), Sub() app.m_FormBarPages.butNewPage.PerformClick(),
+                Sub() CallPrivate(app.ribObjPage, "OnClick", EventArgs.Empty)}
+            For i As Integer = 1 To entries.Count
+                entries(i - 1)()
+                Pump()
+                Dim page As String = Path.Combine(folder, "p" & i & ".pag")
+                Assert.True(File.Exists(page), page & " " & String.Join("|", ans.Seen))
+                Assert.Equal(page, doc.m_kernel.GetCurrentPageFilename())
+                Assert.Contains(page, app.m_FormBarPages.ListBoxPages.Items.Cast(Of String)())
+            Next
+        Finally
+            ans.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ANewPageNameWithBadCharactersAnExtensionOrTakenIsRefused()
+        Dim app As TestFormApp = StartApp()
+        Dim ans As New Answerer("a/b", "x.pag", "index")
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim folder As String = Path.GetDirectoryName(doc.m_project.Filename)
+            Dim current As String = doc.m_kernel.GetCurrentPageFilename()
+            Dim files() As String = Directory.GetFiles(folder, "*.pag")
+            For i As Integer = 1 To 3
+                app.ButtonNewPage.PerformClick()
+                Pump()
+            Next
+            ' Each name: the input box, then the refusal.
+            Assert.Equal(6, ans.Seen.Count)
+            Assert.Equal(files, Directory.GetFiles(folder, "*.pag"))
+            Assert.Equal(current, doc.m_kernel.GetCurrentPageFilename())
+        Finally
+            ans.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyPageCopiesTheSelectedPageUnderAFreeNameAndShowsIt()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim index As String = doc.m_kernel.GetCurrentPageFilename()
+            Dim pages As ListBox = app.m_FormBarPages.ListBoxPages
+            pages.SelectedIndex = pages.Items.IndexOf(index)
+            app.m_FormBarPages.butCopyPage.PerformClick()
+            Pump()
+            Dim copy As String = Path.Combine(Path.GetDirectoryName(index), "index_copy1.pag")
+            Assert.Equal(File.ReadAllText(index), File.ReadAllText(copy))
+            Assert.Equal(copy, doc.m_kernel.GetCurrentPageFilename())
+            Assert.Contains(copy, pages.Items.Cast(Of String)())
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    ' ---- J25, J26, J27 selection, clipboard, undo ----
+
+    <Fact>
+    Public Sub SelectAndSelectAll()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim a As String = Press(app, app.ribObjText), b As String = Press(app, app.ribObjBox)
+            Dim o As CLMObject = Obj(doc, a)
+            doc.m_kernel.UnSelectAll()
+            CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, o.XRelativeToPage + 2, o.YRelativeToPage + 2, 0))
+            CallPrivate(doc.panelPlay, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, o.XRelativeToPage + 2, o.YRelativeToPage + 2, 0))
+            Assert.Equal(New String() {a}, Selected(doc))
+            app.ribHomeSelectAll.PerformClick()
+            Assert.Equal(Names(doc).Count, Selected(doc).Length)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CutCopyPasteAndDeleteElements()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim a As String = Press(app, app.ribObjText)
+            Dim n As Integer = Names(doc).Count
+            app.ribHomeCopy.PerformClick()
+            app.ribHomePaste.PerformClick()
+            Assert.Equal(n + 1, Names(doc).Count)
+            app.ribHomeCut.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+            app.ribHomePaste.PerformClick()
+            Assert.Equal(n + 1, Names(doc).Count)
+            doc.panelPlay.Focus()
+            Pump()
+            app.ribHomeDelete.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyAndPasteInsideAFocusedTextStayInTheText()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim o As CLMObject = Obj(doc, Press(app, app.ribObjText))
+            Dim n As Integer = Names(doc).Count
+            CallPrivate(doc.panelPlay, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, o.XRelativeToPage + 5, o.YRelativeToPage + 5, 0))
+            Dim box As TextBox = doc.panelPlay.Controls.OfType(Of TextBox)().Single()
+            box.Text = "abc"
+            box.SelectAll()
+            app.ribHomeCopy.PerformClick()
+            box.Select(3, 0)
+            app.ribHomePaste.PerformClick()
+            Assert.Equal("abcabc", box.Text)
+            Assert.Equal(n, Names(doc).Count)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PasteWithNothingOnTheClipboardAddsNothing()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Press(app, app.ribObjBox)
+            Clipboard.Clear()
+            Dim n As Integer = Names(doc).Count
+            app.ribHomePaste.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UndoTakesBackTheLastInsert()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim n As Integer = Names(doc).Count
+            Dim a As String = Press(app, app.ribObjText)
+            Pump()
+            app.ribHomeUndo.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+            Assert.DoesNotContain(a, Names(doc))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    ' ---- J28, J29, J30, J31 arranging, groups, links, properties ----
+
+    <Fact>
+    Public Sub AlignSizeEnlargeAndOrderTheSelection()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim a As CLMObject = Obj(doc, Press(app, app.ribObjText)), b As CLMObject = Obj(doc, Press(app, app.ribObjBox))
+            a.x = 40 : a.y = 30 : b.x = 200 : b.y = 150
+            doc.m_kernel.SetListNameSelect(New String() {a.objectname, b.objectname})
+            app.ribSelectAlignLeft.PerformClick()
+            Assert.Equal(a.x, b.x)
+            app.ribSelectSameSizeBoth.PerformClick()
+            Assert.Equal(a.w, b.w)
+            Assert.Equal(a.h, b.h)
+            Dim h As Integer = a.h
+            app.ribSelectEnlargeBottom.PerformClick()
+            Assert.True(a.h <> h Or b.h <> h)
+            doc.m_kernel.SetListNameSelect(New String() {a.objectname})
+            app.ribSelectBringToFront.PerformClick()
+            Assert.Equal(a.objectname, Names(doc).Last())
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GroupAndPutInANewPanel()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim a As String = Press(app, app.ribObjText), b As String = Press(app, app.ribObjBox)
+            doc.m_kernel.SetListNameSelect(New String() {a, b})
+            app.ribSelectAddToNewGroup.PerformClick()
+            Assert.NotEqual("", Obj(doc, a).groupName)
+            Assert.Equal(Obj(doc, a).groupName, Obj(doc, b).groupName)
+            doc.m_kernel.SetListNameSelect(New String() {a})
+            app.ribSelectAddToNewPanel.PerformClick()
+            Assert.Equal("LMPANEL.DLL", Obj(doc, a).GetParentObject().dllname)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheLinkCommandSetsTheSelectedElementsLink()
+        Dim app As TestFormApp = StartApp()
+        Dim ans As New Answerer("page2.pag")
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim a As String = Press(app, app.ribObjText)
+            app.ribHomeLink.PerformClick()
+            Assert.Contains("page2.pag", File.ReadAllText(SaveAndGet(app, doc)))
+        Finally
+            ans.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    Private Shared Function SaveAndGet(ByVal app As TestFormApp, ByVal doc As DalriTia.FormDocument) As String
+        app.C1CmdSave.PerformClick()
+        Return doc.m_kernel.GetCurrentPageFilename()
+    End Function
+
+    <Fact>
+    Public Sub ThePropertyGridFollowsTheSelection()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Press(app, app.ribObjText)
+            Pump()
+            Assert.NotNull(app.m_UcElement.PropertyGrid.SelectedObject)
+            doc.m_kernel.UnSelectAll()
+            Pump()
+            Assert.Null(app.m_UcElement.PropertyGrid.SelectedObject)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    ' ---- J32 text formatting ----
+
+    <Fact>
+    Public Sub TheTextRibbonFormatsTheSelectedTextAndShowsItsState()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim o As CLMObject = Obj(doc, Press(app, app.ribObjText))
+            Pump()
+            Dim state = Function(code As Integer) As String
+                            Dim s As String = Nothing
+                            o.GetTextToolbarState(code, s)
+                            Return s
+                        End Function
+            app.ribTextBold.PerformClick()
+            Assert.Equal("1", state(1))
+            app.ribTextAlignCenter.PerformClick()
+            Assert.Equal("1", state(9))
+            app.ribTextBullet.PerformClick()
+            Assert.Equal("1", state(7))
+            app.ribTextNumbered.PerformClick()
+            Assert.Equal("1", state(8))
+            app.ribTextIndentRight.PerformClick()
+            Assert.Equal("1", state(10))
+            app.ribTextFontSizeCombo.SelectedIndex = app.ribTextFontSizeCombo.Items.IndexOf("24")
+            Assert.Equal("24", state(6))
+            app.ribTextColorCombo.SelectedIndex = 9
+            Assert.Equal("255,0,0", state(4))
+            app.ribTextFontCombo.Text = "* Georgia"
+            Assert.Equal("Georgia", state(5))
+
+            o.RaiseTextToolbarEvent(1, "0")
+            o.RaiseTextToolbarEvent(9, "2")
+            o.RaiseTextToolbarEvent(6, "13")
+            Pump()
+            app.UpdateToolbarEditText()
+            Assert.False(app.ribTextBold.Pressed)
+            Assert.True(app.ribTextAlignRight.Pressed)
+            Assert.False(app.ribTextAlignCenter.Pressed)
+            Assert.Equal("13", app.ribTextFontSizeCombo.Text)
+            Assert.Equal(9, app.ribTextColorCombo.SelectedIndex)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AColourOutsideTheListGoesToTheCustomSlotAndNoSelectionSendsNothing()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim o As CLMObject = Obj(doc, Press(app, app.ribObjText))
+            Assert.Equal(17, app.ribTextColorCombo.Items.Count)
+            o.RaiseTextToolbarEvent(4, "1,2,3")
+            app.UpdateToolbarEditText()
+            Assert.Equal(16, app.ribTextColorCombo.SelectedIndex)
+            Dim custom As DalriTia.FormApp.TextColor = app.ribTextColorCombo.Items(16)
+            Assert.Equal("1,2,3", custom.r & "," & custom.g & "," & custom.b)
+            app.ribTextColorCombo.SelectedIndex = -1
+            Dim s As String = Nothing
+            o.GetTextToolbarState(4, s)
+            Assert.Equal("1,2,3", s)
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    ' ---- J35 palette ----
+
+    <Fact>
+    Public Sub ManagePaletteOpensThePalettesDialog()
+        Dim app As TestFormApp = StartApp()
+        Dim ans As New Answerer()
+        Try
+            OpenDoc(app)
+            app.ButManagePalette.PerformClick()
+            Assert.Contains(ans.Seen, Function(s) s.StartsWith("FormPalettes:"))
+        Finally
+            ans.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+End Class

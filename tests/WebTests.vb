@@ -1,0 +1,358 @@
+' The web jobs, from the main window on an open project: preview, external browsers, upload and
+' the companion programs, the key web service, site optimisation, the page dialogs, the template
+' download, the grammar tools and the help links; then the reference rules site optimisation
+' rests on. Links the program gives to the shell go to a stand-in "xdg-open" put first on PATH,
+' which writes them to a file; the companion stand-in writes how it was started to another.
+Imports System.IO.Compression
+Imports System.Net
+Imports System.Reflection
+
+Public Class WebTests
+    Implements IDisposable
+
+    Private ReadOnly m_dir As String = Path.Combine(Path.GetTempPath(), "dalritia-web-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_links As String
+    Private ReadOnly m_started As String
+    Private ReadOnly m_oldPath As String = Environment.GetEnvironmentVariable("PATH")
+    Private ReadOnly m_oldConfig As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+
+    Public Sub New()
+        Directory.CreateDirectory(m_dir)
+        m_links = Path.Combine(m_dir, "links.txt")
+        m_started = Path.Combine(m_dir, "started.txt")
+        Dim opener As String = Path.Combine(m_dir, "xdg-open")
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & m_links & "'" & vbLf)
+        Process.Start("chmod", "+x """ & opener & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", m_dir & ":" & m_oldPath)
+        Environment.SetEnvironmentVariable("DALRITIA_COMPANION_LOG", m_started)
+        ' Preferences (browsers, installer name) go to a folder of their own.
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(m_dir, "config"))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("PATH", m_oldPath)
+        Environment.SetEnvironmentVariable("DALRITIA_COMPANION_LOG", Nothing)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", m_oldConfig)
+    End Sub
+
+#Region "Helpers"
+    ''' <summary>From a timer, hands each visible window to act (the modal dialogs of a job).</summary>
+    Private Shared Function Answer(ByVal act As Action(Of Form)) As Timer
+        Dim tm As New Timer With {.Interval = 150}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+                                    If f.Visible AndAlso Not TypeOf f Is DalriTia.FormApp AndAlso Not TypeOf f Is DalriTia.FormDocument Then act(f)
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>The text of a message box (Mono's message box window), else Nothing.</summary>
+    Private Shared Function MessageText(ByVal f As Form) As String
+        If f.GetType().Name <> "MessageBoxForm" Then Return Nothing
+        Return CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f))
+    End Function
+
+    ''' <summary>Clicks the button of a message box whose text starts with caption.</summary>
+    Private Shared Sub ClickButton(ByVal f As Form, ByVal caption As String)
+        For Each c As Control In f.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "").StartsWith(caption) Then CType(c, Button).PerformClick() : Return
+        Next
+    End Sub
+
+    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal seconds As Integer = 15) As Boolean
+        Dim t As Date = Date.Now.AddSeconds(seconds)
+        While Not cond() And Date.Now < t
+            Pump(5)
+        End While
+        Return cond()
+    End Function
+
+    Private Shared Function Text(ByVal file As String) As String
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
+    End Function
+
+    Private Shared Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return GetType(DalriTia.FormApp).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target)
+    End Function
+
+    Private Shared Function CompanionFile(ByVal name As String) As String
+        Return Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), name)
+    End Function
+#End Region
+
+#Region "Jobs"
+    <Fact>
+    Public Sub PreviewTabWritesThePageAndNavigatesToIt()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenProject(app, NewProject())
+            doc.TabControl1.SelectedTab = doc.tabIE
+            Pump()
+            Dim preview As String = Path.Combine(doc.m_kernel.WebPath, "index~PREVIEW~FILE~.html")
+            Assert.Contains("<html", Text(preview), StringComparison.OrdinalIgnoreCase)
+            ' Navigate ran (it is followed by showing the browser); under Mono it shows nothing.
+            Assert.True(doc.AxWebBrowser.Visible)
+            doc.TabControl1.SelectedTab = doc.tabEdit
+            Pump()
+            Assert.False(File.Exists(preview))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BrowsersAreAddedUsedEditedAndRemoved()
+        Dim browser As String = Path.Combine(m_dir, "mybrowser.exe")
+        File.Copy(CompanionFile("RSSEditor.exe"), browser)
+        Dim name As String = "My browser"
+        Dim tm As Timer = Answer(Sub(f)
+                                     Dim fb As DalriTia.FormBrowser = TryCast(f, DalriTia.FormBrowser)
+                                     If fb Is Nothing Then Return
+                                     fb.txtBrowserName.Text = name
+                                     fb.txtFilename.Text = browser
+                                     fb.ButOK.PerformClick()
+                                 End Sub)
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenProject(app, NewProject())
+            Dim pref As Object = Field(app, "m_preference")
+            app.ribWebAddBrowser.PerformClick()
+            Assert.Equal(1, CInt(pref.GetBrowserCount()))
+
+            Dim view As Elegant.Ui.Button = app.browserGrp.Controls.OfType(Of Elegant.Ui.Button)().First(Function(b) CStr(b.Tag) = browser)
+            view.PerformClick()
+            Assert.True(WaitFor(Function() Text(m_started).Contains("mybrowser.exe")))
+            Assert.Contains(Path.Combine(doc.m_kernel.WebPath, "index.html"), Text(m_started))
+
+            name = "Renamed"
+            CType(CType(app.ribWebEditBrowser.Popup, Elegant.Ui.PopupMenu).Items(0), Elegant.Ui.Button).PerformClick()
+            Dim n As String = "", p As String = ""
+            pref.GetBrowser(0, n, p)
+            Assert.Equal("Renamed", n)
+
+            CType(CType(app.ribWebRemoveBrowser.Popup, Elegant.Ui.PopupMenu).Items(0), Elegant.Ui.Button).PerformClick()
+            Assert.Equal(0, CInt(pref.GetBrowserCount()))
+            Assert.Equal(3, app.browserGrp.Controls.Count)
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UploadShowsTheInfoPageThenStartsTheUploader()
+        Dim page As String = Nothing
+        Dim tm As Timer = Answer(Sub(f)
+                                     If Not TypeOf f Is DalriTia.FormBeforeUpload Then Return
+                                     page = CType(f, DalriTia.FormBeforeUpload).AxWebBrowser.LocationURL
+                                     f.DialogResult = DialogResult.OK
+                                 End Sub)
+        Dim app As TestFormApp = StartApp()
+        Try
+            OpenProject(app, NewProject())
+            app.ribWebUpload.PerformClick()
+            Assert.True(File.Exists(page))
+            Assert.True(WaitFor(Function() Text(m_started).Contains("FTP Site Uploader.exe")))
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CompanionLaunchersStartTheirProgramOrItsPage()
+        Dim app As TestFormApp = StartApp()
+        Try
+            app.ribToolsFlashConverter.PerformClick()
+            app.C1CmdToolRSS.PerformClick()
+            Assert.True(WaitFor(Function() Text(m_started).Contains("FlashVideoCreator.exe") And Text(m_started).Contains("RSSEditor.exe")))
+            ' No site manager is installed: its page opens instead.
+            app.ribToolsSiteManager.PerformClick()
+            Assert.True(WaitFor(Function() Text(m_links).Contains("http")))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WebServiceButtonShowsTheKeyServiceAnswer()
+        Dim servers As New StubServers.StandInServers(0)
+        servers.Start()
+        GetType(NetworkTests).GetMethod("PointSettingsAt", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {servers.Settings()})
+        Dim said As New List(Of String)
+        Dim tm As Timer = Answer(Sub(f)
+                                     Dim t As String = MessageText(f)
+                                     If t Is Nothing Then Return
+                                     said.Add(t)
+                                     ClickButton(f, "OK")
+                                 End Sub)
+        Dim app As TestFormApp = StartApp()
+        Try
+            app.ribToolsWebService.PerformClick()
+            app.ribToolsWebService.PerformClick()
+            Assert.Equal(New String() {"New key accepted", "Exsiting key reused"}, said.ToArray())
+        Finally
+            tm.Stop()
+            app.Close()
+            servers.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SiteOptimisationListsAndDeletesUnusedFilesAndEmptyFolders()
+        Dim listed As New List(Of String)
+        Dim tm As Timer = Answer(Sub(f)
+                                     If MessageText(f) IsNot Nothing Then ClickButton(f, "Yes") : Return
+                                     Dim fo As DalriTia.FormSiteOptimazationNew = TryCast(f, DalriTia.FormSiteOptimazationNew)
+                                     If fo Is Nothing Then Return
+                                     If listed.Count = 0 And fo.butDelete.Enabled Then
+                                         For Each item As Object In fo.ListFiles.Items
+                                             listed.Add(item.ToString())
+                                         Next
+                                         fo.butDelete.PerformClick()
+                                     ElseIf listed.Count > 0 Then
+                                         fo.Close()
+                                     End If
+                                 End Sub)
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenProject(app, NewProject())
+            Dim web As String = doc.m_kernel.WebPath
+            Directory.CreateDirectory(Path.Combine(web, "img"))
+            Directory.CreateDirectory(Path.Combine(web, "empty"))
+            File.WriteAllText(Path.Combine(web, "index.html"), "<html><body><img src=""img/used.png""></body></html>")
+            File.WriteAllText(Path.Combine(web, "img", "used.png"), "x")
+            File.WriteAllText(Path.Combine(web, "img", "orphan.png"), "x")
+            app.ribWebOptimize.PerformClick()
+            Assert.Equal(New String() {Path.Combine("img", "orphan.png")}, listed.ToArray())
+            Assert.False(File.Exists(Path.Combine(web, "img", "orphan.png")))
+            Assert.True(File.Exists(Path.Combine(web, "img", "used.png")))
+            Assert.False(Directory.Exists(Path.Combine(web, "empty")))
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PageDialogsSaveWhatTheyEdit()
+        Dim tm As Timer = Answer(Sub(f)
+                                     If TypeOf f Is DalriTia.FormTagHn Then
+                                         Dim d As DalriTia.FormTagHn = CType(f, DalriTia.FormTagHn)
+                                         d.TxtTitle.Text = "Home"
+                                         d.TxtDescription.Text = "A small shop"
+                                         d.ButOK.PerformClick()
+                                     ElseIf TypeOf f Is DalriTia.FormMetatags Then
+                                         Dim d As DalriTia.FormMetatags = CType(f, DalriTia.FormMetatags)
+                                         d.TxtOther.Text = "<link rel=""author"" href=""about.html"">"
+                                         d.ButOK.PerformClick()
+                                     ElseIf TypeOf f Is DalriTia.FormGoogleAnalytics Then
+                                         Dim d As DalriTia.FormGoogleAnalytics = CType(f, DalriTia.FormGoogleAnalytics)
+                                         d.TxtPrjGoogleAnalytics.Text = "<script>site()</script>"
+                                         d.TxtPageGoogleAnalytics.Text = "<script>page()</script>"
+                                         d.ButOK.PerformClick()
+                                     ElseIf TypeOf f Is DalriTia.FormSiteMap Then
+                                         Dim d As DalriTia.FormSiteMap = CType(f, DalriTia.FormSiteMap)
+                                         d.TxtBaseUrl.Text = "http://www.example.com/"
+                                         d.ButGenerate.PerformClick()
+                                     End If
+                                 End Sub)
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenProject(app, NewProject())
+            Dim k As LMHypKernelWrp10.CLMKernel = doc.m_kernel
+            Dim page As LMHypPageWRP10.CLMPage = Nothing
+            k.GetObjectFromName(k.GetPageObjectName(), page)
+            app.ribWebHeaders.PerformClick()
+            Assert.Equal("Home", page.CaptionTitle)
+            Assert.Equal("A small shop", DalriTia.FormTagHn.GetMetaContent(page.Metatags, "DESCRIPTION"))
+            app.ribWebMetatags.PerformClick()
+            Assert.Contains("<link rel=""author"" href=""about.html"">", page.Metatags)
+            Assert.Equal("A small shop", DalriTia.FormTagHn.GetMetaContent(page.Metatags, "DESCRIPTION"))
+            app.ribWebGoogleAnalytics.PerformClick()
+            Assert.Equal("<script>site()</script>", doc.m_project.GoogleAnalytics)
+            Assert.Equal("<script>page()</script>", page.GoogleAnalytics)
+
+            Dim html As String = ""
+            k.GetCurrentHTMLName(html)
+            app.m_apputil.CreateWebPage(k, html)
+            app.ribWebSitemap.PerformClick()
+            Assert.Contains("<loc>http://www.example.com/index.html</loc>", Text(Path.Combine(k.WebPath, "sitemap.xml")))
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TemplateNamedByTheInstallerIsDownloadedAndOpened()
+        ' The template's archive, served from a loopback address.
+        Dim zip As String = Path.Combine(m_dir, "Shop.zip")
+        Dim template As String = Path.GetDirectoryName(NewProject())
+        File.Move(Path.Combine(template, "Project.lwc"), Path.Combine(template, "projet.lwc"))
+        ZipFile.CreateFromDirectory(template, zip)
+        Dim port As Integer = StubServers.StandInServers.FreePort()
+        Dim listener As New HttpListener()
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Start()
+        listener.BeginGetContext(Sub(ar)
+                                     Dim ctx As HttpListenerContext = listener.EndGetContext(ar)
+                                     Dim bytes() As Byte = File.ReadAllBytes(zip)
+                                     ctx.Response.ContentLength64 = bytes.Length
+                                     ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
+                                     ctx.Response.Close()
+                                 End Sub, Nothing)
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim projects As String = Path.Combine(m_dir, "Projects")
+            Directory.CreateDirectory(projects)
+            app.m_bidonkernel.SetOpenFileInitialDirectory("Path_Projects", projects)
+            Field(app, "m_preference").SaveSetting("InstallerName", "setup--WC--Shop--WC--.exe")
+            Dim done As Action = CType([Delegate].CreateDelegate(GetType(Action), app, "LoadProjectAfterTemplateDownload"), Action)
+            Dim dl As New DalriTia.WebDownloader()
+            dl.DownloadAndExtractAsync("http://127.0.0.1:" & port & "/Shop", Path.Combine(projects, "Shop"), done)
+            Assert.True(WaitFor(Function() app.ActiveMdiChild IsNot Nothing))
+            Assert.Equal(Path.Combine(projects, "Shop", "projet.lwc"), CType(app.ActiveMdiChild, DalriTia.FormDocument).m_project.Filename)
+            Assert.Equal("", CStr(Field(app, "m_preference").InstallerName))
+        Finally
+            app.Close()
+            listener.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GrammarToolsWithoutTheCheckerOpenItsPage()
+        Dim app As TestFormApp = StartApp()
+        Try
+            app.correctRbnBtn.PerformClick()
+            Assert.True(WaitFor(Function() Text(m_links).Contains("antidote.asp")))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutHelpAndDemoBarReachTheirDialogOrLink()
+        Dim about As DalriTia.FormAbout = Nothing
+        Dim tm As Timer = Answer(Sub(f)
+                                     If TypeOf f Is DalriTia.FormAbout Then about = CType(f, DalriTia.FormAbout) : f.Close()
+                                 End Sub)
+        Dim app As TestFormApp = StartApp()
+        Try
+            app.aboutRbnBtn.PerformClick()
+            Assert.NotNull(about)
+            app.helpRbnBtn.PerformClick()
+            Assert.True(WaitFor(Function() Text(m_links).Contains("http")))
+            ' A link of the demo bar goes to the default browser (VBHelpers.FireURL).
+            CallPrivate(app, "m_webView_Navigating", Nothing, New WebBrowserNavigatingEventArgs(New Uri("file:///demobar.html#FAQ"), ""))
+            Assert.True(WaitFor(Function() Text(m_links).Contains("/faq")))
+        Finally
+            tm.Stop()
+            app.Close()
+        End Try
+    End Sub
+#End Region
+
+End Class
