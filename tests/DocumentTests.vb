@@ -117,7 +117,6 @@ Public Class DocumentTests
         Try
             app.OpenDocuments(New String() {a})
             Pump()
-            Console.WriteLine("J9 1")
             Assert.Equal(a, Doc(app).m_project.Filename)
 
             app.OpenDocument(b, True)
@@ -125,11 +124,13 @@ Public Class DocumentTests
             Assert.Equal(b, Doc(app).m_project.Filename)
             ' Recent list: the first project, chosen and opened.
             app.ribTabControlOpen.SelectedTabPage = app.ribTabPageRecent
-            Dim item As ListViewItem = app.ListViewRecent.Items.Cast(Of ListViewItem)().First(Function(i) CStr(i.Tag) = a)
-            item.Selected = True
+            For Each item As ListViewItem In app.ListViewRecent.Items
+                item.Selected = (CStr(item.Tag) = a)
+                Console.WriteLine("J9 " & CStr(item.Tag) & " " & item.Selected)
+            Next
+            Console.WriteLine("J9 " & (app.ribTabControlOpen.SelectedTabPage Is app.ribTabPageRecent) & app.ListViewRecent.SelectedItems.Count)
             app.ribButOpenOK.PerformClick()
             Pump()
-            Console.WriteLine("J9 3")
             Assert.Equal(a, Doc(app).m_project.Filename)
             ' Browse: the folder of the second project, its project chosen and opened.
             app.ribTabControlOpen.SelectedTabPage = app.ribTabPageBrowse
@@ -514,6 +515,8 @@ Public Class DocumentTests
             d.m_kernel.SetListNameSelect(New String() {a})
             Pump()
             Assert.Equal(a, tree.ElementTreeView.SelectedNodes.Single().Name)
+            ' A click: the multi-select list takes the node, then the tree selects it.
+            tree.ElementTreeView.SelectedNodes = New List(Of TreeNode) From {tree.ElementTreeView.GetNodeByName(b)}
             tree.ElementTreeView.SelectedNode = tree.ElementTreeView.GetNodeByName(b)
             Pump()
             Dim sel() As String = Nothing

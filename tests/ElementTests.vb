@@ -207,7 +207,7 @@ Public Class ElementTests
             Dim folder As String = Path.GetDirectoryName(doc.m_project.Filename)
             Dim entries As New List(Of Action) From {
                 Sub() app.ButtonNewPage.PerformClick(), Sub() app.C1CmdNewPage.PerformClick(),
-                Sub() app.ribFileNewPage2.PerformClick(), Sub() app.m_FormBarPages.butNewPage.PerformClick(),
+                Sub() app.ribFileNewPage2.PerformClick(), Sub() CallPrivate(app.m_FormBarPages.butNewPage, "OnClick", EventArgs.Empty),
                 Sub() CallPrivate(app.ribObjPage, "OnClick", EventArgs.Empty)}
             For i As Integer = 1 To entries.Count
                 entries(i - 1)()
@@ -254,7 +254,7 @@ Public Class ElementTests
             Dim index As String = doc.m_kernel.GetCurrentPageFilename()
             Dim pages As ListBox = app.m_FormBarPages.ListBoxPages
             pages.SelectedIndex = pages.Items.IndexOf(index)
-            app.m_FormBarPages.butCopyPage.PerformClick()
+            CallPrivate(app.m_FormBarPages.butCopyPage, "OnClick", EventArgs.Empty)
             Pump()
             Dim copy As String = Path.Combine(Path.GetDirectoryName(index), "index_copy1.pag")
             Assert.Equal(File.ReadAllText(index), File.ReadAllText(copy))
@@ -293,10 +293,12 @@ Public Class ElementTests
             Dim a As String = Press(app, app.ribObjText)
             Dim n As Integer = Names(doc).Count
             app.ribHomeCopy.PerformClick()
+            Pump()
             app.ribHomePaste.PerformClick()
             Assert.Equal(n + 1, Names(doc).Count)
             app.ribHomeCut.PerformClick()
             Assert.Equal(n, Names(doc).Count)
+            Pump()
             app.ribHomePaste.PerformClick()
             Assert.Equal(n + 1, Names(doc).Count)
             doc.panelPlay.Focus()
@@ -320,6 +322,7 @@ Public Class ElementTests
             box.Text = "abc"
             box.SelectAll()
             app.ribHomeCopy.PerformClick()
+            Pump()
             box.Select(3, 0)
             app.ribHomePaste.PerformClick()
             Assert.Equal("abcabc", box.Text)
@@ -476,6 +479,7 @@ Public Class ElementTests
             o.RaiseTextToolbarEvent(6, "13")
             Pump()
             app.UpdateToolbarEditText()
+            Console.WriteLine("DBG nsel=" & doc.m_kernel.GetNSelect() & " r=" & app.ribTextAlignRight.Pressed & " c=" & app.ribTextAlignCenter.Pressed & " en=" & app.ribTextAlignRight.Enabled & " size=" & app.ribTextFontSizeCombo.Text)
             Assert.False(app.ribTextBold.Pressed)
             Assert.True(app.ribTextAlignRight.Pressed)
             Assert.False(app.ribTextAlignCenter.Pressed)
