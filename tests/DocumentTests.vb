@@ -124,15 +124,16 @@ Public Class DocumentTests
             Assert.Equal(b, Doc(app).m_project.Filename)
             ' Recent list: the first project, chosen and opened.
             app.ribTabControlOpen.SelectedTabPage = app.ribTabPageRecent
+            app.ribFormApp.BackstageViewVisible = True
+            Pump()
             For Each item As ListViewItem In app.ListViewRecent.Items
                 item.Selected = (CStr(item.Tag) = a)
-                Console.WriteLine("J9 " & CStr(item.Tag) & " " & item.Selected)
             Next
-            Console.WriteLine("J9 " & (app.ribTabControlOpen.SelectedTabPage Is app.ribTabPageRecent) & app.ListViewRecent.SelectedItems.Count)
             app.ribButOpenOK.PerformClick()
             Pump()
             Assert.Equal(a, Doc(app).m_project.Filename)
             ' Browse: the folder of the second project, its project chosen and opened.
+            app.ribFormApp.BackstageViewVisible = True
             app.ribTabControlOpen.SelectedTabPage = app.ribTabPageBrowse
             app.UcExplorerBrowser1.SetPath(Path.GetDirectoryName(b))
             Pump()

@@ -303,11 +303,14 @@ Public Class NetworkTests
     ' ---- J4 crash report ----
 
     <Fact>
-    Public Sub ACrashReportReachesTheServer()
-        Dim text As String = "System.NullReferenceException: boom" & vbCrLf & "   at DalriTia.FormApp.Save() & more"
-        Dim report As New DalriTia.CrashReport(text)
+    Public Sub AnUnhandledErrorKeepsRunningOnContinueAndItsReportReachesTheServer()
+        Dim dlg As New DalriTia.FormUnhandledException(New NullReferenceException("boom"))
+        dlg.Show()
+        dlg.chkSendReport.Checked = True
+        dlg.butContinue.PerformClick()
+        Assert.Equal(DialogResult.Cancel, dlg.DialogResult)
         Dim received = m_servers.CrashReports.Reports.Single()
-        Assert.Equal(text, received.Report)
+        Assert.Contains("System.NullReferenceException: boom", received.Report)
         Assert.False(String.IsNullOrEmpty(received.Version))
     End Sub
 
