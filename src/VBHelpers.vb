@@ -83,11 +83,9 @@ Friend Module VBHelpers
 
     ''' <summary>
     ''' Opens url with the browser registered for HTTP; on an empty lookup it shows a message and
-    ''' does nothing. Where the registry has no HTTP open command (not Windows), the shell opens the
-    ''' link.
+    ''' does nothing.
     ''' </summary>
     Public Sub FireURL(ByVal url As String)
-        If Registry.ClassesRoot.OpenSubKey("HTTP\shell\open\command", False) Is Nothing Then Process.Start(url) : Return
         Dim default_browser As String = GetDefaultBrowser
         If default_browser = String.Empty Then
             MsgBox("Could not launch URL. Please reinstall your default browser, something is wrong with your Windows configuration.")
@@ -121,6 +119,8 @@ Friend Module VBHelpers
         Dim key As RegistryKey = Nothing
         Try
             key = Registry.ClassesRoot.OpenSubKey("HTTP\shell\open\command", False)
+            ' Without that key (not Windows) the desktop's opener of links, xdg-open, is the browser.
+            If key Is Nothing Then Return "xdg-open"
 
             ' trim off quotes
             browser = key.GetValue(Nothing).ToString.ToLower.Replace("""", "")

@@ -60,14 +60,6 @@ Public Class DocumentTests
         Pump()
     End Sub
 
-    ''' <summary>Waits, pumping messages, until the condition holds or a few seconds pass.</summary>
-    Private Shared Sub WaitFor(ByVal cond As Func(Of Boolean))
-        For i As Integer = 1 To 300
-            If cond() Then Exit Sub
-            Pump(1)
-        Next
-    End Sub
-
     Private Shared Function Pref(ByVal app As TestFormApp) As LMHypAppWRP10.CLMPreference
         Return CType(GetType(DalriTia.FormApp).GetField("m_preference", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(app), LMHypAppWRP10.CLMPreference)
     End Function
@@ -541,6 +533,45 @@ Public Class DocumentTests
             Assert.NotEqual(before, Array.IndexOf(names, b))
             tree.txtFind.Text = a
             Assert.Equal(a, CStr(GetType(DalriTia.UCObjectTreeUserControl).GetField("m_foundNode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(tree)))
+        Finally
+            app.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J34_BlocksAreSavedInsertedDroppedRenamedAndDeleted()
+        Dim lwc As String = NewProject()
+        Dim blocs As String = Path.Combine(Path.GetDirectoryName(lwc), "Blocs")
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
+            Dim ub As DalriTia.UserBlocs = CType(app.m_cblocs.Control, DalriTia.FormBlocs).UserBlocs1
+            app.m_manager.ShowContent(app.m_cblocs)
+            ub.TabControl1.SelectedTab = ub.TabCustom
+            Pump()
+            d.m_kernel.SetListNameSelect(New String() {AddText(d)})
+            ClickOn(ub.ButAddCustom)
+            Dim block As String = Path.Combine(blocs, "Block1")
+            Assert.True(File.Exists(Path.Combine(block, "meta.txt")))
+            Assert.Equal(1, ub.ListViewCustom.Items.Count)
+            Dim names() As String = Nothing
+            d.m_kernel.GetListObjectName(names)
+            Dim n As Integer = names.Length
+            ClickOn(ub.ButAddToPageFromCustom)
+            d.m_kernel.GetListObjectName(names)
+            Assert.Equal(n + 1, names.Length)
+            ' The block dropped on the page, as the list's drag hands it over.
+            Dim pt As Point = d.panelPlay.PointToScreen(New Point(100, 120))
+            Dim data As New DataObject(DataFormats.UnicodeText, "REPOSITORY:" & block)
+            CallPrivate(d, "panelPlay_DragDrop", d.panelPlay, New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+            d.m_kernel.GetListObjectName(names)
+            Assert.Equal(n + 2, names.Length)
+            CallPrivate(ub, "ListViewCustom_AfterLabelEdit", ub.ListViewCustom, New LabelEditEventArgs(0, "Header"))
+            Assert.True(Directory.Exists(Path.Combine(blocs, "Header")))
+            ub.ListViewCustom.Items(0).Selected = True
+            ClickOn(ub.ButDelCustom)
+            Assert.False(Directory.Exists(Path.Combine(blocs, "Header")))
+            Assert.Equal(0, ub.ListViewCustom.Items.Count)
         Finally
             app.Close()
         End Try

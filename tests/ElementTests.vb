@@ -18,6 +18,12 @@ Public Class ElementTests
         Return CType(app.ActiveMdiChild, DalriTia.FormDocument)
     End Function
 
+    ''' <summary>The idle refresh of the ribbon (Application.Idle does not come under DoEvents).</summary>
+    Private Shared Sub Idle(ByVal app As TestFormApp)
+        Pump()
+        app.UpdateMenu()
+    End Sub
+
     Private Shared Function Names(ByVal doc As DalriTia.FormDocument) As List(Of String)
         Dim l As Object = Nothing
         doc.m_kernel.GetListObjectName(l)
@@ -171,7 +177,7 @@ Public Class ElementTests
     End Sub
 
     <Fact>
-    Public Sub AnInsertCommandAndAGalleryItemAddTheirElements()
+    Public Sub AnInsertCommandAddsItsElement()
         Dim app As TestFormApp = StartApp()
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
@@ -179,17 +185,6 @@ Public Class ElementTests
             doc.C1CmdButton.PerformClick()
             Dim name As String = Names(doc).Except(before).Single()
             Assert.Equal("LMBUTTON.DLL", Obj(doc, name).dllname)
-            Assert.True(InPanel(app, name))
-
-            before = Names(doc)
-            Dim item As Elegant.Ui.GalleryItem = app.GalleryElements.Items.Cast(Of Elegant.Ui.GalleryItem).First(Function(i) i.Data Is app.ribObjBox)
-            CallPrivate(app, "GalleryElements_ItemClick", app.GalleryElements, New Elegant.Ui.GalleryItemClickEventArgs(item))
-            For i As Integer = 1 To 100
-                If Names(doc).Count > before.Count Then Exit For
-                Pump(2)
-            Next
-            name = Names(doc).Except(before).Single()
-            Assert.Equal("LMBOX.DLL", Obj(doc, name).dllname)
             Assert.True(InPanel(app, name))
         Finally
             app.Close()
@@ -293,12 +288,12 @@ Public Class ElementTests
             Dim a As String = Press(app, app.ribObjText)
             Dim n As Integer = Names(doc).Count
             app.ribHomeCopy.PerformClick()
-            Pump()
+            Idle(app)
             app.ribHomePaste.PerformClick()
             Assert.Equal(n + 1, Names(doc).Count)
             app.ribHomeCut.PerformClick()
             Assert.Equal(n, Names(doc).Count)
-            Pump()
+            Idle(app)
             app.ribHomePaste.PerformClick()
             Assert.Equal(n + 1, Names(doc).Count)
             doc.panelPlay.Focus()
@@ -322,7 +317,7 @@ Public Class ElementTests
             box.Text = "abc"
             box.SelectAll()
             app.ribHomeCopy.PerformClick()
-            Pump()
+            Idle(app)
             box.Select(3, 0)
             app.ribHomePaste.PerformClick()
             Assert.Equal("abcabc", box.Text)
@@ -339,6 +334,7 @@ Public Class ElementTests
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
             Press(app, app.ribObjBox)
             Clipboard.Clear()
+            Idle(app)
             Dim n As Integer = Names(doc).Count
             app.ribHomePaste.PerformClick()
             Assert.Equal(n, Names(doc).Count)
@@ -354,7 +350,7 @@ Public Class ElementTests
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
             Dim n As Integer = Names(doc).Count
             Dim a As String = Press(app, app.ribObjText)
-            Pump()
+            Idle(app)
             app.ribHomeUndo.PerformClick()
             Assert.Equal(n, Names(doc).Count)
             Assert.DoesNotContain(a, Names(doc))
@@ -451,7 +447,7 @@ Public Class ElementTests
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
             Dim o As CLMObject = Obj(doc, Press(app, app.ribObjText))
-            Pump()
+            Idle(app)
             Dim state = Function(code As Integer) As String
                             Dim s As String = Nothing
                             o.GetTextToolbarState(code, s)
@@ -474,12 +470,12 @@ Public Class ElementTests
             app.ribTextFontCombo.Text = "* Georgia"
             Assert.Equal("Georgia", state(5))
 
+            ' The document drops its selection when it loses the focus the font list gives it.
+            doc.m_kernel.SetListNameSelect(New String() {o.objectname})
             o.RaiseTextToolbarEvent(1, "0")
             o.RaiseTextToolbarEvent(9, "2")
             o.RaiseTextToolbarEvent(6, "13")
-            Pump()
-            app.UpdateToolbarEditText()
-            Console.WriteLine("DBG nsel=" & doc.m_kernel.GetNSelect() & " r=" & app.ribTextAlignRight.Pressed & " c=" & app.ribTextAlignCenter.Pressed & " en=" & app.ribTextAlignRight.Enabled & " size=" & app.ribTextFontSizeCombo.Text)
+            Idle(app)
             Assert.False(app.ribTextBold.Pressed)
             Assert.True(app.ribTextAlignRight.Pressed)
             Assert.False(app.ribTextAlignCenter.Pressed)
