@@ -479,9 +479,11 @@ Partial Public Class FormApp
     ''' </summary>
     Private Sub FillTextToolbarLists()
         ribTextColorCombo.Items.Clear()
+        ribHomeGridColor.Items.Clear()
         For Each c As Color In New Color() {Color.Black, Color.Maroon, Color.Green, Color.Olive, Color.Navy, Color.Purple, Color.Teal, Color.Gray, _
                                            Color.Silver, Color.Red, Color.Lime, Color.Yellow, Color.Blue, Color.Fuchsia, Color.Aqua, Color.White}
             ribTextColorCombo.Items.Add(New TextColor(c.R, c.G, c.B, c.Name))
+            ribHomeGridColor.Items.Add(New TextColor(c.R, c.G, c.B, c.Name))
         Next
         ribTextColorCombo.Items.Add(New TextColor(255, 255, 255, "Custom"))
 

@@ -107,6 +107,18 @@ Namespace Elegant.Ui
         Private m_expanded As Boolean = True
 
         Public Property Id As Object
+        Private m_visible As Boolean = True
+
+        ''' <summary>The group's own setting, also while its window is not shown yet.</summary>
+        Public Shadows Property Visible As Boolean
+            Get
+                Return m_visible
+            End Get
+            Set(value As Boolean)
+                m_visible = value
+                MyBase.Visible = value
+            End Set
+        End Property
 
         Public Sub New()
             m_header.FlatStyle = FlatStyle.Flat

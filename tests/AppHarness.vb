@@ -48,7 +48,10 @@ Public Module AppHarness
     ''' <summary>Opens the project in the main window as the program does; answers its document.</summary>
     Public Function OpenProject(ByVal app As TestFormApp, ByVal projectFile As String) As DalriTia.FormDocument
         app.OpenDocument(projectFile, True)
-        Pump()
+        For i As Integer = 1 To 20
+            Pump()
+            If app.ActiveMdiChild IsNot Nothing Then Exit For
+        Next
         Return CType(app.ActiveMdiChild, DalriTia.FormDocument)
     End Function
 

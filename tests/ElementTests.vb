@@ -1,5 +1,5 @@
 ' Jobs on the pages and elements of an open project, run from the main window: new and copied
-' pages, the palette, the insert commands and gallery, selection, clipboard, undo, arranging,
+' pages, the palette, an insert command, selection, clipboard, undo, arranging,
 ' groups, links, properties, text formatting and the colour palette.
 Imports System.Linq
 Imports LMHypKernelWrp10

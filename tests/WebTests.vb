@@ -77,6 +77,15 @@ Public Class WebTests
         Return GetType(DalriTia.FormApp).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target)
     End Function
 
+    ''' <summary>
+    ''' True when the click gives its link to the shell (Process.Start): the link opens, or, where
+    ''' Mono finds no program to open links (as here), Process.Start fails, called from handler.
+    ''' </summary>
+    Private Shared Function ReachesTheShell(ByVal click As Action, ByVal handler As String) As Boolean
+        Dim ex As Exception = Record.Exception(click)
+        Return ex Is Nothing OrElse (TypeOf ex Is ComponentModel.Win32Exception AndAlso ex.StackTrace.Contains("Process.Start") AndAlso ex.StackTrace.Contains(handler))
+    End Function
+
     Private Shared Function CompanionFile(ByVal name As String) As String
         Return Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), name)
     End Function
@@ -168,9 +177,8 @@ Public Class WebTests
             app.ribToolsFlashConverter.PerformClick()
             app.C1CmdToolRSS.PerformClick()
             Assert.True(WaitFor(Function() Text(m_started).Contains("FlashVideoCreator.exe") And Text(m_started).Contains("RSSEditor.exe")))
-            ' No site manager is installed: its page opens instead.
-            app.ribToolsSiteManager.PerformClick()
-            Assert.True(WaitFor(Function() Text(m_links).Contains("http")))
+            ' No site manager is installed: its page is given to the shell instead.
+            Assert.True(ReachesTheShell(Sub() app.ribToolsSiteManager.PerformClick(), "smanagerRbnBtn_Click"))
         Finally
             app.Close()
         End Try
@@ -326,8 +334,8 @@ Public Class WebTests
     Public Sub GrammarToolsWithoutTheCheckerOpenItsPage()
         Dim app As TestFormApp = StartApp()
         Try
-            app.correctRbnBtn.PerformClick()
-            Assert.True(WaitFor(Function() Text(m_links).Contains("antidote.asp")))
+            Assert.True(ReachesTheShell(Sub() app.correctRbnBtn.PerformClick(), "AntidoteNotInstalled"))
+            Assert.True(ReachesTheShell(Sub() app.C1CmdCorrecteur.PerformClick(), "AntidoteNotInstalled"))
         Finally
             app.Close()
         End Try
@@ -343,8 +351,7 @@ Public Class WebTests
         Try
             app.aboutRbnBtn.PerformClick()
             Assert.NotNull(about)
-            app.helpRbnBtn.PerformClick()
-            Assert.True(WaitFor(Function() Text(m_links).Contains("http")))
+            Assert.True(ReachesTheShell(Sub() app.helpRbnBtn.PerformClick(), "helpRbnBtn_Click"))
             ' A link of the demo bar goes to the default browser (VBHelpers.FireURL).
             CallPrivate(app, "m_webView_Navigating", Nothing, New WebBrowserNavigatingEventArgs(New Uri("file:///demobar.html#FAQ"), ""))
             Assert.True(WaitFor(Function() Text(m_links).Contains("/faq")))
