@@ -8,123 +8,49 @@ Partial Public Class FormApp
     ' mouse press on the item (ribObjMouseDown), or when raised with e = Nothing (the gallery).
 
     Private Sub ribObjText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjText.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddText_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddText_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjImage.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddImage_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddImage_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjButton.Click, ribObjButtonOld.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddButton_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddButton_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjMenu.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddMenu_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddMenu_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjMenuDeprecated_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjMenuDeprecated.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddMenuSystemDeprecated_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddMenuSystemDeprecated_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjBox.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddBox_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddBox_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjGallery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjGallery.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddGalerieDeprecated_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddGalerieDeprecated_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjBlog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjBlog.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.C1CmdRSS_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.C1CmdRSS_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjWeb.Click
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        doc.MenuItemAddWebObject_Click(Nothing, Nothing)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddWebObject_Click(Nothing, Nothing))
     End Sub
 
     Private Sub ribObjForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjForm.Click, ribObjFormDeprecated.Click
+        InsertFromPalette(e, Sub(doc) doc.MenuItemAddFormDeprecated_Click(Nothing, Nothing))
+    End Sub
+
+    ''' <summary>
+    ''' The body of the items of FormApp.22.vb: the guard, then the document's insert, then the focus.
+    ''' </summary>
+    Private Sub InsertFromPalette(ByVal e As System.EventArgs, ByVal insert As Action(Of FormDocument))
         If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
         m_ribObjMouseDown = False
         If ActiveMdiChild Is Nothing Then Exit Sub
@@ -132,10 +58,11 @@ Partial Public Class FormApp
         Dim doc As FormDocument
         doc = CType(ActiveMdiChild, FormDocument)
 
-        doc.MenuItemAddFormDeprecated_Click(Nothing, Nothing)
+        insert(doc)
 
         doc.panelPlay.Focus()
     End Sub
+
 
     Private Sub ribObjPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjPanel.Click
         AddRibObject(e, "LMPANEL")
@@ -185,20 +112,7 @@ Partial Public Class FormApp
     ''' The body of ribObjGoogleMap_Click for an element added by its type code alone.
     ''' </summary>
     Private Sub AddRibObject(ByVal e As System.EventArgs, ByVal code As String)
-        If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
-        m_ribObjMouseDown = False
-        If ActiveMdiChild Is Nothing Then Exit Sub
-
-        Dim doc As FormDocument
-        doc = CType(ActiveMdiChild, FormDocument)
-
-        'add Object
-        Dim objName As String
-        objName = doc.m_kernel.AddObjectNoDlgDim0(code)
-
-        m_FormBarListElements.AddElement(objName)
-
-        doc.panelPlay.Focus()
+        InsertFromPalette(e, Sub(doc) m_FormBarListElements.AddElement(doc.m_kernel.AddObjectNoDlgDim0(code)))
     End Sub
 
     ''' <summary>
