@@ -462,8 +462,9 @@ Public Class ClassProcessWebFiles
         Dim startdir As New DirectoryInfo(lmbase)
 
         'Indexed by default
-        AddFileUse(".\lmplayer.swf")
-        AddFileUse(".\sitemap.xml")
+        ' In the relative form FileToRelatifPath gives, as CompareListUseFiles2 compares them.
+        AddFileUse(util.FileToRelatifPath(lmbase, Path.Combine(lmbase, "lmplayer.swf")))
+        AddFileUse(util.FileToRelatifPath(lmbase, Path.Combine(lmbase, "sitemap.xml")))
 
         ' Order matters. The walk adds pages and style sheets, the blog step needs .blog entries
         ' already listed, and the later passes scan only files collected so far.

@@ -337,9 +337,8 @@ Partial Public Class FormApp
             i = reader.Read(c, 0, 512)
             If Not myRequest Is Nothing Then myRequest.Abort()
             myRequest = Nothing
-            For j As Integer = 0 To i - 1 Step 1
-                webResp = webResp & c(j)
-            Next j
+            ' Set in one go: TestReg, on the UI thread, stops waiting at the first text it sees.
+            webResp = New String(c, 0, i)
         End If
     End Sub
     '###########################################

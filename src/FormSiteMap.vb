@@ -17,7 +17,7 @@ Public Class FormSiteMap
         InitializeComponent()
 
         m_kernel = kernel
-        m_path = path.TrimEnd("\"c)
+        m_path = path.TrimEnd(System.IO.Path.DirectorySeparatorChar)
         CboFrequency.SelectedItem = "monthly"
 
         Dim pages As New List(Of String)
@@ -59,15 +59,15 @@ Public Class FormSiteMap
     End Sub
 
     Private Function RelativeUrl(ByVal fullname As String) As String
-        Dim rel As String = fullname.Substring(m_path.Length).TrimStart("\"c)
-        Return rel.Replace("\", "/")
+        Dim rel As String = fullname.Substring(m_path.Length).TrimStart(System.IO.Path.DirectorySeparatorChar)
+        Return rel.Replace(System.IO.Path.DirectorySeparatorChar, "/")
     End Function
 
     ''' <summary>
     ''' Site address from an earlier sitemap.xml: a loc whose end is one of the listed pages.
     ''' </summary>
     Private Function ReadBaseUrl() As String
-        Dim file As String = m_path & "\sitemap.xml"
+        Dim file As String = System.IO.Path.Combine(m_path, "sitemap.xml")
         If Not IO.File.Exists(file) Then Return "http://"
         Try
             Dim doc As New XmlDocument
@@ -98,7 +98,7 @@ Public Class FormSiteMap
         End If
         If Not baseUrl.EndsWith("/") Then baseUrl = baseUrl & "/"
 
-        Dim file As String = m_path & "\sitemap.xml"
+        Dim file As String = System.IO.Path.Combine(m_path, "sitemap.xml")
         Try
             Dim settings As New XmlWriterSettings
             settings.Indent = True
@@ -108,7 +108,7 @@ Public Class FormSiteMap
                 w.WriteStartElement("urlset", SITEMAP_NS)
                 For Each item As Object In ListPages.CheckedItems
                     Dim rel As String = item.ToString()
-                    Dim fi As New FileInfo(m_path & "\" & rel.Replace("/", "\"))
+                    Dim fi As New FileInfo(System.IO.Path.Combine(m_path, rel.Replace("/", System.IO.Path.DirectorySeparatorChar)))
                     w.WriteStartElement("url", SITEMAP_NS)
                     w.WriteElementString("loc", SITEMAP_NS, baseUrl & Uri.EscapeUriString(rel))
                     w.WriteElementString("lastmod", SITEMAP_NS, fi.LastWriteTimeUtc.ToString("yyyy-MM-dd"))

@@ -69,7 +69,7 @@ Public Class FormSiteOptimazationNew
             item.cfile = cf
             item.shown = cf.filename
             If webpath <> "" AndAlso item.shown.StartsWith(webpath, StringComparison.OrdinalIgnoreCase) Then
-                item.shown = item.shown.Substring(webpath.Length).TrimStart("\"c)
+                item.shown = item.shown.Substring(webpath.Length).TrimStart(System.IO.Path.DirectorySeparatorChar)
             End If
             ListFiles.Items.Add(item, True)
         Next

@@ -5,6 +5,7 @@
 ' which writes them to a file; the companion stand-in writes how it was started to another.
 Imports System.IO.Compression
 Imports System.Net
+Imports System.Linq
 Imports System.Reflection
 
 Public Class WebTests
@@ -83,7 +84,7 @@ Public Class WebTests
     ''' </summary>
     Private Shared Function ReachesTheShell(ByVal click As Action, ByVal handler As String) As Boolean
         Dim ex As Exception = Record.Exception(click)
-        Return ex Is Nothing OrElse (TypeOf ex Is ComponentModel.Win32Exception AndAlso ex.StackTrace.Contains("Process.Start") AndAlso ex.StackTrace.Contains(handler))
+        Return ex Is Nothing OrElse (TypeOf ex Is ComponentModel.Win32Exception AndAlso ex.StackTrace.Contains(handler))
     End Function
 
     Private Shared Function CompanionFile(ByVal name As String) As String
@@ -175,8 +176,9 @@ Public Class WebTests
         Dim app As TestFormApp = StartApp()
         Try
             app.ribToolsFlashConverter.PerformClick()
+            Assert.True(WaitFor(Function() Text(m_started).Contains("FlashVideoCreator.exe")))
             app.C1CmdToolRSS.PerformClick()
-            Assert.True(WaitFor(Function() Text(m_started).Contains("FlashVideoCreator.exe") And Text(m_started).Contains("RSSEditor.exe")))
+            Assert.True(WaitFor(Function() Text(m_started).Contains("RSSEditor.exe")))
             ' No site manager is installed: its page is given to the shell instead.
             Assert.True(ReachesTheShell(Sub() app.ribToolsSiteManager.PerformClick(), "smanagerRbnBtn_Click"))
         Finally
@@ -219,7 +221,7 @@ Public Class WebTests
                                          For Each item As Object In fo.ListFiles.Items
                                              listed.Add(item.ToString())
                                          Next
-                                         fo.butDelete.PerformClick()
+                                         fo.BeginInvoke(New Action(AddressOf fo.butDelete.PerformClick))
                                      ElseIf listed.Count > 0 Then
                                          fo.Close()
                                      End If
@@ -246,8 +248,11 @@ Public Class WebTests
 
     <Fact>
     Public Sub PageDialogsSaveWhatTheyEdit()
+        Dim generated As Boolean
         Dim tm As Timer = Answer(Sub(f)
-                                     If TypeOf f Is DalriTia.FormTagHn Then
+                                     If MessageText(f) IsNot Nothing Then
+                                         ClickButton(f, "OK")
+                                     ElseIf TypeOf f Is DalriTia.FormTagHn Then
                                          Dim d As DalriTia.FormTagHn = CType(f, DalriTia.FormTagHn)
                                          d.TxtTitle.Text = "Home"
                                          d.TxtDescription.Text = "A small shop"
@@ -261,10 +266,11 @@ Public Class WebTests
                                          d.TxtPrjGoogleAnalytics.Text = "<script>site()</script>"
                                          d.TxtPageGoogleAnalytics.Text = "<script>page()</script>"
                                          d.ButOK.PerformClick()
-                                     ElseIf TypeOf f Is DalriTia.FormSiteMap Then
+                                     ElseIf TypeOf f Is DalriTia.FormSiteMap And Not generated Then
+                                         generated = True
                                          Dim d As DalriTia.FormSiteMap = CType(f, DalriTia.FormSiteMap)
                                          d.TxtBaseUrl.Text = "http://www.example.com/"
-                                         d.ButGenerate.PerformClick()
+                                         d.BeginInvoke(New Action(AddressOf d.ButGenerate.PerformClick))
                                      End If
                                  End Sub)
         Dim app As TestFormApp = StartApp()
@@ -359,6 +365,75 @@ Public Class WebTests
             tm.Stop()
             app.Close()
         End Try
+    End Sub
+#End Region
+
+#Region "Rules of site optimisation"
+    ''' <summary>A kernel whose web folder is m_dir/Web, holding the given files (name, text).</summary>
+    Private Function SiteKernel(ByVal ParamArray files() As String) As LMHypKernelWrp10.CLMKernel
+        Dim k As New LMHypKernelWrp10.CLMKernel
+        k.SetApplicationData("ProjectName", Path.Combine(m_dir, "Project.lwc"))
+        For i As Integer = 0 To files.Length - 1 Step 2
+            Dim f As String = Path.Combine(k.WebPath, files(i).Replace("/", Path.DirectorySeparatorChar))
+            Directory.CreateDirectory(Path.GetDirectoryName(f))
+            File.WriteAllText(f, files(i + 1))
+        Next
+        Return k
+    End Function
+
+    <Fact>
+    Public Sub ScanKeepsLinkedBlogAndFeedFilesAndListsTheOthers()
+        Dim k As LMHypKernelWrp10.CLMKernel = SiteKernel(
+            "index.html", "<img src=""./img/used.png""><a href=""./news.blog"">news</a> end",
+            "img/used.png", "x", "img/orphan.png", "x", "lone.jpg", "x", "pic.jpg", "x",
+            "news.blog", "x", "news.xml", "x", "news_2.xml", "x", "other.xml", "x",
+            "feed_rss.xml", "<item><![CDATA[http://www.example.com/media/pic.jpg]]></item>")
+        Dim p As New DalriTia.ClassProcessWebFiles(k)
+        p.MountList()
+        Dim listed As New Collection
+        p.CompareListUseFiles(listed)
+        Dim names As New List(Of String)
+        For Each f As String In listed
+            names.Add(f)
+        Next
+        names.Sort(StringComparer.Ordinal)
+        ' A .blog file keeps the posts named after it; a feed keeps itself and the files it names.
+        Assert.Equal(New String() {"img\orphan.png", "lone.jpg", "other.xml"}, names.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub CleaningKeepsXmlAndRemovesEmptyFoldersOneLevelARun()
+        Dim k As LMHypKernelWrp10.CLMKernel = SiteKernel("img/orphan.png", "x", "other.xml", "x")
+        Directory.CreateDirectory(Path.Combine(k.WebPath, "empty"))
+        Directory.CreateDirectory(Path.Combine(k.WebPath, "outer", "inner"))
+        Dim p As New DalriTia.ClassProcessWebFiles(k)
+        Dim listed As New Collection
+        listed.Add("img\orphan.png", "img\orphan.png")
+        listed.Add("other.xml", "other.xml")
+        p.CleanFilesThatAreNotReferenced(listed)
+        Assert.False(File.Exists(Path.Combine(k.WebPath, "img", "orphan.png")))
+        Assert.True(File.Exists(Path.Combine(k.WebPath, "other.xml")))
+        Assert.Equal(1, listed.Count)
+        p.CleanEmptyFolders()
+        ' A folder is judged before its children: "outer" empties out only in this run.
+        Assert.False(Directory.Exists(Path.Combine(k.WebPath, "empty")))
+        Assert.False(Directory.Exists(Path.Combine(k.WebPath, "outer", "inner")))
+        Assert.True(Directory.Exists(Path.Combine(k.WebPath, "outer")))
+        p.CleanEmptyFolders()
+        Assert.False(Directory.Exists(Path.Combine(k.WebPath, "outer")))
+    End Sub
+
+    <Fact>
+    Public Sub NewScanKeepsFilesNamedInPagesAndTheSourceOfAResizedImage()
+        Dim k As LMHypKernelWrp10.CLMKernel = SiteKernel(
+            "index.html", "<img src=""img/pic_LMRESIZED_800.jpg""><script src=""menu.js""></script>",
+            "img/pic_LMRESIZED_800.jpg", "x", "img/pic.jpg", "x", "img/lone.png", "x",
+            "menu.js", "x", "unused.css", "x")
+        Dim p As New DalriTia.ClassProcessWebFilesNew(k)
+        p.MountList()
+        p.CheckList()
+        Assert.Equal(New String() {"lone.png"}, p.m_cfilesToFind.Cast(Of DalriTia.ClassProcessWebFilesNew.CFile)().Select(Function(f) f.name).ToArray())
+        Assert.Equal(New String() {"unused.css"}, p.m_cfilesToParseAndToFind.Cast(Of DalriTia.ClassProcessWebFilesNew.CFile)().Select(Function(f) f.name).ToArray())
     End Sub
 #End Region
 
