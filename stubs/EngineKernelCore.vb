@@ -339,10 +339,6 @@ Namespace LMHypKernelWrp10
         Public Function IsSave() As Integer
             EndTextEdit()
             If Not m_dirty Then Return 1
-            If m_silent Then
-                SaveClick()
-                Return 1
-            End If
             Dim name As String = If(m_filename = "", m_page.CaptionTitle, Path.GetFileName(m_filename))
             Select Case MessageBox.Show("Save the changes to the page " & name & "?", m_appName, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case DialogResult.Yes
@@ -510,6 +506,7 @@ Namespace LMHypKernelWrp10
             End If
         End Sub
 
+        ''' <summary>Silent loading: no message about the loaded files (the stand-in shows none).</summary>
         Public Sub SetSilent(ByVal value As Integer)
             m_silent = value <> 0
         End Sub

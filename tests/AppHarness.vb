@@ -1,6 +1,7 @@
 ' The program's main window built behind the licence check, and a project made from the template,
 ' for the tests of the jobs that run from that window.
 Imports System.Reflection
+Imports System.Linq
 
 Public Class TestFormApp
     Inherits DalriTia.FormApp
@@ -54,6 +55,28 @@ Public Module AppHarness
         Next
         Return CType(app.ActiveMdiChild, DalriTia.FormDocument)
     End Function
+
+    ''' <summary>Answers each message box (the question to save a changed page) with this result.</summary>
+    Public Function AnswerMessages(ByVal result As DialogResult) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                    If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then f.DialogResult = result
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>Closes the window, leaving a changed page unsaved.</summary>
+    Public Sub CloseApp(ByVal app As TestFormApp)
+        Dim tm As Timer = AnswerMessages(DialogResult.No)
+        Try
+            If Not app.IsDisposed Then app.Close()
+        Finally
+            tm.Stop()
+        End Try
+    End Sub
 
     ''' <summary>Calls a non-public method of an object, as the program's own events do.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object

@@ -98,7 +98,7 @@ Public Class DocumentTests
             Assert.Equal(Path.Combine(folder, "Site", "index.pag"), Doc(app).m_kernel.GetCurrentPageFilename())
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -135,7 +135,7 @@ Public Class DocumentTests
             Pump()
             Assert.Equal(b, Doc(app).m_project.Filename)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -152,7 +152,7 @@ Public Class DocumentTests
             Assert.False(d.m_kernel.NeedSave)
             Assert.Contains(name, File.ReadAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag")))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -172,44 +172,48 @@ Public Class DocumentTests
             Assert.Equal(target, Doc(app).m_project.Filename)
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
     <Fact>
-    Public Sub J12_CloseSavesTheChangedPage()
+    Public Sub J12_CloseAsksAndSavesTheChangedPage()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
             Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
             Dim name As String = AddText(d)
+            Dim tm As Timer = AnswerMessages(DialogResult.Yes)
             app.ribFileClose2.PerformClick()
             Pump()
+            tm.Stop()
             Assert.Null(app.ActiveMdiChild)
             Assert.Contains(name, File.ReadAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag")))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
     <Fact>
-    Public Sub J13_ExitSavesTheChangedPageAndCloses()
+    Public Sub J13_ExitAsksSavesTheChangedPageAndCloses()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
             Dim name As String = AddText(OpenProject(app, lwc))
+            Dim tm As Timer = AnswerMessages(DialogResult.Yes)
             app.ribFileExit2.PerformClick()
             Pump()
+            tm.Stop()
             Assert.True(app.IsDisposed)
             Assert.Contains(name, File.ReadAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag")))
         Finally
-            If Not app.IsDisposed Then app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
     ''' <summary>
-    ''' A document opened by the program is silent (its engine saves without asking); one that asks
-    ''' (SetSilent(0)) keeps the project and the window open when its question is cancelled.
+    ''' Cancelling the question to save keeps the project and the window open; No leaves the page as
+    ''' it was.
     ''' </summary>
     <Fact>
     Public Sub CancellingTheSaveQuestionStopsTheCloseAndTheExit()
@@ -220,7 +224,6 @@ Public Class DocumentTests
         Dim tm As Timer = Nothing
         Try
             Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
-            d.m_kernel.SetSilent(0)
             AddText(d)
             tm = OnModal(Press("Cancel"))
             app.ribFileClose2.PerformClick()
@@ -240,7 +243,7 @@ Public Class DocumentTests
             Assert.Equal(before, File.ReadAllText(page))
         Finally
             If tm IsNot Nothing Then tm.Stop()
-            If Not app.IsDisposed Then app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -263,7 +266,7 @@ Public Class DocumentTests
             Assert.Contains("boss", text)
             Assert.Contains("page2.pag", text)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -292,7 +295,7 @@ Public Class DocumentTests
                 Assert.True(drawn)
             End Using
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 #End Region
@@ -313,7 +316,7 @@ Public Class DocumentTests
             ClickOn(pages.butGotoPage)
             Assert.Equal(page2, d.m_kernel.GetCurrentPageFilename())
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -334,7 +337,7 @@ Public Class DocumentTests
             Assert.DoesNotContain(page2, pages.ListBoxPages.Items.Cast(Of String)())
         Finally
             If tm IsNot Nothing Then tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -361,7 +364,7 @@ Public Class DocumentTests
             Assert.False(File.Exists(Path.Combine(folder, "page2.pag")))
             Assert.Contains(Path.Combine(folder, "contact.pag"), pages.ListBoxPages.Items.Cast(Of String)())
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -389,7 +392,7 @@ Public Class DocumentTests
             Assert.Equal(5, refused)
         Finally
             If tm IsNot Nothing Then tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -417,7 +420,7 @@ Public Class DocumentTests
             Assert.Equal(Path.Combine(folder, "index.pag"), d.m_kernel.GetCurrentPageFilename())
         Finally
             If tm IsNot Nothing Then tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 #End Region
@@ -453,7 +456,7 @@ Public Class DocumentTests
             End Using
             app.ribHomeGridVisible.Pressed = False
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -478,7 +481,7 @@ Public Class DocumentTests
             Assert.True(app.m_ctpages.Visible)
             app.m_manager.HideContent(app.m_cblocs)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
         Dim layout As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DALSATIX", Path.GetFileName(Application.ExecutablePath), "MAGIC.XML")
         Assert.True(File.Exists(layout))
@@ -488,7 +491,7 @@ Public Class DocumentTests
             app.ribHomeResetToolbars.PerformClick()
             Assert.True(app.m_cblocs.Visible)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 #End Region
@@ -534,7 +537,7 @@ Public Class DocumentTests
             tree.txtFind.Text = a
             Assert.Equal(a, CStr(GetType(DalriTia.UCObjectTreeUserControl).GetField("m_foundNode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(tree)))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -573,7 +576,7 @@ Public Class DocumentTests
             Assert.False(Directory.Exists(Path.Combine(blocs, "Header")))
             Assert.Equal(0, ub.ListViewCustom.Items.Count)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 #End Region

@@ -155,7 +155,7 @@ Public Class ElementTests
             Next
         Finally
             ans.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -172,7 +172,7 @@ Public Class ElementTests
             app.ribObjText.PerformClick()
             Assert.Equal(n + 1, Names(doc).Count)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -187,7 +187,7 @@ Public Class ElementTests
             Assert.Equal("LMBUTTON.DLL", Obj(doc, name).dllname)
             Assert.True(InPanel(app, name))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -214,7 +214,7 @@ Public Class ElementTests
             Next
         Finally
             ans.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -237,7 +237,7 @@ Public Class ElementTests
             Assert.Equal(current, doc.m_kernel.GetCurrentPageFilename())
         Finally
             ans.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -256,7 +256,7 @@ Public Class ElementTests
             Assert.Equal(copy, doc.m_kernel.GetCurrentPageFilename())
             Assert.Contains(copy, pages.Items.Cast(Of String)())
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -276,7 +276,7 @@ Public Class ElementTests
             app.ribHomeSelectAll.PerformClick()
             Assert.Equal(Names(doc).Count, Selected(doc).Length)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -301,7 +301,7 @@ Public Class ElementTests
             app.ribHomeDelete.PerformClick()
             Assert.Equal(n, Names(doc).Count)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -323,7 +323,7 @@ Public Class ElementTests
             Assert.Equal("abcabc", box.Text)
             Assert.Equal(n, Names(doc).Count)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -339,7 +339,7 @@ Public Class ElementTests
             app.ribHomePaste.PerformClick()
             Assert.Equal(n, Names(doc).Count)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -355,7 +355,7 @@ Public Class ElementTests
             Assert.Equal(n, Names(doc).Count)
             Assert.DoesNotContain(a, Names(doc))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -381,7 +381,7 @@ Public Class ElementTests
             app.ribSelectBringToFront.PerformClick()
             Assert.Equal(a.objectname, Names(doc).Last())
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -399,7 +399,7 @@ Public Class ElementTests
             app.ribSelectAddToNewPanel.PerformClick()
             Assert.Equal("LMPANEL.DLL", Obj(doc, a).GetParentObject().dllname)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -414,7 +414,7 @@ Public Class ElementTests
             Assert.Contains("page2.pag", File.ReadAllText(SaveAndGet(app, doc)))
         Finally
             ans.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -435,7 +435,7 @@ Public Class ElementTests
             Pump()
             Assert.Null(app.m_UcElement.PropertyGrid.SelectedObject)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -482,7 +482,7 @@ Public Class ElementTests
             Assert.Equal("13", app.ribTextFontSizeCombo.Text)
             Assert.Equal(9, app.ribTextColorCombo.SelectedIndex)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -503,7 +503,7 @@ Public Class ElementTests
             o.GetTextToolbarState(4, s)
             Assert.Equal("1,2,3", s)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -519,7 +519,7 @@ Public Class ElementTests
             Assert.Contains(ans.Seen, Function(s) s.StartsWith("FormPalettes:"))
         Finally
             ans.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 

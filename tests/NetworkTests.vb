@@ -159,7 +159,7 @@ Public Class NetworkTests
             End While
         Finally
             closer.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
         Assert.Contains("FormAnnouncement", seen)
         Assert.Contains("FormAskDownloadUpdate", seen)

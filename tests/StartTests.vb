@@ -110,7 +110,7 @@ Public Class StartTests
             Assert.True(app.m_clistelements.Visible)
             Assert.True(app.m_ctpages.Visible Or app.m_cblocs.Visible)
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 

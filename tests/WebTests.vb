@@ -108,7 +108,7 @@ Public Class WebTests
             Pump()
             Assert.False(File.Exists(preview))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -147,7 +147,7 @@ Public Class WebTests
             Assert.Equal(3, app.browserGrp.Controls.Count)
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -167,7 +167,7 @@ Public Class WebTests
             Assert.True(WaitFor(Function() Text(m_started).Contains("FTP Site Uploader.exe")))
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -182,7 +182,7 @@ Public Class WebTests
             ' No site manager is installed: its page is given to the shell instead.
             Assert.True(ReachesTheShell(Sub() app.ribToolsSiteManager.PerformClick(), "smanagerRbnBtn_Click"))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -205,7 +205,7 @@ Public Class WebTests
             Assert.Equal(New String() {"New key accepted", "Exsiting key reused"}, said.ToArray())
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
             servers.Stop()
         End Try
     End Sub
@@ -242,7 +242,7 @@ Public Class WebTests
             Assert.False(Directory.Exists(Path.Combine(web, "empty")))
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -296,7 +296,7 @@ Public Class WebTests
             Assert.Contains("<loc>http://www.example.com/index.html</loc>", Text(Path.Combine(k.WebPath, "sitemap.xml")))
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -331,7 +331,7 @@ Public Class WebTests
             Assert.Equal(Path.Combine(projects, "Shop", "projet.lwc"), CType(app.ActiveMdiChild, DalriTia.FormDocument).m_project.Filename)
             Assert.Equal("", CStr(Field(app, "m_preference").InstallerName))
         Finally
-            app.Close()
+            CloseApp(app)
             listener.Close()
         End Try
     End Sub
@@ -343,7 +343,7 @@ Public Class WebTests
             Assert.True(ReachesTheShell(Sub() app.correctRbnBtn.PerformClick(), "AntidoteNotInstalled"))
             Assert.True(ReachesTheShell(Sub() app.C1CmdCorrecteur.PerformClick(), "AntidoteNotInstalled"))
         Finally
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 
@@ -363,7 +363,7 @@ Public Class WebTests
             Assert.True(WaitFor(Function() Text(m_links).Contains("/faq")))
         Finally
             tm.Stop()
-            app.Close()
+            CloseApp(app)
         End Try
     End Sub
 #End Region
