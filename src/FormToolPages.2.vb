@@ -10,7 +10,7 @@ Partial Public Class FormToolPages
         m_ResMan = New ResourceManager("DalriTia.strings", GetType(FormToolPages).Assembly)
         lmutil = New LMUtilCOM10.CLMUtil
         colPageInfo = New Collection
-        SC_ListBox2 = New SubClass(ListBoxPages.Handle)
+        SC_ListBox2 = New Global.DalriTia.SubClass(ListBoxPages.Handle)
         AddHandler Me.Closing, AddressOf FormToolPages_Closing
     End Sub
 

@@ -30,7 +30,7 @@ Public Class FormToolPages
 
     Public WithEvents m_progridpalette As System.Windows.Forms.PropertyGrid
     Private WithEvents m_netcomclass As CPalette
-    Private WithEvents SC_ListBox2 As SubClass
+    Private WithEvents SC_ListBox2 As Global.DalriTia.SubClass
     Private g_downpos As Point
 
     ''' <summary>

@@ -177,7 +177,7 @@ Public Class ElementTests
     End Sub
 
     <Fact>
-    Public Sub AnInsertCommandAddsItsElement()
+    Public Sub AnInsertCommandAndAGalleryItemAddTheirElements()
         Dim app As TestFormApp = StartApp()
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
@@ -186,6 +186,12 @@ Public Class ElementTests
             Dim name As String = Names(doc).Except(before).Single()
             Assert.Equal("LMBUTTON.DLL", Obj(doc, name).dllname)
             Assert.True(InPanel(app, name))
+            before = Names(doc)
+            For Each item As Elegant.Ui.GalleryItem In app.GalleryElements.Items
+                If item.Data Is app.ribObjBox Then CallPrivate(app.GalleryElements, "ClickItem", item)
+            Next
+            Pump(100)
+            Assert.Equal("LMBOX.DLL", Obj(doc, Names(doc).Except(before).Single()).dllname)
         Finally
             CloseApp(app)
         End Try
