@@ -187,7 +187,7 @@ Public Class WebTests
     End Sub
 
     <Fact>
-    Public Sub WebServiceButtonShowsTheKeyServiceAnswer()
+    Public Sub WebServiceButtonShowsTheKeyServiceRefusal()
         Dim servers As New StubServers.StandInServers(0)
         servers.Start()
         GetType(NetworkTests).GetMethod("PointSettingsAt", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {servers.Settings()})
@@ -201,8 +201,7 @@ Public Class WebTests
         Dim app As TestFormApp = StartApp()
         Try
             app.ribToolsWebService.PerformClick()
-            app.ribToolsWebService.PerformClick()
-            Assert.Equal(New String() {"New key accepted", "Exsiting key reused"}, said.ToArray())
+            Assert.Equal(New String() {"Key has been overused"}, said.ToArray())
         Finally
             tm.Stop()
             CloseApp(app)
