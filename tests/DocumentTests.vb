@@ -550,6 +550,10 @@ Public Class DocumentTests
             Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
             Dim ub As DalriTia.UserBlocs = CType(app.m_cblocs.Control, DalriTia.FormBlocs).UserBlocs1
             app.m_manager.ShowContent(app.m_cblocs)
+            ' The theme list holds the library shipped beside the exe, and a theme lists its blocks.
+            ub.ComboListTheme.SelectedIndex = ub.ComboListTheme.Items.IndexOf("Basic blocks")
+            Pump()
+            Assert.Equal("Title", ub.ListViewLibrary.Items(0).Text)
             ub.TabControl1.SelectedTab = ub.TabCustom
             Pump()
             d.m_kernel.SetListNameSelect(New String() {AddText(d)})
