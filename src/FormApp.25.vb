@@ -189,78 +189,48 @@ Partial Public Class FormApp
     End Sub
 
     ''' <summary>
+    ''' The ribbon's text buttons go through the menu commands' forwarders to the active document.
+    ''' </summary>
+    Private Sub ForwardTextCommand(ByVal forward As Action(Of Object, C1.Win.C1Command.ClickEventArgs))
+        If m_updatetoolbar Then Exit Sub
+        m_InEventTextToolbar = True
+        forward(Nothing, Nothing)
+        m_InEventTextToolbar = False
+    End Sub
+
+    ''' <summary>
     ''' The four alignment buttons act when pressed; the idle refresh releases the other three.
     ''' </summary>
     Private Sub ribTextAlignLeft_PressedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextAlignLeft.PressedChanged
-        If m_updatetoolbar Or Not ribTextAlignLeft.Pressed Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtLeftJusti_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        If ribTextAlignLeft.Pressed Then ForwardTextCommand(AddressOf C1CmdTxtLeftJusti_Click)
     End Sub
 
     Private Sub ribTextAlignCenter_PressedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextAlignCenter.PressedChanged
-        If m_updatetoolbar Or Not ribTextAlignCenter.Pressed Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtCentered_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        If ribTextAlignCenter.Pressed Then ForwardTextCommand(AddressOf C1CmdTxtCentered_Click)
     End Sub
 
     Private Sub ribTextAlignRight_PressedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextAlignRight.PressedChanged
-        If m_updatetoolbar Or Not ribTextAlignRight.Pressed Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtRightJusti_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        If ribTextAlignRight.Pressed Then ForwardTextCommand(AddressOf C1CmdTxtRightJusti_Click)
     End Sub
 
     Private Sub ribTextAlignJustify_PressedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextAlignJustify.PressedChanged
-        If m_updatetoolbar Or Not ribTextAlignJustify.Pressed Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtJustified_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        If ribTextAlignJustify.Pressed Then ForwardTextCommand(AddressOf C1CmdTxtJustified_Click)
     End Sub
 
     Private Sub ribTextBullet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextBullet.Click
-        If m_updatetoolbar Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtBullet_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        ForwardTextCommand(AddressOf C1CmdTxtBullet_Click)
     End Sub
 
     Private Sub ribTextNumbered_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextNumbered.Click
-        If m_updatetoolbar Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtBulletNum_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        ForwardTextCommand(AddressOf C1CmdTxtBulletNum_Click)
     End Sub
 
     Private Sub ribTextIndentLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextIndentLeft.Click
-        If m_updatetoolbar Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtIndentLeft_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        ForwardTextCommand(AddressOf C1CmdTxtIndentLeft_Click)
     End Sub
 
     Private Sub ribTextIndentRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextIndentRight.Click
-        If m_updatetoolbar Then Exit Sub
-        Dim doc As FormDocument = CType(ActiveMdiChild, FormDocument)
-        If doc Is Nothing Then Return
-        m_InEventTextToolbar = True
-        doc.C1CmdTxtIndentRight_Click(Nothing, Nothing)
-        m_InEventTextToolbar = False
+        ForwardTextCommand(AddressOf C1CmdTxtIndentRight_Click)
     End Sub
 
     Private Sub ribTextNextLink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribTextNextLink.Click
