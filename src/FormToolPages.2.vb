@@ -45,8 +45,9 @@ Partial Public Class FormToolPages
         If m_app Is Nothing OrElse m_app.ActiveMdiChild Is Nothing Then Exit Sub
         If ListBoxPages.SelectedIndex < 0 Then Exit Sub
         Dim pdoc As FormDocument = m_app.ActiveMdiChild
-        If pdoc.m_kernel.IsSave() = 0 Then Exit Sub
+        ' The selected page is taken before saving: saving reloads the list on the open page.
         Dim src As New FileInfo(ListBoxPages.SelectedItem)
+        If pdoc.m_kernel.IsSave() = 0 Then Exit Sub
         Dim ename As String = Path.GetFileNameWithoutExtension(src.Name)
         Dim i As Integer = 1
         While File.Exists(Path.Combine(src.DirectoryName, ename & "_copy" & i & ".pag"))

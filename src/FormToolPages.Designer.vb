@@ -74,7 +74,7 @@ Partial Class FormToolPages
         Me.PanelBack.BackgroundImage = Nothing
         Me.PanelBack.Controls.Add(Me.PanelListbox)
         Me.PanelBack.Font = Nothing
-        Me.PanelBack.ForeColor = System.Drawing.SystemColors.Control
+        Me.PanelBack.ForeColor = System.Drawing.SystemColors.ControlText
         Me.PanelBack.Name = "PanelBack"
         Me.ToolTip1.SetToolTip(Me.PanelBack, resources.GetString("PanelBack.ToolTip"))
         '
@@ -153,7 +153,7 @@ Partial Class FormToolPages
         resources.ApplyResources(Me.Label1, "Label1")
         Me.Label1.BackColor = System.Drawing.Color.Transparent
         Me.Label1.Font = Nothing
-        Me.Label1.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label1.Name = "Label1"
         Me.ToolTip1.SetToolTip(Me.Label1, resources.GetString("Label1.ToolTip"))
         '
@@ -178,7 +178,7 @@ Partial Class FormToolPages
         Me.CheckPreview.Checked = True
         Me.CheckPreview.CheckState = System.Windows.Forms.CheckState.Checked
         Me.CheckPreview.Font = Nothing
-        Me.CheckPreview.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.CheckPreview.ForeColor = System.Drawing.SystemColors.ControlText
         Me.CheckPreview.Name = "CheckPreview"
         Me.ToolTip1.SetToolTip(Me.CheckPreview, resources.GetString("CheckPreview.ToolTip"))
         Me.CheckPreview.UseVisualStyleBackColor = True

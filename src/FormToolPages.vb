@@ -619,6 +619,9 @@ Public Class FormToolPages
             End If
 
         Next
+        ' The page lists are refreshed once the files are gone.
+        pdoc.UpdateListPages()
+        m_app.UpdateRibPages()
     End Sub
 
     Public Sub CheckControlContext()
@@ -934,6 +937,8 @@ Public Class FormToolPages
         TextBox1.Hide()
         ListBoxPages.Invalidate(ListBoxPages.GetItemRectangle(ListBoxPages.SelectedIndex))
         m_app.m_FormBarListElements.UcObjectTree1.ReloadAll()
+        pdoc.UpdateListPages()
+        m_app.UpdateRibPages()
     End Sub
 
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown

@@ -310,6 +310,11 @@ Public Class DocumentTests
             Dim d As DalriTia.FormDocument = OpenProject(app, lwc)
             Dim pages As DalriTia.FormToolPages = app.m_FormBarPages
             Assert.Equal(2, pages.ListBoxPages.Items.Count)
+            ' Texts stand out from their background; an item holds its title and path lines.
+            For Each c As Control In New Control() {pages.butCopyPage, pages.butDeletePage, pages.butFindNext, pages.Label1, pages.CheckPreview}
+                Assert.True(Math.Abs(c.ForeColor.GetBrightness() - c.Parent.BackColor.GetBrightness()) > 0.4, c.Name)
+            Next
+            Assert.True(pages.ListBoxPages.ItemHeight >= 2 * pages.Font.Height + 4)
             pages.txtFind.Text = "page2"
             ClickOn(pages.butFindNext)
             Assert.Equal(page2, pages.ListBoxPages.SelectedItem)
@@ -335,11 +340,17 @@ Public Class DocumentTests
             ClickOn(pages.butDeletePage)
             Assert.False(File.Exists(page2))
             Assert.DoesNotContain(page2, pages.ListBoxPages.Items.Cast(Of String)())
+            Assert.DoesNotContain("page2", RibbonPages(app))
         Finally
             If tm IsNot Nothing Then tm.Stop()
             CloseApp(app)
         End Try
     End Sub
+
+    ''' <summary>The page names the ribbon's page list offers.</summary>
+    Private Shared Function RibbonPages(ByVal app As TestFormApp) As IEnumerable(Of String)
+        Return app.GallerySelectPage.Items.Cast(Of Elegant.Ui.GalleryItem)().Select(Function(i) i.Text).ToList()
+    End Function
 
     ''' <summary>Types name into the rename box of the selected page and presses Enter.</summary>
     Private Shared Sub Rename(ByVal pages As DalriTia.FormToolPages, ByVal name As String)
@@ -363,6 +374,7 @@ Public Class DocumentTests
             Assert.True(File.Exists(Path.Combine(folder, "contact.pag")))
             Assert.False(File.Exists(Path.Combine(folder, "page2.pag")))
             Assert.Contains(Path.Combine(folder, "contact.pag"), pages.ListBoxPages.Items.Cast(Of String)())
+            Assert.Equal(New String() {"contact", "index"}, RibbonPages(app).OrderBy(Function(n) n).ToArray())
         Finally
             CloseApp(app)
         End Try
@@ -373,7 +385,7 @@ Public Class DocumentTests
         Dim lwc As String = ProjectWithTwoPages()
         Dim folder As String = Path.GetDirectoryName(lwc)
         Dim app As TestFormApp = StartApp()
-        Dim refused As Integer = 0
+        Dim refused As New List(Of String)
         Dim tm As Timer = Nothing
         Try
             OpenProject(app, lwc)
@@ -382,14 +394,16 @@ Public Class DocumentTests
             pages.ListBoxPages.SelectedItem = Path.Combine(folder, "page2.pag")
             For Each bad As String In New String() {"a/b", "a?b", "name.", "other.pag", "index"}
                 tm = OnModal(Function(f)
-                                 refused += 1
+                                 refused.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
                                  Return Press("OK")(f)
                              End Function)
                 Rename(pages, bad)
                 tm.Stop()
                 Assert.True(File.Exists(Path.Combine(folder, "page2.pag")), bad)
             Next
-            Assert.Equal(5, refused)
+            Assert.Equal(5, refused.Count)
+            ' A name given with its extension is told the rule: the name goes without ".pag".
+            Assert.Contains("without the .pag extension", refused(3))
         Finally
             If tm IsNot Nothing Then tm.Stop()
             CloseApp(app)

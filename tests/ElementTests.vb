@@ -250,18 +250,28 @@ Public Class ElementTests
     <Fact>
     Public Sub CopyPageCopiesTheSelectedPageUnderAFreeNameAndShowsIt()
         Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = Nothing
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
             Dim index As String = doc.m_kernel.GetCurrentPageFilename()
+            Dim about As String = Path.Combine(Path.GetDirectoryName(index), "about.pag")
+            File.WriteAllText(about, "PAGE {" & vbLf & "TT:About" & vbLf & "}" & vbLf)
+            app.m_FormBarPages.LoadPagesList()
+            ' The open page is changed: Copy saves it first (Yes), which reloads the list.
+            doc.m_kernel.AddObjectNoDlgDim0("LMTXT")
             Dim pages As ListBox = app.m_FormBarPages.ListBoxPages
-            pages.SelectedIndex = pages.Items.IndexOf(index)
+            pages.ClearSelected()
+            pages.SelectedIndex = pages.Items.IndexOf(about)
+            tm = AnswerMessages(DialogResult.Yes)
             CallPrivate(app.m_FormBarPages.butCopyPage, "OnClick", EventArgs.Empty)
             Pump()
-            Dim copy As String = Path.Combine(Path.GetDirectoryName(index), "index_copy1.pag")
-            Assert.Equal(File.ReadAllText(index), File.ReadAllText(copy))
+            Dim copy As String = Path.Combine(Path.GetDirectoryName(index), "about_copy1.pag")
+            Assert.Equal(File.ReadAllText(about), File.ReadAllText(copy))
+            Assert.Contains("LMTXT", File.ReadAllText(index))
             Assert.Equal(copy, doc.m_kernel.GetCurrentPageFilename())
             Assert.Contains(copy, pages.Items.Cast(Of String)())
         Finally
+            If tm IsNot Nothing Then tm.Stop()
             CloseApp(app)
         End Try
     End Sub
