@@ -440,9 +440,7 @@ Namespace LMHypAppWRP10
 
         ''' <summary>Writes an HTML page of the kernel's current page: absolutely positioned divs.</summary>
         Public Sub CreateWebPage(ByVal kernel As CLMKernel, ByVal filename As String)
-            Dim dir As String = Path.GetDirectoryName(filename)
-            If dir <> "" Then Directory.CreateDirectory(dir)
-            File.WriteAllText(filename, kernel.BuildHtml(), New UTF8Encoding(False))
+            kernel.WriteHtml(filename)
         End Sub
 
         ''' <summary>Writes the current page's HTML and opens it in the given browser (or the default one).</summary>

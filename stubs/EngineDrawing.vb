@@ -480,6 +480,20 @@ Namespace LMHypKernelWrp10
             End Try
         End Sub
 
+        ''' <summary>Writes the page's HTML to filename; the pictures of its images go to the img folder beside it.</summary>
+        Friend Sub WriteHtml(ByVal filename As String)
+            Dim dir As String = IO.Path.GetDirectoryName(filename)
+            IO.Directory.CreateDirectory(dir)
+            For Each o As CLMObject In m_objects
+                Dim pic As String = IO.Path.Combine(ScnPath, o.Filename)
+                If Not o.TypeCode.StartsWith("LMIMG") OrElse o.Filename = "" OrElse Not IO.File.Exists(pic) Then Continue For
+                Dim target As String = IO.Path.Combine(dir, "img", IO.Path.GetFileName(pic))
+                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+                If IO.Path.GetFullPath(pic) <> IO.Path.GetFullPath(target) Then IO.File.Copy(pic, target, True)
+            Next
+            IO.File.WriteAllText(filename, BuildHtml(), New System.Text.UTF8Encoding(False))
+        End Sub
+
         ''' <summary>An HTML page of the current page: each element an absolutely positioned div.</summary>
         Friend Function BuildHtml() As String
             Dim enc As Func(Of String, String) = Function(s As String) System.Net.WebUtility.HtmlEncode(If(s, ""))
@@ -488,6 +502,9 @@ Namespace LMHypKernelWrp10
             sb.AppendLine("<html><head><meta charset=""utf-8"">")
             sb.AppendLine("<title>" & enc(GetCurrentTitlePage()) & "</title>")
             If m_page.Metatags <> "" Then sb.AppendLine(m_page.Metatags)
+            Dim siteAnalytics As String = GetApplicationData("GoogleAnalytics")
+            If siteAnalytics <> "" Then sb.AppendLine(siteAnalytics)
+            If m_page.GoogleAnalytics <> "" Then sb.AppendLine(m_page.GoogleAnalytics)
             sb.AppendLine("<style>body{margin:0} #page{position:relative;" & If(m_alignment = 2, "margin:0 auto;", "") & "width:" & m_page.w & "px;height:" & m_page.h & "px} #page div{position:absolute;overflow:hidden;box-sizing:border-box}</style>")
             sb.AppendLine("</head><body><div id=""page"">")
             WriteHtmlChildren(sb, m_page.objectname, enc)
@@ -512,6 +529,8 @@ Namespace LMHypKernelWrp10
                         Case "3" : style &= "text-align:justify;"
                     End Select
                     inner = enc(DisplayText(o)).Replace(vbLf, "<br>")
+                ElseIf o.TypeCode.StartsWith("LMIMG") AndAlso o.Filename <> "" Then
+                    inner = "<img src=""img/" & enc(Uri.EscapeDataString(IO.Path.GetFileName(o.Filename))) & """ alt="""" style=""width:100%;height:100%"">"
                 End If
                 If o.m_link <> "" Then
                     Dim target As String = o.m_link

@@ -167,6 +167,8 @@ Namespace LMHypKernelWrp10
             sb.AppendLine("TT:" & If(m_page.CaptionTitle = "", "NULL", m_page.CaptionTitle.Replace(vbCr, " ").Replace(vbLf, " ")))
             sb.AppendLine("META:" & Uri.EscapeDataString(m_page.Metatags))
             sb.AppendLine("GA:" & Uri.EscapeDataString(m_page.GoogleAnalytics))
+            sb.AppendLine("PASSWORD:" & If(m_page.PasswordEnabled, 1, 0) & "," & Uri.EscapeDataString(m_page.Password))
+            sb.AppendLine("MEDIUM:" & If(m_page.MediumDetection, 1, 0) & "," & Uri.EscapeDataString(m_page.MobileURL) & "," & Uri.EscapeDataString(m_page.TabletURL))
             sb.AppendLine("SIZE:" & m_page.w & "," & m_page.h)
             For Each p As String() In m_palette
                 Dim esc As New List(Of String)
@@ -185,6 +187,8 @@ Namespace LMHypKernelWrp10
 
         Friend Sub DeserializePage(ByVal text As String)
             ClearPage()
+            ' The page read from a file is not a changed page: it joins the kernel once read.
+            m_page.m_kernel = Nothing
             Dim pal As New List(Of String())
             For Each raw As String In text.Split(CChar(vbLf))
                 Dim line As String = raw.TrimEnd(CChar(vbCr))
@@ -195,6 +199,14 @@ Namespace LMHypKernelWrp10
                     m_page.Metatags = Uri.UnescapeDataString(line.Substring(5))
                 ElseIf line.StartsWith("GA:") Then
                     m_page.GoogleAnalytics = Uri.UnescapeDataString(line.Substring(3))
+                ElseIf line.StartsWith("PASSWORD:") Then
+                    Dim a() As String = line.Substring(9).Split(","c)
+                    m_page.PasswordEnabled = a(0) = "1"
+                    If a.Length > 1 Then m_page.Password = Uri.UnescapeDataString(a(1))
+                ElseIf line.StartsWith("MEDIUM:") Then
+                    Dim a() As String = line.Substring(7).Split(","c)
+                    m_page.MediumDetection = a(0) = "1"
+                    If a.Length > 2 Then m_page.MobileURL = Uri.UnescapeDataString(a(1)) : m_page.TabletURL = Uri.UnescapeDataString(a(2))
                 ElseIf line.StartsWith("SIZE:") Then
                     Dim a() As String = line.Substring(5).Split(","c)
                     If a.Length = 2 Then
@@ -215,6 +227,7 @@ Namespace LMHypKernelWrp10
                 End If
             Next
             If pal.Count > 0 Then m_palette = pal
+            m_page.m_kernel = Me
         End Sub
 
         ' ---- undo ----
@@ -323,6 +336,12 @@ Namespace LMHypKernelWrp10
             End If
             File.WriteAllText(m_filename, SerializePage(), New UTF8Encoding(False))
             SaveThumbnail(m_filename)
+            ' The engine writes the page's web page into the project's Web folder as it saves.
+            If WebPath <> "" Then
+                Dim html As String = ""
+                GetCurrentHTMLName(html)
+                WriteHtml(html)
+            End If
             m_dirty = False
             RaiseEvent PageSave(m_filename)
         End Sub
@@ -1085,10 +1104,7 @@ Namespace LMHypKernelWrp10
         Public Sub PageModifyClick()
             Dim s As String = InputBox("Page title:", m_appName, m_page.CaptionTitle)
             RaiseEvent ActivateApplication()
-            If s = m_page.CaptionTitle Then Return
-            PushUndo()
             m_page.CaptionTitle = s
-            Changed()
         End Sub
 
         ' ---- clipboard ----

@@ -7,10 +7,97 @@ Namespace LMHypPageWRP10
     Public Class CLMPage
         Inherits CLMObject
 
-        Public CaptionTitle As String = ""
-        Public Metatags As String = ""
-        Public GoogleAnalytics As String = ""
+        Private m_caption As String = ""
+        Private m_metatags As String = ""
+        Private m_analytics As String = ""
+        Private m_passwordEnabled As Boolean
+        Private m_password As String = ""
+        Private m_mediumDetection As Boolean
+        Private m_mobileURL As String = ""
+        Private m_tabletURL As String = ""
         Friend m_bgSizeMode As Integer
+
+        ''' <summary>Setting a page field to a new value marks the page changed (with an undo step), as the engine does.</summary>
+        Private Sub SetField(Of T)(ByRef field As T, ByVal value As T)
+            If Equals(field, value) Then Return
+            If m_kernel IsNot Nothing Then m_kernel.PushUndo()
+            field = value
+            If m_kernel IsNot Nothing Then m_kernel.Changed()
+        End Sub
+
+        Public Property CaptionTitle As String
+            Get
+                Return m_caption
+            End Get
+            Set(value As String)
+                SetField(m_caption, If(value, ""))
+            End Set
+        End Property
+
+        Public Property Metatags As String
+            Get
+                Return m_metatags
+            End Get
+            Set(value As String)
+                SetField(m_metatags, If(value, ""))
+            End Set
+        End Property
+
+        Public Property GoogleAnalytics As String
+            Get
+                Return m_analytics
+            End Get
+            Set(value As String)
+                SetField(m_analytics, If(value, ""))
+            End Set
+        End Property
+
+        ''' <summary>The page asks visitors for a password (FormPassword).</summary>
+        Public Property PasswordEnabled As Boolean
+            Get
+                Return m_passwordEnabled
+            End Get
+            Set(value As Boolean)
+                SetField(m_passwordEnabled, value)
+            End Set
+        End Property
+
+        Public Property Password As String
+            Get
+                Return m_password
+            End Get
+            Set(value As String)
+                SetField(m_password, If(value, ""))
+            End Set
+        End Property
+
+        ''' <summary>Phones and tablets are sent to other pages (FormMediumDetection).</summary>
+        Public Property MediumDetection As Boolean
+            Get
+                Return m_mediumDetection
+            End Get
+            Set(value As Boolean)
+                SetField(m_mediumDetection, value)
+            End Set
+        End Property
+
+        Public Property MobileURL As String
+            Get
+                Return m_mobileURL
+            End Get
+            Set(value As String)
+                SetField(m_mobileURL, If(value, ""))
+            End Set
+        End Property
+
+        Public Property TabletURL As String
+            Get
+                Return m_tabletURL
+            End Get
+            Set(value As String)
+                SetField(m_tabletURL, If(value, ""))
+            End Set
+        End Property
 
         Public Sub New()
             objectname = "Page"

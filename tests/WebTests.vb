@@ -245,12 +245,36 @@ Public Class WebTests
         End Try
     End Sub
 
+    ''' <summary>The controls of type T inside c, in the order they were added.</summary>
+    Private Shared Function ControlsOf(Of T As Control)(ByVal c As Control) As List(Of T)
+        Dim l As New List(Of T)
+        For Each k As Control In c.Controls
+            If TypeOf k Is T Then l.Add(CType(k, T))
+            l.AddRange(ControlsOf(Of T)(k))
+        Next
+        Return l
+    End Function
+
     <Fact>
     Public Sub PageDialogsSaveWhatTheyEdit()
         Dim generated As Boolean
+        Dim asked As Integer = 0
+        Dim shown As New List(Of String)
         Dim tm As Timer = Answer(Sub(f)
-                                     If MessageText(f) IsNot Nothing Then
+                                     If MessageText(f) IsNot Nothing AndAlso MessageText(f).StartsWith("Save the changes") Then
+                                         asked += 1
+                                         ClickButton(f, "Yes")
+                                     ElseIf MessageText(f) IsNot Nothing Then
                                          ClickButton(f, "OK")
+                                     ElseIf TypeOf f Is LMWebCreatorPageRes10.LMSettingsDialog Then
+                                         ' Password and device detection: what they show is noted, then set and kept.
+                                         Dim check As CheckBox = ControlsOf(Of CheckBox)(f)(0)
+                                         Dim boxes As List(Of TextBox) = ControlsOf(Of TextBox)(f)
+                                         shown.Add(f.Text & ":" & check.Checked & ":" & String.Join(",", boxes.Select(Function(b) b.Text)))
+                                         check.Checked = True
+                                         boxes(0).Text = If(boxes.Count > 1, "phone.html", "secret")
+                                         If boxes.Count > 1 Then boxes(1).Text = "tablet.html"
+                                         CType(f.AcceptButton, Button).PerformClick()
                                      ElseIf TypeOf f Is DalriTia.FormTagHn Then
                                          Dim d As DalriTia.FormTagHn = CType(f, DalriTia.FormTagHn)
                                          d.TxtTitle.Text = "Home"
@@ -287,14 +311,59 @@ Public Class WebTests
             app.ribWebGoogleAnalytics.PerformClick()
             Assert.Equal("<script>site()</script>", doc.m_project.GoogleAnalytics)
             Assert.Equal("<script>page()</script>", page.GoogleAnalytics)
+            ' The page's settings are changes: leaving the page asks to save them.
+            Dim index As String = k.GetCurrentPageFilename()
+            Dim about As String = Path.Combine(Path.GetDirectoryName(index), "about.pag")
+            File.WriteAllText(about, "PAGE {" & vbLf & "TT:About" & vbLf & "}" & vbLf)
+            app.SwitchToPage(about)
+            Assert.Equal(1, asked)
+            app.SwitchToPage(index)
+            app.ButPassword.PerformClick()
+            app.ButDeviceDetection.PerformClick()
+            app.SwitchToPage(about)
+            Assert.Equal(2, asked)
+            ' Read back from the saved page, the dialogs show what was set.
+            app.SwitchToPage(index)
+            k.GetObjectFromName(k.GetPageObjectName(), page)
+            Assert.Equal("Home", page.CaptionTitle)
+            Assert.Equal("<script>page()</script>", page.GoogleAnalytics)
+            app.ButPassword.PerformClick()
+            app.ButDeviceDetection.PerformClick()
+            Assert.Equal(New String() {"Page password:False:", "Device detection:False:,", "Page password:True:secret", "Device detection:True:phone.html,tablet.html"}, shown.ToArray())
 
+            ' The web page holds the analytics code and the dropped picture, copied beside it.
+            Dim picture As String = Path.Combine(m_dir, "shop.png")
+            Using bmp As New Drawing.Bitmap(4, 4)
+                bmp.Save(picture, Drawing.Imaging.ImageFormat.Png)
+            End Using
+            doc.FDrop(New String() {picture}, 10, 10, False)
             Dim html As String = ""
             k.GetCurrentHTMLName(html)
             app.m_apputil.CreateWebPage(k, html)
+            Assert.Contains("<script>site()</script>", Text(html))
+            Assert.Contains("<script>page()</script>", Text(html))
+            Assert.Contains("<img src=""img/shop.png""", Text(html))
+            Assert.True(File.Exists(Path.Combine(k.WebPath, "img", "shop.png")))
             app.ribWebSitemap.PerformClick()
             Assert.Contains("<loc>http://www.example.com/index.html</loc>", Text(Path.Combine(k.WebPath, "sitemap.xml")))
         Finally
             tm.Stop()
+            CloseApp(app)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RebuildWritesEachPagesWebPage()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenProject(app, NewProject())
+            Dim folder As String = Path.GetDirectoryName(doc.m_project.Filename)
+            File.WriteAllText(Path.Combine(folder, "about.pag"), "PAGE {" & vbLf & "TT:About" & vbLf & "ELEM" & vbTab & "name=Text1" & vbTab & "dll=LMTXT.DLL" & vbTab & "parent=Page" & vbTab & "visible=1" & vbTab & "w=200" & vbTab & "h=40" & vbTab & "text=Who%20we%20are" & vbLf & "}" & vbLf)
+            app.ribWebRebuild.PerformClick()
+            Pump()
+            Assert.Contains("<title>Home</title>", Text(Path.Combine(doc.m_kernel.WebPath, "index.html")))
+            Assert.Contains("Who we are", Text(Path.Combine(doc.m_kernel.WebPath, "about.html")))
+        Finally
             CloseApp(app)
         End Try
     End Sub
