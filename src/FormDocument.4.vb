@@ -807,6 +807,8 @@ Partial Public Class FormDocument
         selectone = m_kernel.GetNSelect() = 1
         Dim kobject As CLMObject = Nothing
         m_kernel.GetListNameSelect(tabname)
+        ' With nothing selected the kernel gives no list, and there is nothing to delete.
+        If tabname Is Nothing Then Return
 
         ' If any selected element is the root, nothing is deleted at all.
         For Each oName In tabname

@@ -435,10 +435,13 @@ Handles C1CmdRemoveFromGroup.Click
                 If _pob.IsLock Then Continue For
                 ' Only the selected member is detached. The group itself remains in the kernel.
                 _pob.GroupRemoveObject(_ob.objectname)
-                Me.m_formapp.m_FormBarListElements.UcObjectTree1.RemoveObject(_ob.objectname)
             End If
         Next
         Me.m_kernel.UndoPropertyMarkEnd(False)
+        ' The element stays on the page: only the groups view of the tree changes.
+        If Me.m_formapp.m_FormBarListElements.UcObjectTree1.GroupMode Then
+            Me.m_formapp.m_FormBarListElements.UcObjectTree1.ReloadAll()
+        End If
     End Sub
     ''' <summary>
     ''' This is a linear search. In C1CmdGroupSelectAll_Click it runs once per child against a list

@@ -18,7 +18,7 @@ Namespace LMHypKernelWrp10
         Private m_dragOrig As New Dictionary(Of CLMObject, Rectangle)
         Private m_dropRect As Rectangle = Rectangle.Empty
         Private m_drawEffect As Integer
-        Private Const HANDLE As Integer = 6
+        Private Const HANDLE As Integer = 7
         Private m_gridVisible As Boolean
         Private m_gridActive As Boolean
         Private m_gridW As Integer = 10
@@ -86,11 +86,26 @@ Namespace LMHypKernelWrp10
             Return Nothing
         End Function
 
-        Private Shared Function TypeColor(ByVal o As CLMObject) As Color
+        ''' <summary>The resize handle of an element: a square centred on its bottom-right corner.</summary>
+        Private Shared Function HandleRect(ByVal o As CLMObject) As Rectangle
+            Dim r As Rectangle = PageRect(o)
+            Return New Rectangle(r.Right - HANDLE \ 2 - 1, r.Bottom - HANDLE \ 2 - 1, HANDLE, HANDLE)
+        End Function
+
+        ''' <summary>The selected, unlocked element whose resize handle is under a page point.</summary>
+        Private Function HandleAt(ByVal pt As Point) As CLMObject
+            For Each n As String In m_selection
+                Dim o As CLMObject = FindObject(n)
+                If o IsNot Nothing AndAlso o IsNot m_page AndAlso Not o.isGroup AndAlso Not o.IsLock AndAlso o.IsEditVisible AndAlso HandleRect(o).Contains(pt) Then Return o
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>The fill of an element: a text shows what lies under it, boxes and panels the box background mask colour.</summary>
+        Private Function TypeColor(ByVal o As CLMObject) As Color
             Select Case o.TypeCode
-                Case "LMTXT" : Return Color.White
-                Case "LMBOX" : Return Color.FromArgb(235, 242, 250)
-                Case "LMPANEL", "LMACCORDION", "LMTABCTL" : Return Color.FromArgb(245, 245, 235)
+                Case "LMTXT" : Return Color.Transparent
+                Case "LMBOX", "LMPANEL", "LMACCORDION", "LMTABCTL" : Return MaskColor(1)
                 Case "LMMENU", "LMMENUSYSTEM" : Return Color.FromArgb(225, 235, 225)
                 Case "LMHEADER", "LMFOOTER" : Return Color.FromArgb(230, 230, 240)
             End Select
@@ -146,7 +161,7 @@ Namespace LMHypKernelWrp10
 
         ''' <summary>Paints the page; with marks the grid, selection and drop place are drawn too.</summary>
         Friend Sub PaintPage(ByVal g As Graphics, ByVal marks As Boolean)
-            g.Clear(Color.White)
+            g.Clear(MaskColor(0))
             If marks AndAlso m_gridVisible Then
                 Using gp As New Pen(m_gridColor)
                     For gx As Integer = m_gridW To m_page.w Step m_gridW
@@ -185,7 +200,9 @@ Namespace LMHypKernelWrp10
                         g.DrawString(o.objectname & " (" & o.TypeCode & ")", nameFont, Brushes.DimGray, r.X + 3, r.Y + 3)
                     End If
                     If o.m_link <> "" Then
-                        g.DrawString(ChrW(&H2192) & " " & o.m_link, nameFont, Brushes.Blue, r.X + 3, r.Bottom - 14)
+                        Using lb As New SolidBrush(MaskColor(3))
+                            g.DrawString(ChrW(&H2192) & " " & o.m_link, nameFont, lb, r.X + 3, r.Bottom - 14)
+                        End Using
                     End If
                 Next
             End Using
@@ -198,7 +215,7 @@ Namespace LMHypKernelWrp10
                 Using p As New Pen(Color.RoyalBlue, 2)
                     g.DrawRectangle(p, r.X, r.Y, Math.Max(1, r.Width - 1), Math.Max(1, r.Height - 1))
                 End Using
-                If Not o.IsLock Then g.FillRectangle(Brushes.RoyalBlue, r.Right - HANDLE, r.Bottom - HANDLE, HANDLE, HANDLE)
+                If Not o.IsLock Then g.FillRectangle(Brushes.RoyalBlue, HandleRect(o))
             Next
             If Not m_dropRect.IsEmpty Then
                 Using p As New Pen(Color.OrangeRed)
@@ -218,6 +235,9 @@ Namespace LMHypKernelWrp10
                 Return
             End If
             If m_editing IsNot Nothing AndAlso hit Is m_editing Then Return
+            ' A selected element's resize handle takes the press before what lies under it.
+            Dim grip As CLMObject = HandleAt(e.Location)
+            If grip IsNot Nothing Then hit = grip
             EndTextEdit()
             Dim ctrl As Boolean = (Control.ModifierKeys And Keys.Control) = Keys.Control OrElse (Control.ModifierKeys And Keys.Shift) = Keys.Shift
             Dim changed As Boolean = False
@@ -245,8 +265,7 @@ Namespace LMHypKernelWrp10
             m_dragStart = e.Location
             m_dragMoved = False
             m_dragOrig.Clear()
-            Dim hr As Rectangle = PageRect(hit)
-            m_resizing = Not hit.IsLock AndAlso New Rectangle(hr.Right - HANDLE, hr.Bottom - HANDLE, HANDLE, HANDLE).Contains(e.Location)
+            m_resizing = Not hit.IsLock AndAlso HandleRect(hit).Contains(e.Location)
             If m_resizing Then
                 m_dragOrig(hit) = New Rectangle(hit.x, hit.y, hit.w, hit.h)
             Else
@@ -351,6 +370,7 @@ Namespace LMHypKernelWrp10
             If m_editBox Is Nothing OrElse m_editing Is Nothing Then Return
             m_editBox.Font = TextFont(m_editing)
             m_editBox.ForeColor = TextColor(m_editing)
+            m_editBox.BackColor = MaskColor(0)
             Select Case m_editing.GetState(9)
                 Case "1" : m_editBox.TextAlign = HorizontalAlignment.Center
                 Case "2" : m_editBox.TextAlign = HorizontalAlignment.Right

@@ -184,7 +184,7 @@ Namespace LMHypKernelWrp10
         Public ReadOnly Property SupportLink As Boolean
             Get
                 Select Case TypeCode
-                    Case "LMTXT", "LMIMG", "LMBOX", "LMPANEL"
+                    Case "LMTXT", "LMIMG", "LMBOX", "LMPANEL", "LMBUTTON"
                         Return True
                 End Select
                 Return TypeCode.StartsWith("LMIMG")

@@ -49,9 +49,12 @@ Namespace LMHypKernelWrp10
         Public Sub New()
             ClearPage()
             m_appData("CLIPBOARD_FORMAT_ID") = "LMElements"
+            ' Mask colours: 0 page background, 1 box background, 2 text, 3 link, then greys.
+            Dim rgb() As String = {"255,255,255", "240,240,240", "0,0,0", "0,0,255"}
             For i As Integer = 0 To 15
                 Dim v As Integer = i * 17
-                m_palette.Add(New String() {CStr(v), CStr(v), CStr(v), "0", "Color " & (i + 1)})
+                Dim c() As String = If(i < rgb.Length, rgb(i), v & "," & v & "," & v).Split(","c)
+                m_palette.Add(New String() {c(0), c(1), c(2), "0", "Color " & (i + 1)})
             Next
         End Sub
 
@@ -530,6 +533,13 @@ Namespace LMHypKernelWrp10
             m_dirty = True
         End Sub
 
+        ''' <summary>Mask colour i as the page draws it (0 page background, 1 box background, 2 text, 3 link).</summary>
+        Friend Function MaskColor(ByVal i As Integer) As Color
+            Dim r As Object = 0, g As Object = 0, b As Object = 0, t As Object = 0, n As Object = ""
+            GetMaskColorAt(i, r, g, b, t, n)
+            Return Color.FromArgb(CInt(r), CInt(g), CInt(b))
+        End Function
+
         ' ---- objects ----
         Public Function GetPageObjectName() As String
             Return m_page.objectname
@@ -673,7 +683,12 @@ Namespace LMHypKernelWrp10
                 Dim n As Integer = ChildrenOf(parent.objectname).Count
                 o.x = Math.Max(0, Math.Min(20 + (n Mod 10) * 20, parent.w - o.w))
                 o.y = Math.Max(0, Math.Min(20 + (n Mod 10) * 20, parent.h - o.h))
-                If code = "LMTXT" Then o.m_text = "Text"
+                If code = "LMTXT" Then
+                    o.m_text = "Text"
+                    ' A new text takes the palette's text colour.
+                    Dim c As Color = MaskColor(2)
+                    o.m_textState(4) = c.R & "," & c.G & "," & c.B
+                End If
             End If
             m_objects.Add(o)
             Return o
@@ -972,18 +987,20 @@ Namespace LMHypKernelWrp10
             RaiseMoved(True)
         End Sub
 
+        ' Up swaps the element with the sibling before it (GetChildsName order), down with the one
+        ' after it; the caller moves its tree node itself, so no ElementMoved is raised.
         Private Sub SwapWithSibling(ByVal name As String, ByVal up As Boolean)
             Dim o As CLMObject = FindObject(name)
             If o Is Nothing OrElse o Is m_page Then Return
             Dim sib As List(Of CLMObject) = ChildrenOf(o.m_parent)
             Dim i As Integer = sib.IndexOf(o)
-            Dim j As Integer = If(up, i + 1, i - 1)
+            Dim j As Integer = If(up, i - 1, i + 1)
             If i < 0 OrElse j < 0 OrElse j >= sib.Count Then Return
             PushUndo()
             Dim a As Integer = m_objects.IndexOf(o), b As Integer = m_objects.IndexOf(sib(j))
             m_objects(a) = sib(j)
             m_objects(b) = o
-            RaiseMoved(True)
+            Changed()
         End Sub
 
         Public Sub ZorderUP(ByVal name As String)

@@ -518,7 +518,7 @@ Public Class DocumentTests
             Dim sel() As String = Nothing
             d.m_kernel.GetListNameSelect(sel)
             Assert.Equal(New String() {b}, sel)
-            ' Hide, lock, move down, find.
+            ' Hide, lock, move up, find.
             Dim elem As LMHypKernelWrp10.CLMObject = Nothing
             d.m_kernel.GetObjectFromName(b, elem)
             ClickOn(tree.VisibleButton)
@@ -531,9 +531,11 @@ Public Class DocumentTests
             d.m_kernel.SetListNameSelect(New String() {b})
             d.m_kernel.GetListObjectName(names)
             Dim before As Integer = Array.IndexOf(names, b)
-            ClickOn(tree.butDown)
+            ClickOn(tree.butUp)
             d.m_kernel.GetListObjectName(names)
-            Assert.NotEqual(before, Array.IndexOf(names, b))
+            Assert.Equal(before - 1, Array.IndexOf(names, b))
+            ' The tree shows the page's new order.
+            Assert.Equal(names.Skip(1), tree.ElementTreeView.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name))
             tree.txtFind.Text = a
             Assert.Equal(a, CStr(GetType(DalriTia.UCObjectTreeUserControl).GetField("m_foundNode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(tree)))
         Finally

@@ -269,7 +269,7 @@ Public Class ElementTests
     ' ---- J25, J26, J27 selection, clipboard, undo ----
 
     <Fact>
-    Public Sub SelectAndSelectAll()
+    Public Sub SelectResizeAndSelectAll()
         Dim app As TestFormApp = StartApp()
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
@@ -279,6 +279,14 @@ Public Class ElementTests
             CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, o.XRelativeToPage + 2, o.YRelativeToPage + 2, 0))
             CallPrivate(doc.panelPlay, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, o.XRelativeToPage + 2, o.YRelativeToPage + 2, 0))
             Assert.Equal(New String() {a}, Selected(doc))
+            ' A drag of its bottom-right corner (under the box) by (+50,+30) resizes it (grid snap aside).
+            Dim corner As New Point(o.XRelativeToPage + o.w, o.YRelativeToPage + o.h)
+            CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, corner.X, corner.Y, 0))
+            CallPrivate(doc.panelPlay, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, corner.X + 50, corner.Y + 30, 0))
+            CallPrivate(doc.panelPlay, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, corner.X + 50, corner.Y + 30, 0))
+            Assert.Equal(New String() {a}, Selected(doc))
+            Assert.InRange(o.w, 240, 260)
+            Assert.InRange(o.h, 80, 100)
             app.ribHomeSelectAll.PerformClick()
             Assert.Equal(Names(doc).Count, Selected(doc).Length)
         Finally
@@ -305,6 +313,9 @@ Public Class ElementTests
             doc.panelPlay.Focus()
             Pump()
             app.ribHomeDelete.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+            ' The document's Delete with nothing selected deletes nothing.
+            doc.C1CmdDelete.PerformClick()
             Assert.Equal(n, Names(doc).Count)
         Finally
             CloseApp(app)
@@ -401,6 +412,11 @@ Public Class ElementTests
             app.ribSelectAddToNewGroup.PerformClick()
             Assert.NotEqual("", Obj(doc, a).groupName)
             Assert.Equal(Obj(doc, a).groupName, Obj(doc, b).groupName)
+            doc.m_kernel.SetListNameSelect(New String() {b})
+            Idle(app)
+            app.ribSelectRemoveFromGroup.PerformClick()
+            Assert.Equal("", Obj(doc, b).groupName)
+            Assert.Contains(b, app.m_FormBarListElements.UcObjectTree1.ElementTreeView.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name))
             doc.m_kernel.SetListNameSelect(New String() {a})
             app.ribSelectAddToNewPanel.PerformClick()
             Assert.Equal("LMPANEL.DLL", Obj(doc, a).GetParentObject().dllname)
@@ -415,7 +431,9 @@ Public Class ElementTests
         Dim ans As New Answerer("page2.pag")
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
-            Dim a As String = Press(app, app.ribObjText)
+            Press(app, app.ribObjButton)
+            Idle(app)
+            Assert.True(app.ribHomeLink.Enabled)
             app.ribHomeLink.PerformClick()
             Assert.Contains("page2.pag", File.ReadAllText(SaveAndGet(app, doc)))
         Finally
@@ -514,6 +532,30 @@ Public Class ElementTests
     End Sub
 
     ' ---- J35 palette ----
+
+    <Fact>
+    Public Sub AChosenPaletteStyleColoursThePageAndANewText()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim item As Elegant.Ui.GalleryItem = app.GalleryPalette.Items.Cast(Of Elegant.Ui.GalleryItem)().First(Function(i) i.Text = "Night")
+            Dim style As DalriTia.ClassPalettes.PaletteStyle = item.Data
+            CallPrivate(app.GalleryPalette, "ClickItem", item)
+            For i As Integer = 1 To 100
+                If style.IsSameAsKernel(doc.m_kernel) Then Exit For
+                Pump(2)
+            Next
+            Dim s As String = Nothing
+            Obj(doc, Press(app, app.ribObjText)).GetTextToolbarState(4, s)
+            Assert.Equal(style.r(2) & "," & style.g(2) & "," & style.b(2), s)
+            Using bmp As New Bitmap(doc.panelPlay.Width, doc.panelPlay.Height)
+                doc.panelPlay.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                Assert.Equal(Color.FromArgb(style.r(0), style.g(0), style.b(0)).ToArgb(), bmp.GetPixel(bmp.Width - 10, bmp.Height - 10).ToArgb())
+            End Using
+        Finally
+            CloseApp(app)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ManagePaletteOpensThePalettesDialog()
