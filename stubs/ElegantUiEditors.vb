@@ -147,9 +147,9 @@ Namespace Elegant.Ui
         End Property
     End Class
 
-    ''' <summary>A panel whose controls flow left to right and wrap.</summary>
+    ''' <summary>A panel: its controls keep their locations and docking.</summary>
     Public Class Panel
-        Inherits FlowLayoutPanel
+        Inherits System.Windows.Forms.Panel
         Implements ISupportInitialize
 
         Public Property Id As Object
