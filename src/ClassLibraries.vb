@@ -5,7 +5,8 @@ Imports System.IO
 ''' Lib\&lt;name&gt;.lml beside the executable (UTF-8; its first line, when not empty, is the name
 ''' shown) and a folder of the same base name beside it. Each subfolder of that folder that holds
 ''' a meta.txt is one block, stored as the kernel stores blocks (see CopyToRepository), so it is
-''' pasted with PasteFromRepository.
+''' pasted with PasteFromRepository. Libraries of images, flash animations, videos and sounds are
+''' laid out so in Lib\Images, Lib\Flashs, Lib\Videos and Lib\Sounds.
 ''' </summary>
 Public Class ClassLibraries
 
@@ -46,9 +47,26 @@ Public Class ClassLibraries
 
     ''' <summary>The libraries of blocks, a Collection of LML sorted by file name.</summary>
     Public ListLibBloc As New Collection
+    ''' <summary>The libraries of images, flash animations, videos and sounds, laid out as those of blocks.</summary>
+    Public ListLibImage As New Collection
+    Public ListLibFlash As New Collection
+    Public ListLibVideo As New Collection
+    Public ListLibSound As New Collection
 
     Public Sub New()
         Dim libdir As String = Path.Combine(Application.StartupPath, "Lib")
+        LoadLibraries(libdir, GetType(LibBloc), ListLibBloc)
+        LoadLibraries(Path.Combine(libdir, "Images"), GetType(LibImage), ListLibImage)
+        LoadLibraries(Path.Combine(libdir, "Flashs"), GetType(LibFlash), ListLibFlash)
+        LoadLibraries(Path.Combine(libdir, "Videos"), GetType(LibAnim), ListLibVideo)
+        LoadLibraries(Path.Combine(libdir, "Sounds"), GetType(LibSound), ListLibSound)
+    End Sub
+
+    ''' <summary>
+    ''' Adds the libraries of libdir to list, their objects of the given kind; an image or a video
+    ''' shows the thumbnail.png of its folder.
+    ''' </summary>
+    Private Shared Sub LoadLibraries(ByVal libdir As String, ByVal kind As Type, ByVal list As Collection)
         If Not System.IO.Directory.Exists(libdir) Then Exit Sub
         Dim files() As String
         Try
@@ -72,13 +90,14 @@ Public Class ClassLibraries
                 Array.Sort(dirs, StringComparer.OrdinalIgnoreCase)
                 For Each d As String In dirs
                     If Not File.Exists(Path.Combine(d, "meta.txt")) Then Continue For
-                    Dim bloc As New LibBloc
+                    Dim bloc As Object = Activator.CreateInstance(kind)
                     bloc.Description = New DirectoryInfo(d).Name
                     bloc.Directory = d
+                    If kind Is GetType(LibImage) OrElse kind Is GetType(LibAnim) Then bloc.Thumbnail = Path.Combine(d, "thumbnail.png")
                     lib1.ListObjects.Add(bloc)
                 Next
             End If
-            ListLibBloc.Add(lib1)
+            list.Add(lib1)
         Next
     End Sub
 
