@@ -1335,6 +1335,7 @@ Partial Class FormDocument
         '
         'C1CommandLink3
         '
+        Me.C1CommandLink3.Command = Me.C1CmdNewGroup
         resources.ApplyResources(Me.C1CommandLink3, "C1CommandLink3")
         '
         'C1CommandLink15
@@ -1762,6 +1763,7 @@ Partial Class FormDocument
         resources.ApplyResources(Me, "$this")
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(239, Byte), Integer), CType(CType(246, Byte), Integer), CType(CType(253, Byte), Integer))
         Me.CausesValidation = False
+        Me.ContextMenu = Me.ContextMenu1
         Me.Controls.Add(Me.TabControl1)
         Me.KeyPreview = True
         Me.Name = "FormDocument"

@@ -42,7 +42,7 @@ Friend Module VBHelpers
 
         Dim CpInfo As System.Windows.Forms.IDataObject
         Try
-            CpInfo = System.Windows.Forms.Clipboard.GetDataObject
+            CpInfo = If(System.Windows.Forms.Clipboard.GetDataObject, New System.Windows.Forms.DataObject())
         Catch
             Return False
         End Try
