@@ -625,7 +625,8 @@ Partial Public Class FormApp
 
 #Region "App : Ribbon : Tab Select : Attach : Parent"
     ''' <summary>
-    ''' One handler serves both the new-panel button and the split button's own click.
+    ''' Serves the new-panel button. The split button raises no Click for its parts: its body
+    ''' raises ButtonClick and its arrow opens the list.
     ''' </summary>
     Private Sub ribSelectAddToParent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribSelectAddToNewPanel.Click, ribSelectAddToParent.Click
         Dim childForm As FormDocument

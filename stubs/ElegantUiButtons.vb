@@ -329,7 +329,7 @@ Namespace Elegant.Ui
     ''' <summary>
     ''' A button with a drop-down part: a click on the arrow (the right 12 px, or the lower text
     ''' part of a large button) opens the Popup, a click elsewhere raises ButtonClick. Click is
-    ''' raised for both.
+    ''' raised for neither: each part raises its own event.
     ''' </summary>
     Public Class SplitButton
         Inherits Control
@@ -371,7 +371,6 @@ Namespace Elegant.Ui
         End Sub
 
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
-            MyBase.OnClick(e)
             If m_overArrow Then
                 m_overArrow = False
                 If Popup IsNot Nothing Then Popup.ShowUnder(Me)
