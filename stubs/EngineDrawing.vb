@@ -397,11 +397,15 @@ Namespace LMHypKernelWrp10
             End Select
         End Sub
 
-        ''' <summary>Escape ends editing or clears the selection, Delete removes it, arrows move it by one pixel.</summary>
+        ''' <summary>
+        ''' Escape ends a drag in progress (the capture) and leaves the text edit and the selection
+        ''' as they are (the program clears the selection itself); Delete removes the selection,
+        ''' arrows move it by one pixel.
+        ''' </summary>
         Public Sub KeyPress(ByVal key As Integer)
             Select Case key
                 Case 27
-                    If m_editing IsNot Nothing Then EndTextEdit() Else UnSelectAll()
+                    m_dragging = False
                 Case 46
                     DeleteSelectObjets()
                 Case K_LEFT, K_RIGHT, K_UP, K_DOWN
