@@ -164,6 +164,9 @@ Public Class ElementTests
         Dim app As TestFormApp = StartApp()
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            ' The palette fills the left strip and its items show there.
+            Assert.Equal(app.Panel3.ClientSize, app.ribNavBarObjets.Size)
+            Assert.True(app.Panel3.RectangleToScreen(app.Panel3.ClientRectangle).Contains(app.ribObjText.RectangleToScreen(app.ribObjText.ClientRectangle)))
             Dim n As Integer = Names(doc).Count
             app.ribObjText.PerformClick()
             Assert.Equal(n, Names(doc).Count)
@@ -192,6 +195,18 @@ Public Class ElementTests
             Next
             Pump(100)
             Assert.Equal("LMBOX.DLL", Obj(doc, Names(doc).Except(before).Single()).dllname)
+            ' The library galleries are filled at start from the libraries beside the exe.
+            For Each kv In New Dictionary(Of Elegant.Ui.Gallery, String) From {
+                    {app.GalleryImages, "LMIMG"}, {app.GalleryFlashs, "LMFLASH"},
+                    {CallPrivate(app, "get_GalleryVideos"), "LMFLV"}, {app.GallerySounds, "LMSND"}}
+                before = Names(doc)
+                CallPrivate(kv.Key, "ClickItem", kv.Key.Items(0))
+                Dim t0 As Date = Now
+                While Names(doc).Count = before.Count AndAlso (Now - t0).TotalSeconds < 5
+                    Pump(1)
+                End While
+                Assert.Equal(kv.Value & ".DLL", Obj(doc, Names(doc).Except(before).Single()).dllname)
+            Next
         Finally
             CloseApp(app)
         End Try
@@ -281,6 +296,24 @@ Public Class ElementTests
             Assert.Equal(New String() {a}, Selected(doc))
             app.ribHomeSelectAll.PerformClick()
             Assert.Equal(Names(doc).Count, Selected(doc).Length)
+        Finally
+            CloseApp(app)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARightClickOnThePageListsTheElementsUnderTheMouseAlsoWithAnEmptyClipboard()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim doc As DalriTia.FormDocument = OpenDoc(app)
+            Dim a As String = Press(app, app.ribObjBox)
+            Dim o As CLMObject = Obj(doc, a)
+            Clipboard.Clear()
+            Dim p As New Drawing.Point(o.XRelativeToPage + 5, o.YRelativeToPage + 5)
+            Cursor.Position = doc.panelPlay.PointToScreen(p)
+            CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0))
+            Pump()
+            Assert.Contains(doc.C1ContextMenuDoc.CommandLinks, Function(l) l.Command.Text.EndsWith(" " & a))
         Finally
             CloseApp(app)
         End Try
@@ -404,6 +437,18 @@ Public Class ElementTests
             doc.m_kernel.SetListNameSelect(New String() {a})
             app.ribSelectAddToNewPanel.PerformClick()
             Assert.Equal("LMPANEL.DLL", Obj(doc, a).GetParentObject().dllname)
+
+            ' The split buttons' bodies: Add to Group makes no group, Add to Parent puts the text
+            ' into the box around it and makes no panel.
+            Dim box As CLMObject = Obj(doc, Press(app, app.ribObjBox)), t As CLMObject = Obj(doc, Press(app, app.ribObjText))
+            box.x = 300 : box.y = 300 : t.x = 320 : t.y = 320 : t.w = 100
+            doc.m_kernel.SetListNameSelect(New String() {t.objectname})
+            Idle(app)
+            Dim n As Integer = Names(doc).Count
+            app.ribSelectAddToGroup.PerformClick()
+            app.ribSelectAddToParent.PerformClick()
+            Assert.Equal(n, Names(doc).Count)
+            Assert.Equal(box.objectname, t.GetParentObject().objectname)
         Finally
             CloseApp(app)
         End Try
@@ -453,12 +498,21 @@ Public Class ElementTests
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
             Dim o As CLMObject = Obj(doc, Press(app, app.ribObjText))
+            CallPrivate(doc.panelPlay, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, o.XRelativeToPage + 5, o.YRelativeToPage + 5, 0))
             Idle(app)
             Dim state = Function(code As Integer) As String
                             Dim s As String = Nothing
                             o.GetTextToolbarState(code, s)
                             Return s
                         End Function
+            ' Font, size and colour one after the other go to the text in place-edit.
+            app.ribTextFontCombo.Text = "* Georgia"
+            Assert.Equal("Georgia", state(5))
+            app.ribTextFontSizeCombo.SelectedIndex = app.ribTextFontSizeCombo.Items.IndexOf("24")
+            Assert.Equal("24", state(6))
+            app.ribTextColorCombo.SelectedIndex = 9
+            Assert.Equal("255,0,0", state(4))
+            Assert.True(o.IsTextFocused)
             app.ribTextBold.PerformClick()
             Assert.Equal("1", state(1))
             app.ribTextAlignCenter.PerformClick()
@@ -469,15 +523,7 @@ Public Class ElementTests
             Assert.Equal("1", state(8))
             app.ribTextIndentRight.PerformClick()
             Assert.Equal("1", state(10))
-            app.ribTextFontSizeCombo.SelectedIndex = app.ribTextFontSizeCombo.Items.IndexOf("24")
-            Assert.Equal("24", state(6))
-            app.ribTextColorCombo.SelectedIndex = 9
-            Assert.Equal("255,0,0", state(4))
-            app.ribTextFontCombo.Text = "* Georgia"
-            Assert.Equal("Georgia", state(5))
 
-            ' The document drops its selection when it loses the focus the font list gives it.
-            doc.m_kernel.SetListNameSelect(New String() {o.objectname})
             o.RaiseTextToolbarEvent(1, "0")
             o.RaiseTextToolbarEvent(9, "2")
             o.RaiseTextToolbarEvent(6, "13")
