@@ -73,9 +73,9 @@ Public Class FormActivation2
         Dim pos1 As Object
         Dim pos2 As Object
         Dim res As Object
-        ' Takes the executable's folder including its trailing backslash. Example: "C:\App\x.exe"
+        ' Takes the executable's folder including its trailing separator. Example: "C:\App\x.exe"
         ' gives "C:\App\logo mobile small.jpg". Image.FromFile throws if that file is missing.
-        pos1 = InStrRev(Application.ExecutablePath, "\")
+        pos1 = InStrRev(Application.ExecutablePath, System.IO.Path.DirectorySeparatorChar)
         res = Mid(Application.ExecutablePath, 1, pos1)
         pos2 = res + "logo mobile small.jpg"
 

@@ -94,7 +94,7 @@ Partial Public Class FormApp
 			Dim appIcon As New System.IO.FileInfo(Application.ExecutablePath)
 			' The icon must sit next to the executable; if it is missing, the constructor throws
 			' and the rest of this method is skipped.
-			Dim navbarIcon As Drawing.Icon = New Drawing.Icon(appIcon.Directory.FullName + "\mobile.ico")
+			Dim navbarIcon As Drawing.Icon = New Drawing.Icon(System.IO.Path.Combine(appIcon.Directory.FullName, "mobile.ico"))
 			aboutRbnBtn.DefaultLargeImage = navbarIcon.ToBitmap()
 			' projectTab is no longer on the ribbon, but its caption still serves as the
 			' application button text.

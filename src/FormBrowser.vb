@@ -12,7 +12,7 @@ Public Class FormBrowser
         If (kern.isjQueryMobileVersion()) Then
             Dim File As System.IO.FileInfo = New System.IO.FileInfo(Application.ExecutablePath)
             ' mobile.ico must sit beside the executable, or the Icon constructor throws.
-            Me.Icon = New Drawing.Icon(File.Directory.FullName + "\mobile.ico")
+            Me.Icon = New Drawing.Icon(System.IO.Path.Combine(File.Directory.FullName, "mobile.ico"))
         End If
 
     End Sub

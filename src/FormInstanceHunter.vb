@@ -18,7 +18,7 @@ Public Class FormInstanceHunter
         If isMobile Then
             Dim fdi As New FileInfo(Application.ExecutablePath)
             ' The icon file is expected next to the executable.
-            Me.Icon = New Icon(fdi.Directory.FullName & "\mobile.ico")
+            Me.Icon = New Icon(Path.Combine(fdi.Directory.FullName, "mobile.ico"))
         End If
         Dim processList As List(Of String) = Me.GetRunningProcess
         Me.ProcessListLabel.Text = String.Join(vbNewLine, processList)

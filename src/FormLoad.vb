@@ -14,7 +14,7 @@ Public Class FormLoad
     Public Sub New(ismobile As Boolean)
         InitializeComponent()
 
-        Dim dummy1 As Object = InStrRev(Application.ExecutablePath, "\")
+        Dim dummy1 As Object = InStrRev(Application.ExecutablePath, System.IO.Path.DirectorySeparatorChar)
         ' The image is read from the executable's folder. For "C:\App\x.exe", InStrRev gives 7,
         ' and Mid keeps "C:\App\".
         Dim dummy2 As Object = Mid(Application.ExecutablePath, 1, dummy1) + "logo mobile.jpg"
