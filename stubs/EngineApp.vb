@@ -27,6 +27,11 @@ Namespace LMHypAppWRP10
             m_kernel.m_regKey = If(regKey, "")
             m_kernel.m_appName = If(appName, "")
             m_kernel.m_mobile = mobile <> 0
+            ' The engine keeps its environment under the user's key it is given, where the program
+            ' reads its "don't show again" values.
+            Dim base As String = ""
+            m_kernel.GetRegKeyBase(base)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(base & environment).Close()
             If helpFile <> "" Then
                 Try
                     m_kernel.m_helpFile = If(Path.IsPathRooted(helpFile) OrElse exePath = "", helpFile, Path.Combine(Path.GetDirectoryName(exePath), helpFile))

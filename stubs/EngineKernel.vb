@@ -364,19 +364,23 @@ Namespace LMHypKernelWrp10
             If m_kernel IsNot Nothing Then m_kernel.Redraw()
         End Sub
 
-        ''' <summary>Outer box (with margins) from the element's box, and the other way.</summary>
+        ''' <summary>
+        ''' The element's box on the whole page (its own size, its place relative to the page), and
+        ''' the other way: the dimensions boxes show the element's w and h and write them through
+        ''' these, so a size comes back as it went in.
+        ''' </summary>
         Public Sub CalculElementToFullSize(ByVal x0 As Integer, ByVal y0 As Integer, ByVal w0 As Integer, ByVal h0 As Integer, ByRef fx As Integer, ByRef fy As Integer, ByRef fw As Integer, ByRef fh As Integer)
-            fx = x - margin_left
-            fy = y - margin_top
-            fw = w + margin_left + margin_right
-            fh = h + margin_top + margin_bottom
+            fx = XRelativeToPage
+            fy = YRelativeToPage
+            fw = w
+            fh = h
         End Sub
 
         Public Sub CalculFullSizeToElement(ByVal fx As Integer, ByVal fy As Integer, ByVal fw As Integer, ByVal fh As Integer, ByRef ex As Integer, ByRef ey As Integer, ByRef ew As Integer, ByRef eh As Integer)
-            ex = fx + margin_left
-            ey = fy + margin_top
-            ew = Math.Max(1, fw - margin_left - margin_right)
-            eh = Math.Max(1, fh - margin_top - margin_bottom)
+            ex = fx - XRelativeToPage + x
+            ey = fy - YRelativeToPage + y
+            ew = Math.Max(1, fw)
+            eh = Math.Max(1, fh)
         End Sub
 
         Friend Function GetState(ByVal code As Integer) As String

@@ -175,6 +175,7 @@ Namespace LMHypKernelWrp10
                 Next
                 sb.AppendLine("PALETTE:" & String.Join(",", esc))
             Next
+            sb.AppendLine("ALIGN:" & m_page.IsChildsAlign)
             For Each o As CLMObject In m_objects
                 If o Is m_page Then Continue For
                 sb.AppendLine(o.Serialize())
@@ -209,6 +210,8 @@ Namespace LMHypKernelWrp10
                         Next
                         pal.Add(a)
                     End If
+                ElseIf line.StartsWith("ALIGN:") Then
+                    Integer.TryParse(line.Substring(6), m_page.m_childsAlign)
                 ElseIf line.StartsWith("ELEM" & vbTab) Then
                     Dim o As CLMObject = CLMObject.Deserialize(line, Me)
                     If o.objectname <> "" AndAlso FindObject(o.objectname) Is Nothing Then m_objects.Add(o)
