@@ -78,6 +78,32 @@ Public Module AppHarness
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The program is its mobile edition when its executable's name ends in PRO7.EXE. Answers
+    ''' True in such a run; else runs the named test again under a copy of the runner so named,
+    ''' asserts it passed there, and answers False.
+    ''' </summary>
+    Public Function InMobileEdition(ByVal testName As String) As Boolean
+        If Application.ExecutablePath.ToUpper.EndsWith("PRO7.EXE") Then Return True
+        Dim runner As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "xunit.consolePRO7.exe")
+        File.Copy(Application.ExecutablePath, runner, True)
+        File.Copy(Application.ExecutablePath & ".config", runner & ".config", True)
+        Dim psi As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName,
+            """" & runner & """ """ & GetType(AppHarness).Assembly.Location & """ -noappdomain -method """ & testName & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(psi)
+            Dim output As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
+            ' The copy may ask this process for the clipboard it holds: its messages go on meanwhile.
+            Dim started As DateTime = DateTime.Now
+            Do Until p.WaitForExit(50)
+                Pump(1)
+                If (DateTime.Now - started).TotalSeconds > 120 Then p.Kill()
+            Loop
+            Assert.True(p.ExitCode = 0 AndAlso output.Result.Contains("Total: 1,") AndAlso output.Result.Contains("Failed: 0"), output.Result)
+        End Using
+        Return False
+    End Function
+
     ''' <summary>Calls a non-public method of an object, as the program's own events do.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.FlattenHierarchy)
