@@ -95,8 +95,8 @@ Public Module AppHarness
             Dim output As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
             ' The copy may ask this process for the clipboard it holds: its messages go on meanwhile.
             Dim started As DateTime = DateTime.Now
-            Do Until p.WaitForExit(50)
-                Pump(1)
+            Do Until p.WaitForExit(1)
+                Application.DoEvents()
                 If (DateTime.Now - started).TotalSeconds > 120 Then p.Kill()
             Loop
             Assert.True(p.ExitCode = 0 AndAlso output.Result.Contains("Total: 1,") AndAlso output.Result.Contains("Failed: 0"), output.Result)
