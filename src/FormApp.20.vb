@@ -447,8 +447,8 @@ Partial Public Class FormApp
                 If (CheckIfLWCExistInPath(info.DirectoryName)) Then
                     Dim answer As DialogResult
                     sf = info.Directory.FullName
-                    sf = sf + "\" + info.Name.Substring(0, info.Name.Length - info.Extension.Length)
-                    sf = sf + "\" + info.Name
+                    sf = sf + Path.DirectorySeparatorChar + info.Name.Substring(0, info.Name.Length - info.Extension.Length)
+                    sf = sf + Path.DirectorySeparatorChar + info.Name
                     info = New FileInfo(sf)
                     'Check in Directory which should be written 
                     If (info.Exists()) Then
@@ -479,8 +479,8 @@ Partial Public Class FormApp
                 End If
                 ' This rejects any target inside the current project's folder, so a project is
                 ' never saved beneath itself. The test is a substring match with a trailing
-                ' backslash: C:\Sites\A\ matches C:\Sites\A\B\New.lwc but not C:\Sites\AB\New.lwc.
-                If dlg.FileName.Contains(New FileInfo(doc.m_project.Filename).DirectoryName + "\") Then
+                ' separator: C:\Sites\A\ matches C:\Sites\A\B\New.lwc but not C:\Sites\AB\New.lwc.
+                If dlg.FileName.Contains(New FileInfo(doc.m_project.Filename).DirectoryName + Path.DirectorySeparatorChar) Then
                     Dim answer As DialogResult
                     answer = MsgBox(m_ResManString.GetString("RES_PROJECT_CANT_HAVE_OTHER_PROJECTS_UNDER"), MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, m_ResManString.GetString("RES_ERROR"))
                     If (answer = Windows.Forms.DialogResult.OK) Then
