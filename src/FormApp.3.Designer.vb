@@ -170,7 +170,7 @@ Partial Class FormApp
         Dim strLayout As String
         Try
             fiExe = New System.IO.FileInfo(Application.ExecutablePath)
-            strPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & fiExe.Name & "\"
+            strPath = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DALSATIX", fiExe.Name) & System.IO.Path.DirectorySeparatorChar
             If Not System.IO.Directory.Exists(strPath) Then
                 System.IO.Directory.CreateDirectory(strPath)
             End If
@@ -190,7 +190,7 @@ Partial Class FormApp
         Dim strLayout As String
         Try
             fiExe = New System.IO.FileInfo(Application.ExecutablePath)
-            strPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & fiExe.Name & "\"
+            strPath = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DALSATIX", fiExe.Name) & System.IO.Path.DirectorySeparatorChar
             If Not System.IO.Directory.Exists(strPath) Then
                 System.IO.Directory.CreateDirectory(strPath)
             End If
