@@ -77,6 +77,11 @@ Namespace Elegant.Ui
                 If value > 0 Then Width = value
             End Set
         End Property
+
+        ''' <summary>The editor keeps its width (TextEditorWidth) in a ribbon group's layout.</summary>
+        Public Overrides Function GetPreferredSize(ByVal proposedSize As Size) As Size
+            Return New Size(Width, MyBase.GetPreferredSize(proposedSize).Height)
+        End Function
     End Class
 
     Public Class MaskedTextBox
@@ -93,6 +98,11 @@ Namespace Elegant.Ui
                 If value > 0 Then Width = value
             End Set
         End Property
+
+        ''' <summary>The editor keeps its width (TextEditorWidth) in a ribbon group's layout.</summary>
+        Public Overrides Function GetPreferredSize(ByVal proposedSize As Size) As Size
+            Return New Size(Width, MyBase.GetPreferredSize(proposedSize).Height)
+        End Function
     End Class
 
     Public Class NumericUpDown
