@@ -12,10 +12,13 @@ Public Class FormTemplateCreator
     ''' name is appended to get its archive.
     ''' </summary>
     Public Shared Function GetTemplateCreatorURL(ByVal download As Boolean) As String
+        ' The TemplatesUrl setting of the program's .config, when given, replaces the address.
+        Dim url As String = System.Configuration.ConfigurationManager.AppSettings("TemplatesUrl")
+        If String.IsNullOrEmpty(url) Then url = TEMPLATE_CREATOR_URL
         If download Then
-            Return TEMPLATE_CREATOR_URL & "download/"
+            Return url & "download/"
         End If
-        Return TEMPLATE_CREATOR_URL
+        Return url
     End Function
 
 End Class

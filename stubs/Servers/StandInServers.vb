@@ -1,7 +1,7 @@
-' Stands in for the maker's servers (announcements, updates, crash reports, activation, key check), which
-' can't be had here: one HttpListener bound to 127.0.0.1 only, handing each request to the
-' stand-in whose address it is. Tests start it in-process (New StandInServers(0).Start()); by
-' hand, StubServers.exe runs it (Program.vb).
+' Stands in for the maker's servers (announcements, updates, crash reports, activation, key check,
+' template downloads), which can't be had here: one HttpListener bound to 127.0.0.1 only, handing
+' each request to the stand-in whose address it is. Tests start it in-process
+' (New StandInServers(0).Start()); by hand, StubServers.exe runs it (Program.vb).
 Imports System.Net.Sockets
 Imports System.Threading
 
@@ -27,6 +27,7 @@ Namespace StubServers
         Public ReadOnly CrashReports As New CrashReportServer()
         Public ReadOnly Activation As New ActivationServer()
         Public ReadOnly KeyCheck As New KeyCheckServer()
+        Public ReadOnly Templates As New TemplateServer()
 
         ''' <summary>When set, one line per request served (method, path, status).</summary>
         Public Log As TextWriter
@@ -63,6 +64,7 @@ Namespace StubServers
             d("CrashReportUrl") = BaseUrl & "crashreport"
             d("ActivationUrl") = BaseUrl & "secure/activation/lmzactivation.asp"
             d("KeyCheckUrl") = BaseUrl & "secure/keycheck.asp"
+            d("TemplatesUrl") = BaseUrl & "templates/"
             Return d
         End Function
 
@@ -94,7 +96,7 @@ Namespace StubServers
         End Sub
 
         Private Sub Listen()
-            Dim servers As IStandInServer() = {Announcements, Updates, CrashReports, Activation, KeyCheck}
+            Dim servers As IStandInServer() = {Announcements, Updates, CrashReports, Activation, KeyCheck, Templates}
             Do
                 Dim ctx As HttpListenerContext
                 Try
