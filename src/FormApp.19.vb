@@ -237,9 +237,11 @@ Partial Public Class FormApp
 
     'commands for aplication
     Sub CreateAppCommands()
-        ' Routes the application Undo and Save commands to the ribbon handlers.
+        ' Routes the application Undo, Save and Browser1 (the quick access browsers) commands to the
+        ' ribbon handlers.
         AddHandler ApplicationCommands.Undo.Executed, AddressOf ribHomeUndo_Click
         AddHandler ApplicationCommands.Save.Executed, AddressOf ribFileSave_Click
+        AddHandler ApplicationCommands.Browser1.Executed, AddressOf ribBrowser_Click
     End Sub
 
 

@@ -226,15 +226,18 @@ Namespace Elegant.Ui
             Inherits Control
 
             Private ReadOnly m_target As Control
+            Private ReadOnly m_withText As Boolean
 
             Public Sub New(ByVal target As Control)
                 m_target = target
+                ' A level "...WithText" shows the text beside the image; else the image alone.
+                m_withText = target.InformativenessFixedLevel IsNot Nothing AndAlso target.InformativenessFixedLevel.ToString().EndsWith("WithText")
                 Text = If(String.IsNullOrEmpty(target.Text), target.Name, target.Text)
                 Dim img As System.Drawing.Image = target.SmallImages.FirstImage()
                 If img Is Nothing Then img = target.LargeImages.FirstImage()
                 If img IsNot Nothing Then
                     DefaultSmallImage = img
-                    Text = ""
+                    If Not m_withText Then Text = ""
                 End If
                 Enabled = target.Enabled
                 Margin = New Padding(0)
@@ -244,7 +247,7 @@ Namespace Elegant.Ui
 
             Private Sub TargetChanged(ByVal sender As Object, ByVal e As EventArgs)
                 Enabled = m_target.Enabled
-                If SmallImages.FirstImage() Is Nothing Then Text = If(String.IsNullOrEmpty(m_target.Text), m_target.Name, m_target.Text)
+                If m_withText OrElse SmallImages.FirstImage() Is Nothing Then Text = If(String.IsNullOrEmpty(m_target.Text), m_target.Name, m_target.Text)
             End Sub
 
             Protected Overrides Sub OnClick(ByVal e As EventArgs)
