@@ -6,6 +6,14 @@ Imports System.Linq
 Public Class TestFormApp
     Inherits DalriTia.FormApp
 
+    ''' <summary>
+    ''' The program's main window is its default instance (My.Forms.FormApp), which its code uses
+    ''' by name; the test window takes that place, else the first use builds a second window.
+    ''' </summary>
+    Public Sub New()
+        DalriTia.My.MyProject.Forms.m_FormApp = Me
+    End Sub
+
     ' The licence check runs from Load: the tests start behind it.
     Protected Overrides Sub OnLoad(e As EventArgs)
     End Sub
