@@ -97,20 +97,17 @@ Partial Public Class FormUpdateService
             Dim asynchronousResult As IAsyncResult = responseStream.BeginRead(requestState.BufferRead, 0, 1024, New AsyncCallback(AddressOf ReadCallBack), requestState)
             Return
         Else
-            ' A reply that is not the flat JSON expected (or lacks "success") is dropped here:
-            ' this runs on a thread-pool thread, where an exception would end the program.
-            Try
-                If requestState.RequestData.Length > 1 Then
-                    Dim stringContent As String
-                    stringContent = requestState.RequestData.ToString()
-                    array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
-                    If array IsNot Nothing AndAlso array("success") Then
-                        RaiseEvent ShowUpdate()
-                    End If
+            If requestState.RequestData.Length > 1 Then
+                Dim stringContent As String
+                stringContent = requestState.RequestData.ToString()
+                array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
+                If array Is Nothing Then
+                    Return
                 End If
-            Catch
-                'do nothing
-            End Try
+                If array("success") Then
+                    RaiseEvent ShowUpdate()
+                End If
+            End If
             responseStream.Close()
             allDone.Set()
         End If

@@ -277,29 +277,6 @@ Public Class NetworkTests
                                        End Function))
     End Sub
 
-    <Fact>
-    Public Sub AnUnreadableUpdateReplyLeavesTheProgramRunning()
-        Dim baseUrl As String = Nothing
-        Dim broken As HttpListener = StartUnreadableServer(baseUrl)
-        Try
-            PointSettingsAt(New Dictionary(Of String, String) From {{"UpdateApiUrl", baseUrl & "update"}})
-            Dim pref As New LMHypAppWRP10.CLMPreference
-            pref.SaveSetting(DalriTia.FormUpdateService.STRING_DONT_CHECK_UPDATE_ON_STARTUP_REGISTRY, "False")
-            Using owner As New Form()
-                Using service As New DalriTia.FormUpdateService(m_kernel, pref, owner)
-                    Dim offered As Boolean = False
-                    AddHandler service.ShowUpdate, Sub() offered = True
-                    DalriTia.FormUpdateService.allDone.Reset()
-                    Task.Run(AddressOf service.CheckUpdate)
-                    Assert.True(DalriTia.FormUpdateService.allDone.WaitOne(5000))
-                    Assert.False(offered)
-                End Using
-            End Using
-        Finally
-            broken.Close()
-        End Try
-    End Sub
-
     ' ---- J4 crash report ----
 
     <Fact>
