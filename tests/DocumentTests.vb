@@ -54,6 +54,28 @@ Public Class DocumentTests
                End Function
     End Function
 
+    ''' <summary>
+    ''' Save as from the ribbon to fileName (typed into the file dialog once); each message box
+    ''' it raises is answered Cancel, or OK where it has no Cancel.
+    ''' </summary>
+    Private Shared Sub SaveAs(ByVal app As TestFormApp, ByVal fileName As String)
+        Dim chosen As Boolean = False
+        Dim tm As Timer = OnModal(Function(f)
+                                      If Not chosen Then
+                                          chosen = ChooseFile(fileName)(f)
+                                      ElseIf Not Press("Cancel")(f) Then
+                                          Press("OK")(f)
+                                      End If
+                                      Return False
+                                  End Function)
+        Try
+            app.ribFileSaveAs2.PerformClick()
+            Pump()
+        Finally
+            tm.Stop()
+        End Try
+    End Sub
+
     ''' <summary>Raises the control's Click as a mouse click does (hidden panels included).</summary>
     Private Shared Sub ClickOn(ByVal c As Control)
         CallPrivate(c, "OnClick", EventArgs.Empty)
@@ -110,6 +132,9 @@ Public Class DocumentTests
             app.OpenDocuments(New String() {a})
             Pump()
             Assert.Equal(a, Doc(app).m_project.Filename)
+            ' The window's caption and status bar name the open project.
+            Assert.StartsWith(Path.GetFileName(a) & " - ", app.Text)
+            Assert.Equal(a, app.StatusBarProject.Text)
 
             app.OpenDocument(b, True)
             Pump()
@@ -161,17 +186,27 @@ Public Class DocumentTests
         Dim lwc As String = NewProject()
         Dim target As String = Path.Combine(Path.GetDirectoryName(NewProject()) & "-copy", "Copy.lwc")
         Directory.CreateDirectory(Path.GetDirectoryName(target))
+        Dim inside As String = Path.Combine(Path.GetDirectoryName(lwc), "sub", "Inside.lwc")
+        Directory.CreateDirectory(Path.GetDirectoryName(inside))
+        Dim other As String = Path.GetDirectoryName(NewProject())
         Dim app As TestFormApp = StartApp()
-        Dim tm As Timer = OnModal(ChooseFile(target))
         Try
             OpenProject(app, lwc)
-            app.ribFileSaveAs2.PerformClick()
-            Pump()
+            ' Inside the open project's folder: refused (Cancel), nothing copied.
+            SaveAs(app, inside)
+            Assert.Empty(Directory.GetFileSystemEntries(Path.GetDirectoryName(inside)))
+            Assert.Equal(lwc, Doc(app).m_project.Filename)
+
+            SaveAs(app, target)
             Assert.True(File.Exists(target))
             Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(target), "index.pag")))
             Assert.Equal(target, Doc(app).m_project.Filename)
+
+            ' Into the folder of another project: the copy gets a folder of its own name there.
+            SaveAs(app, Path.Combine(other, "Second.lwc"))
+            Assert.Equal(Path.Combine(other, "Second", "Second.lwc"), Doc(app).m_project.Filename)
+            Assert.True(File.Exists(Path.Combine(other, "Second", "index.pag")))
         Finally
-            tm.Stop()
             CloseApp(app)
         End Try
     End Sub
@@ -253,6 +288,11 @@ Public Class DocumentTests
         Dim app As TestFormApp = StartApp()
         Try
             OpenProject(app, lwc)
+            app.ribFormApp.CurrentTabPage = app.projectTab
+            Pump()
+            ' The admin boxes have their editor width on the Project tab.
+            Assert.Equal(79, app.ribProjectAdminUser.Width)
+            Assert.Equal(79, app.ribProjectAdminPassword.Width)
             app.ribProjectRight.Pressed = True
             app.ribProjectAdminEnabled.Checked = True
             app.ribProjectAdminUser.Text = "boss"
@@ -463,6 +503,9 @@ Public Class DocumentTests
     <Fact>
     Public Sub J37_PanelsLayoutIsSavedAndRestoredAndTheViewCommandsWork()
         Dim lwc As String = NewProject()
+        ' The menu layout's folder joined with "\": under Mono, one folder of that whole name in the home.
+        Dim stray As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & Path.GetFileName(Application.ExecutablePath) & "\"
+        If Directory.Exists(stray) Then Directory.Delete(stray)
         Dim app As TestFormApp = StartApp()
         Try
             Assert.True(app.Visible)
@@ -485,6 +528,7 @@ Public Class DocumentTests
         End Try
         Dim layout As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DALSATIX", Path.GetFileName(Application.ExecutablePath), "MAGIC.XML")
         Assert.True(File.Exists(layout))
+        Assert.False(Directory.Exists(stray))
         app = StartApp()
         Try
             Assert.False(app.m_cblocs.Visible)

@@ -4,7 +4,6 @@
 ' rests on. Links the program gives to the shell go to a stand-in "xdg-open" put first on PATH,
 ' which writes them to a file; the companion stand-in writes how it was started to another.
 Imports System.IO.Compression
-Imports System.Net
 Imports System.Linq
 Imports System.Reflection
 
@@ -87,6 +86,16 @@ Public Class WebTests
         Return ex Is Nothing OrElse (TypeOf ex Is ComponentModel.Win32Exception AndAlso ex.StackTrace.Contains(handler))
     End Function
 
+    ''' <summary>The entry of the ribbon's quick access bar showing this text, else Nothing.</summary>
+    Private Shared Function QuickAccessEntry(ByVal c As Control, ByVal caption As String) As Elegant.Ui.Control
+        For Each k As Control In c.Controls
+            If k.GetType().Name = "QuickAccessButton" AndAlso k.Text = caption Then Return CType(k, Elegant.Ui.Control)
+            Dim found As Elegant.Ui.Control = QuickAccessEntry(k, caption)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
     Private Shared Function CompanionFile(ByVal name As String) As String
         Return Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), name)
     End Function
@@ -135,6 +144,12 @@ Public Class WebTests
             view.PerformClick()
             Assert.True(WaitFor(Function() Text(m_started).Contains("mybrowser.exe")))
             Assert.Contains(Path.Combine(doc.m_kernel.WebPath, "index.html"), Text(m_started))
+            ' Its quick access entry shows its name and a blank picture, and opens the page too.
+            Dim quick As Elegant.Ui.Control = QuickAccessEntry(app, name)
+            Assert.NotNull(quick)
+            Assert.Equal(0, CType(quick.DefaultSmallImage, Drawing.Bitmap).GetPixel(8, 8).A)
+            CallPrivate(quick, "OnClick", EventArgs.Empty)
+            Assert.True(WaitFor(Function() Text(m_started).Split(ChrW(10)).Count(Function(l) l.Contains("mybrowser.exe")) = 2))
 
             name = "Renamed"
             CType(CType(app.ribWebEditBrowser.Popup, Elegant.Ui.PopupMenu).Items(0), Elegant.Ui.Button).PerformClick()
@@ -154,9 +169,12 @@ Public Class WebTests
     <Fact>
     Public Sub UploadShowsTheInfoPageThenStartsTheUploader()
         Dim page As String = Nothing
+        Dim size, browserSize As Drawing.Size
         Dim tm As Timer = Answer(Sub(f)
                                      If Not TypeOf f Is DalriTia.FormBeforeUpload Then Return
                                      page = CType(f, DalriTia.FormBeforeUpload).AxWebBrowser.LocationURL
+                                     size = f.ClientSize
+                                     browserSize = CType(f, DalriTia.FormBeforeUpload).AxWebBrowser.Size
                                      f.DialogResult = DialogResult.OK
                                  End Sub)
         Dim app As TestFormApp = StartApp()
@@ -164,6 +182,9 @@ Public Class WebTests
             OpenProject(app, NewProject())
             app.ribWebUpload.PerformClick()
             Assert.True(File.Exists(page))
+            ' The dialog opens at its page's size, the page filling it.
+            Assert.Equal(New Drawing.Size(640, 480), size)
+            Assert.Equal(size, browserSize)
             Assert.True(WaitFor(Function() Text(m_started).Contains("FTP Site Uploader.exe")))
         Finally
             tm.Stop()
@@ -301,37 +322,32 @@ Public Class WebTests
 
     <Fact>
     Public Sub TemplateNamedByTheInstallerIsDownloadedAndOpened()
-        ' The template's archive, served from a loopback address.
-        Dim zip As String = Path.Combine(m_dir, "Shop.zip")
+        ' The template's archive, served by the stand-in servers from a folder; the TemplatesUrl
+        ' setting points the program at them.
         Dim template As String = Path.GetDirectoryName(NewProject())
         File.Move(Path.Combine(template, "Project.lwc"), Path.Combine(template, "projet.lwc"))
-        ZipFile.CreateFromDirectory(template, zip)
-        Dim port As Integer = StubServers.StandInServers.FreePort()
-        Dim listener As New HttpListener()
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
-        listener.Start()
-        listener.BeginGetContext(Sub(ar)
-                                     Dim ctx As HttpListenerContext = listener.EndGetContext(ar)
-                                     Dim bytes() As Byte = File.ReadAllBytes(zip)
-                                     ctx.Response.ContentLength64 = bytes.Length
-                                     ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-                                     ctx.Response.Close()
-                                 End Sub, Nothing)
+        ZipFile.CreateFromDirectory(template, Path.Combine(m_dir, "Shop.zip"))
+        Dim servers As New StubServers.StandInServers(0)
+        servers.Templates.Folder = m_dir
+        servers.Start()
+        GetType(NetworkTests).GetMethod("PointSettingsAt", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {servers.Settings()})
         Dim app As TestFormApp = StartApp()
         Try
             Dim projects As String = Path.Combine(m_dir, "Projects")
             Directory.CreateDirectory(projects)
             app.m_bidonkernel.SetOpenFileInitialDirectory("Path_Projects", projects)
             Field(app, "m_preference").SaveSetting("InstallerName", "setup--WC--Shop--WC--.exe")
+            ' As FormApp_Shown does when started with no command line (the runner's command line
+            ' takes its other branch here): the template's name appended to the download address.
             Dim done As Action = CType([Delegate].CreateDelegate(GetType(Action), app, "LoadProjectAfterTemplateDownload"), Action)
             Dim dl As New DalriTia.WebDownloader()
-            dl.DownloadAndExtractAsync("http://127.0.0.1:" & port & "/Shop", Path.Combine(projects, "Shop"), done)
+            dl.DownloadAndExtractAsync(DalriTia.FormTemplateCreator.GetTemplateCreatorURL(True) & "Shop", Path.Combine(projects, "Shop"), done)
             Assert.True(WaitFor(Function() app.ActiveMdiChild IsNot Nothing))
             Assert.Equal(Path.Combine(projects, "Shop", "projet.lwc"), CType(app.ActiveMdiChild, DalriTia.FormDocument).m_project.Filename)
             Assert.Equal("", CStr(Field(app, "m_preference").InstallerName))
         Finally
             CloseApp(app)
-            listener.Close()
+            servers.Stop()
         End Try
     End Sub
 
