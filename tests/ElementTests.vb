@@ -459,7 +459,7 @@ Public Class ElementTests
             Idle(app)
             app.ribSelectRemoveFromGroup.PerformClick()
             Assert.Equal("", Obj(doc, b).groupName)
-            Assert.Contains(b, app.m_FormBarListElements.UcObjectTree1.ElementTreeView.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name))
+            Assert.Contains(b, app.m_FormBarListElements.UcObjectTree1.ElementTreeView.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(node) node.Name))
             doc.m_kernel.SetListNameSelect(New String() {a})
             app.ribSelectAddToNewPanel.PerformClick()
             Assert.Equal("LMPANEL.DLL", Obj(doc, a).GetParentObject().dllname)
