@@ -112,6 +112,35 @@ Public Module AppHarness
         Return False
     End Function
 
+    Public Function Names(ByVal doc As DalriTia.FormDocument) As List(Of String)
+        Dim l As Object = Nothing
+        doc.m_kernel.GetListObjectName(l)
+        Dim r As New List(Of String)
+        If l IsNot Nothing Then
+            For Each n As Object In l
+                If CStr(n) <> doc.m_kernel.GetPageObjectName() Then r.Add(CStr(n))
+            Next
+        End If
+        Return r
+    End Function
+
+    Public Function Obj(ByVal doc As DalriTia.FormDocument, ByVal name As String) As LMHypKernelWrp10.CLMObject
+        Dim o As LMHypKernelWrp10.CLMObject = Nothing
+        doc.m_kernel.GetObjectFromName(name, o)
+        Return o
+    End Function
+
+    ''' <summary>Presses and clicks a palette item as the mouse does; answers the new element.</summary>
+    Public Function Press(ByVal app As TestFormApp, ByVal item As Control) As String
+        Dim doc As DalriTia.FormDocument = CType(app.ActiveMdiChild, DalriTia.FormDocument)
+        Dim before As List(Of String) = Names(doc)
+        CallPrivate(item, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        CType(item, Elegant.Ui.Control).PerformClick()
+        CallPrivate(item, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Pump(2)
+        Return Names(doc).Except(before).SingleOrDefault()
+    End Function
+
     ''' <summary>Calls a non-public method of an object, as the program's own events do.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.FlattenHierarchy)

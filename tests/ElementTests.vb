@@ -24,24 +24,6 @@ Public Class ElementTests
         app.UpdateMenu()
     End Sub
 
-    Private Shared Function Names(ByVal doc As DalriTia.FormDocument) As List(Of String)
-        Dim l As Object = Nothing
-        doc.m_kernel.GetListObjectName(l)
-        Dim r As New List(Of String)
-        If l IsNot Nothing Then
-            For Each n As Object In l
-                If CStr(n) <> doc.m_kernel.GetPageObjectName() Then r.Add(CStr(n))
-            Next
-        End If
-        Return r
-    End Function
-
-    Private Shared Function Obj(ByVal doc As DalriTia.FormDocument, ByVal name As String) As CLMObject
-        Dim o As CLMObject = Nothing
-        doc.m_kernel.GetObjectFromName(name, o)
-        Return o
-    End Function
-
     Private Shared Function Selected(ByVal doc As DalriTia.FormDocument) As String()
         Dim l() As String = Nothing
         doc.m_kernel.GetListNameSelect(l)
@@ -50,17 +32,6 @@ Public Class ElementTests
 
     Private Shared Function InPanel(ByVal app As TestFormApp, ByVal name As String) As Boolean
         Return app.m_FormBarListElements.UcObjectTree1.ElementTreeView.GetNodeByName(name) IsNot Nothing
-    End Function
-
-    ''' <summary>Presses and clicks a palette item as the mouse does; answers the new element.</summary>
-    Private Shared Function Press(ByVal app As TestFormApp, ByVal item As Control) As String
-        Dim doc As DalriTia.FormDocument = CType(app.ActiveMdiChild, DalriTia.FormDocument)
-        Dim before As List(Of String) = Names(doc)
-        CallPrivate(item, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        CType(item, Elegant.Ui.Control).PerformClick()
-        CallPrivate(item, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Pump(2)
-        Return Names(doc).Except(before).SingleOrDefault()
     End Function
 
     ''' <summary>

@@ -5,22 +5,6 @@ Imports LMHypKernelWrp10
 
 Public Class MobileTests
 
-    Private Shared Function Obj(ByVal doc As DalriTia.FormDocument, ByVal name As String) As CLMObject
-        Dim o As CLMObject = Nothing
-        doc.m_kernel.GetObjectFromName(name, o)
-        Return o
-    End Function
-
-    ''' <summary>Presses and clicks a palette item as the mouse does; answers the new element.</summary>
-    Private Shared Function Insert(ByVal app As TestFormApp, ByVal item As Control) As String
-        CallPrivate(item, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        CType(item, Elegant.Ui.Control).PerformClick()
-        Pump(2)
-        Dim l() As String = Nothing
-        CType(app.ActiveMdiChild, DalriTia.FormDocument).m_kernel.GetListNameSelect(l)
-        Return l(0)
-    End Function
-
     ''' <summary>Clicks the element on the page; the ribbon follows on the next idle.</summary>
     Private Shared Sub ClickOn(ByVal app As TestFormApp, ByVal doc As DalriTia.FormDocument, ByVal name As String)
         Dim o As CLMObject = Obj(doc, name)
@@ -88,8 +72,8 @@ Public Class MobileTests
         Dim app As TestFormApp = StartApp()
         Try
             Dim doc As DalriTia.FormDocument = OpenProject(app, lwc)
-            Dim panel As String = Insert(app, app.ribObjPanel)
-            Dim button As String = Insert(app, app.ribObjButton)
+            Dim panel As String = Press(app, app.ribObjPanel)
+            Dim button As String = Press(app, app.ribObjButton)
             ClickOn(app, doc, button)
             Assert.True(app.RibbonGroupMargin.Visible And app.RibbonGroupDimensions.Visible)
             Assert.False(app.RibbonGroupPadding.Visible)
@@ -122,9 +106,9 @@ Public Class MobileTests
         Dim tm As Timer = Nothing
         Try
             Dim doc As DalriTia.FormDocument = OpenProject(app, lwc)
-            Dim panel As String = Insert(app, app.ribObjPanel)
-            Dim button As String = Insert(app, app.ribObjButton)
-            Dim button2 As String = Insert(app, app.ribObjButton)
+            Dim panel As String = Press(app, app.ribObjPanel)
+            Dim button As String = Press(app, app.ribObjButton)
+            Dim button2 As String = Press(app, app.ribObjButton)
             ClickOn(app, doc, panel)
             Assert.True(app.RibbonGroupContentAlignment.Visible)
             app.ribContentAlignmentRight.PerformClick()
