@@ -213,7 +213,7 @@ Partial Public Class FormApp
 #End Region
 
     'evenement qui actualise le rubbon projet qui est parmi la rubon caption min
-    Private Sub UpdateProjectRibbon()
+    Public Sub UpdateProjectRibbon()
         Dim myDoc As FormDocument = ActiveMdiChild
         If (myDoc Is Nothing) Then Return
         Dim folder_pages As ClassPages.FolderInfo

@@ -176,7 +176,7 @@ Partial Public Class FormApp
         Dim projectfolder As String
 
         If m_bidonkernel.GetOpenFileInitialDirectory("Path_Projects", projectfolder) Then
-            projectfolder = projectfolder + "\" + m_ResManApp.GetString("RES_PROJECTDIRECTORY") + "\"
+            projectfolder = Path.Combine(projectfolder, m_ResManApp.GetString("RES_PROJECTDIRECTORY")) + Path.DirectorySeparatorChar
             m_bidonkernel.SetOpenFileInitialDirectory("Path_Projects", projectfolder)
         End If
 
@@ -316,7 +316,7 @@ Partial Public Class FormApp
         End If
 
         If m_bidonkernel.GetOpenFileInitialDirectory("Path_Projects", projectfolder) Then
-            projectfolder = projectfolder + "\" + m_ResManApp.GetString("RES_PROJECTDIRECTORY") + "\"
+            projectfolder = Path.Combine(projectfolder, m_ResManApp.GetString("RES_PROJECTDIRECTORY")) + Path.DirectorySeparatorChar
             m_bidonkernel.SetOpenFileInitialDirectory("Path_Projects", projectfolder)
         End If
 

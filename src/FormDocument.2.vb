@@ -99,10 +99,12 @@ Partial Public Class FormDocument
     Public Function CreateNewProject() As Integer
         Dim folder As String = Nothing
         m_kernel.GetOpenFileInitialDirectory("Path_Projects", folder)
+        ' The project takes the template's kind: .lmc in the mobile edition, .lwc otherwise.
+        Dim ext As String = System.IO.Path.GetExtension(m_project.Filename)
         Dim dlg As New SaveFileDialog
-        dlg.Filter = "Project (*.lwc)|*.lwc"
+        dlg.Filter = "Project (*" & ext & ")|*" & ext
         dlg.InitialDirectory = folder
-        dlg.FileName = m_ResMan2.GetString("RES_PROJECTDIRECTORY") & ".lwc"
+        dlg.FileName = m_ResMan2.GetString("RES_PROJECTDIRECTORY") & ext
         If dlg.ShowDialog(m_formapp) <> DialogResult.OK Then Return 0
         Dim fi As New System.IO.FileInfo(dlg.FileName)
         ' Each project lives in a folder of its own, named after it.
@@ -110,6 +112,9 @@ Partial Public Class FormDocument
         Dim target As String = System.IO.Path.Combine(fi.DirectoryName, name, fi.Name)
         If fi.Directory.Name = name Then target = fi.FullName
         If Not New BackupManager(m_formapp).SaveAs(m_project.Filename, target) Then Return 0
+        ' The template folder holds both kinds' project files: the other kind's is not copied along.
+        Dim other As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(target), System.IO.Path.GetFileNameWithoutExtension(m_project.Filename) & If(ext = ".lmc", ".lwc", ".lmc"))
+        If other <> target Then System.IO.File.Delete(other)
         m_project.LoadFile(target)
         Return 1
     End Function

@@ -375,7 +375,7 @@ Partial Public Class FormDocument
             If m_document Is Nothing Then Return False
 
             'identifier l'ouverture de la page
-            Dim strLoadLogFilename As String = LMPathTempPage & "\WC7LOAD.LOG"
+            Dim strLoadLogFilename As String = System.IO.Path.Combine(LMPathTempPage, "WC7LOAD.LOG")
             ' The load log is deleted before loading, so a log present afterwards comes from
             ' this load and lists its missing files.
             If System.IO.File.Exists(strLoadLogFilename) Then
@@ -492,9 +492,9 @@ Partial Public Class FormDocument
     Public Sub MenuItemRefresh_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles C1CmdRefresh.Click
         'Delete Load file
         Dim strLoadLogFilename As String = m_project.Filename
-        ' The project file name must contain a backslash. The log sits in the project folder.
-        strLoadLogFilename = strLoadLogFilename.Remove(strLoadLogFilename.LastIndexOf("\"))
-        strLoadLogFilename &= "\WC7LOAD.LOG"
+        ' The log sits in the project folder.
+        strLoadLogFilename = strLoadLogFilename.Remove(strLoadLogFilename.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
+        strLoadLogFilename &= System.IO.Path.DirectorySeparatorChar & "WC7LOAD.LOG"
         ' As in LoadFile, the old log is removed so that a log found after the reload
         ' describes this reload.
         If System.IO.File.Exists(strLoadLogFilename) Then

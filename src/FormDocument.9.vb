@@ -181,7 +181,7 @@ Partial Public Class FormDocument
 
         Dim folderMobilePreview As String
         Dim curPageNameOutput As String
-        folderMobilePreview = htmlFileInfo.Directory.FullName & "\mobile-preview"
+        folderMobilePreview = Path.Combine(htmlFileInfo.Directory.FullName, "mobile-preview")
 
         Dim mpDirInfo As DirectoryInfo
         mpDirInfo = New DirectoryInfo(folderMobilePreview)
@@ -195,7 +195,7 @@ Partial Public Class FormDocument
 
         For Each item In mpDirInfo.GetFiles
             Dim newFileName As String
-            newFileName = pageOutputDirInfo.FullName & "\" & item.Name
+            newFileName = Path.Combine(pageOutputDirInfo.FullName, item.Name)
             item.CopyTo(newFileName, True)
         Next
 

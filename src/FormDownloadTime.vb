@@ -60,9 +60,9 @@ Public Class FormDownloadTime
             If ref.StartsWith("//") Or Regex.IsMatch(ref, "^[a-zA-Z][a-zA-Z0-9+.-]*:") Then Continue For
             Dim local As String
             Try
-                local = Uri.UnescapeDataString(ref).Replace("/", "\")
-                If local.StartsWith("\") Then
-                    local = Path.Combine(m_kernel.WebPath, local.TrimStart("\"c))
+                local = Uri.UnescapeDataString(ref).Replace("/"c, Path.DirectorySeparatorChar)
+                If local.StartsWith(Path.DirectorySeparatorChar) Then
+                    local = Path.Combine(m_kernel.WebPath, local.TrimStart(Path.DirectorySeparatorChar))
                 Else
                     local = Path.GetFullPath(Path.Combine(fi.DirectoryName, local))
                 End If
@@ -92,7 +92,7 @@ Public Class FormDownloadTime
         For Each kv As KeyValuePair(Of String, Long) In m_files
             Dim shown As String = kv.Key
             If m_kernel.WebPath <> "" AndAlso shown.StartsWith(m_kernel.WebPath, StringComparison.OrdinalIgnoreCase) Then
-                shown = shown.Substring(m_kernel.WebPath.Length).TrimStart("\"c)
+                shown = shown.Substring(m_kernel.WebPath.Length).TrimStart(Path.DirectorySeparatorChar)
             End If
             Dim item As New ListViewItem(shown)
             item.SubItems.Add(FormatSize(kv.Value))

@@ -85,6 +85,7 @@ Partial Public Class FormToolPages
         m_app.UpdateRibPages()
         m_app.SwitchToPage(target)
         pdoc.UpdateListPages()
+        m_app.UpdateProjectRibbon()
         CheckControlContext()
     End Sub
 

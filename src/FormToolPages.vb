@@ -622,6 +622,7 @@ Public Class FormToolPages
         ' The page lists are refreshed once the files are gone.
         pdoc.UpdateListPages()
         m_app.UpdateRibPages()
+        m_app.UpdateProjectRibbon()
     End Sub
 
     Public Sub CheckControlContext()
@@ -939,6 +940,7 @@ Public Class FormToolPages
         m_app.m_FormBarListElements.UcObjectTree1.ReloadAll()
         pdoc.UpdateListPages()
         m_app.UpdateRibPages()
+        m_app.UpdateProjectRibbon()
     End Sub
 
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
@@ -1029,7 +1031,7 @@ Public Class FormToolPages
         fnd = 0
 
         If ListBoxPages.SelectedIndex >= 0 Then
-            fnd = ListBoxPages.SelectedIndex + 1
+            fnd = (ListBoxPages.SelectedIndex + 1) Mod ListBoxPages.Items.Count
             ListBoxPages.Invalidate(ListBoxPages.GetItemRectangle(ListBoxPages.SelectedIndex))
         End If
 

@@ -70,7 +70,7 @@ Partial Public Class FormApp
         childForm.SetupMobilePreview()
 
         Dim mobileViewFilename As String
-        mobileViewFilename = inf.Directory.FullName & "\LMMobilePreview.html"
+        mobileViewFilename = Path.Combine(inf.Directory.FullName, "LMMobilePreview.html")
         GetMobileViewerURL = "file:///" + mobileViewFilename.Replace("\", "/")
         filename = "file:///" + filename.Replace("\", "/")
         GetMobileViewerURL = GetMobileViewerURL + "?link=" + filename

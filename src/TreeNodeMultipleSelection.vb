@@ -68,11 +68,8 @@ Public Class TreeNodeMultipleSelection
         Dim ctrl As Boolean = (Control.ModifierKeys = Keys.Control) AndAlso Not currentNodeLME.IsCanvasObject()
         Dim shift As Boolean = (Control.ModifierKeys = Keys.Shift) AndAlso Not currentNodeLME.IsCanvasObject()
 
-        If ctrl AndAlso m_coll.Contains(e.Node) Then
-            RemovePaintFromNodes()
-            m_coll.Remove(e.Node)
-            paintSelectedNodes()
-        Else
+        ' A Ctrl click on a selected node takes it out below, and leaves the anchors as they are.
+        If Not (ctrl AndAlso m_coll.Contains(e.Node)) Then
             m_lastNode = DirectCast(e.Node, LMElementNode)
 
             ' Every non-Shift click moves the anchor. A Shift click only sets it when there is no

@@ -165,7 +165,7 @@ Namespace LMHypAppWRP10
             Version = ver
         End Sub
 
-        ''' <summary>Writes the project (as .lwc: a loaded .xsc/.lmc is saved under the .lwc name).</summary>
+        ''' <summary>Writes the project (a loaded .xsc is saved under the .lwc name).</summary>
         Public Sub Save()
             If Filename = "" Then Return
             Dim ext As String = Path.GetExtension(Filename).ToLower()

@@ -230,8 +230,9 @@ Namespace LMHypKernelWrp10
             RaiseEvent ActivateDocument()
             Dim hit As CLMObject = HitTest(e.Location)
             If m_mode <> 2 Then
-                ' play mode: a click follows the element's link
-                If hit IsNot Nothing AndAlso hit.m_link <> "" Then RaiseEvent DoubleClick(e.X, e.Y, 1)
+                ' play mode: a click follows the element's link (the event gives screen coordinates)
+                Dim scr As Point = m_control.PointToScreen(e.Location)
+                If hit IsNot Nothing AndAlso hit.m_link <> "" Then RaiseEvent DoubleClick(scr.X, scr.Y, 1)
                 Return
             End If
             If m_editing IsNot Nothing AndAlso hit Is m_editing Then Return
@@ -301,7 +302,8 @@ Namespace LMHypKernelWrp10
                 Dim o As CLMObject = FindObject(m_selection(0))
                 If o IsNot Nothing Then xo = o.x : yo = o.y : wo = o.w : ho = o.h
             End If
-            RaiseEvent MouseMoved(e.X, e.Y, e.X, e.Y, If(m_dragging AndAlso m_dragMoved, 1, 0), xo, yo, wo, ho)
+            Dim scr As Point = m_control.PointToScreen(e.Location)
+            RaiseEvent MouseMoved(scr.X, scr.Y, e.X, e.Y, If(m_dragging AndAlso m_dragMoved, 1, 0), xo, yo, wo, ho)
         End Sub
 
         Private Sub OnMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
@@ -313,10 +315,8 @@ Namespace LMHypKernelWrp10
                     For Each o As CLMObject In m_dragOrig.Keys
                         If o.autoheight Then o.ReGenerate()
                     Next
-                    Changed()
-                Else
-                    RaiseMoved(False)
                 End If
+                RaiseMoved(False)
             End If
             m_resizing = False
             m_dragOrig.Clear()
@@ -326,7 +326,8 @@ Namespace LMHypKernelWrp10
             If m_mode <> 2 OrElse e.Button <> MouseButtons.Left Then Return
             Dim hit As CLMObject = HitTest(e.Location)
             If hit IsNot Nothing AndAlso hit.IsText AndAlso Not hit.IsLock Then BeginTextEdit(hit)
-            RaiseEvent DoubleClick(e.X, e.Y, 0)
+            Dim scr As Point = m_control.PointToScreen(e.Location)
+            RaiseEvent DoubleClick(scr.X, scr.Y, 0)
         End Sub
 
         ''' <summary>A right-click opens the context menu of the control or of its form.</summary>

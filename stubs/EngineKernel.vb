@@ -79,6 +79,14 @@ Namespace LMHypKernelWrp10
             m_textState(10) = "0"
         End Sub
 
+        ''' <summary>The link as the engine gives it: a page of the project with its full path.</summary>
+        Friend ReadOnly Property LinkTarget As String
+            Get
+                If m_kernel Is Nothing OrElse m_kernel.ScnPath = "" OrElse Not m_link.ToLower().EndsWith(".pag") OrElse Path.IsPathRooted(m_link) Then Return m_link
+                Return Path.Combine(m_kernel.ScnPath, m_link)
+            End Get
+        End Property
+
         ''' <summary>Element type code, e.g. "LMTXT" for "LMTXT.DLL".</summary>
         Friend ReadOnly Property TypeCode As String
             Get
@@ -341,7 +349,7 @@ Namespace LMHypKernelWrp10
                 Return
             End If
             branch = New CLMBranch()
-            branch.LinkTo = m_link
+            branch.LinkTo = LinkTarget
         End Sub
 
         ''' <summary>No HBITMAP is made here (a handle in an Integer crashes libgdiplus).</summary>

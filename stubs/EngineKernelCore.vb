@@ -313,6 +313,14 @@ Namespace LMHypKernelWrp10
             Dim text As String = File.ReadAllText(filename, Encoding.UTF8)
             DeserializePage(text)
             m_filename = filename
+            ' The files the page names and that are not there go to the load log beside the
+            ' project (WC7LOAD.LOG), one a line; the program shows it after the load.
+            Dim dir As String = If(m_projectDir <> "", m_projectDir, Path.GetDirectoryName(filename))
+            Dim missing As New List(Of String)
+            For Each o As CLMObject In m_objects
+                If o.Filename <> "" AndAlso Not File.Exists(Path.Combine(dir, o.Filename)) Then missing.Add(Path.Combine(dir, o.Filename))
+            Next
+            If missing.Count > 0 Then File.WriteAllLines(Path.Combine(dir, "WC7LOAD.LOG"), missing)
             m_undo.Clear()
             m_markDepth = 0
             m_dirty = False
@@ -417,6 +425,8 @@ Namespace LMHypKernelWrp10
         Public Sub GetCurrentHTMLName(ByRef name As String)
             Dim baseName As String = If(m_filename = "", "index", Path.GetFileNameWithoutExtension(m_filename))
             name = Path.Combine(If(WebPath = "", Path.GetTempPath(), WebPath), baseName & GetWebExtensionFromPageFile(m_filename))
+            ' The project's web folder is there once the engine names a page in it.
+            If WebPath <> "" Then Directory.CreateDirectory(WebPath)
         End Sub
 
         Public Function GetWebExtensionFromPageFile(ByVal filename As Object) As String
@@ -1115,10 +1125,12 @@ Namespace LMHypKernelWrp10
             Changed()
         End Sub
 
+        ''' <summary>The link of the element under a point given in screen coordinates.</summary>
         Public Function IsLink(ByVal x As Integer, ByVal y As Integer) As String
-            Dim o As CLMObject = HitTest(New Point(x, y))
+            If m_control Is Nothing Then Return ""
+            Dim o As CLMObject = HitTest(m_control.PointToClient(New Point(x, y)))
             If o Is Nothing Then Return ""
-            Return o.m_link
+            Return o.LinkTarget
         End Function
 
         Public Sub PageModifyClick()

@@ -148,4 +148,17 @@ Public Module AppHarness
         Return m.Invoke(target, args)
     End Function
 
+    ''' <summary>Types the file name into a file dialog and presses its Save/Open button.</summary>
+    Public Function ChooseFile(ByVal fileName As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim owner As FieldInfo = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)
+                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
+                   Dim dlg As Object = owner.GetValue(f)
+                   Dim combo As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox)
+                   combo.Text = fileName
+                   CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
 End Module

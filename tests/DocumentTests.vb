@@ -41,19 +41,6 @@ Public Class DocumentTests
                End Function
     End Function
 
-    ''' <summary>Types the file name into a file dialog and presses its Save/Open button.</summary>
-    Private Shared Function ChooseFile(ByVal fileName As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim owner As FieldInfo = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)
-                   If owner Is Nothing OrElse Not TypeOf owner.GetValue(f) Is FileDialog Then Return False
-                   Dim dlg As Object = owner.GetValue(f)
-                   Dim combo As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), ComboBox)
-                   combo.Text = fileName
-                   CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dlg), Button).PerformClick()
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>
     ''' Save as from the ribbon to fileName (typed into the file dialog once); each message box
     ''' it raises is answered Cancel, or OK where it has no Cancel.
@@ -116,6 +103,7 @@ Public Class DocumentTests
             Dim target As String = Path.Combine(folder, "Site", "Site.lwc")
             Assert.True(File.Exists(target))
             Assert.True(File.Exists(Path.Combine(folder, "Site", "index.pag")))
+            Assert.False(File.Exists(Path.Combine(folder, "Site", "Project.lmc")))
             Assert.Equal(target, Doc(app).m_project.Filename)
             Assert.Equal(Path.Combine(folder, "Site", "index.pag"), Doc(app).m_kernel.GetCurrentPageFilename())
         Finally
@@ -360,6 +348,10 @@ Public Class DocumentTests
             Assert.Equal(page2, pages.ListBoxPages.SelectedItem)
             ClickOn(pages.butGotoPage)
             Assert.Equal(page2, d.m_kernel.GetCurrentPageFilename())
+            ' From the last page the search goes round to the first.
+            pages.txtFind.Text = "index"
+            ClickOn(pages.butFindNext)
+            Assert.Equal(Path.Combine(Path.GetDirectoryName(lwc), "index.pag"), pages.ListBoxPages.SelectedItem)
         Finally
             CloseApp(app)
         End Try
@@ -381,6 +373,7 @@ Public Class DocumentTests
             Assert.False(File.Exists(page2))
             Assert.DoesNotContain(page2, pages.ListBoxPages.Items.Cast(Of String)())
             Assert.DoesNotContain("page2", RibbonPages(app))
+            Assert.DoesNotContain(app.ribProjectHomepage.Items.Cast(Of Object)(), Function(i) i.ToString().Contains("page2"))
         Finally
             If tm IsNot Nothing Then tm.Stop()
             CloseApp(app)
@@ -474,6 +467,86 @@ Public Class DocumentTests
             Assert.Equal(Path.Combine(folder, "index.pag"), d.m_kernel.GetCurrentPageFilename())
         Finally
             If tm IsNot Nothing Then tm.Stop()
+            CloseApp(app)
+        End Try
+    End Sub
+
+    ''' <summary>Writes the home page of the project with one image showing picture.</summary>
+    Private Shared Sub HomeWithImage(ByVal lwc As String, ByVal picture As String)
+        File.WriteAllText(Path.Combine(Path.GetDirectoryName(lwc), "index.pag"), "PAGE {" & vbLf & "TT:Home" & vbLf & "SIZE:980,800" & vbLf &
+                          "ELEM" & vbTab & "name=Image1" & vbTab & "dll=LMIMG.DLL" & vbTab & "parent=Page" & vbTab & "w=50" & vbTab & "h=50" & vbTab & "visible=1" & vbTab & "file=" & picture & vbLf & "}" & vbLf)
+    End Sub
+
+    <Fact>
+    Public Sub J46_PageWeightCountsThePageAndThePictureInItsFolder()
+        Dim lwc As String = NewProject()
+        Dim pics As String = Path.Combine(Path.GetDirectoryName(lwc), "pics")
+        Directory.CreateDirectory(pics)
+        File.WriteAllBytes(Path.Combine(pics, "x.png"), New Byte(4999) {})
+        HomeWithImage(lwc, "pics/x.png")
+        Dim total As String = Nothing
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = OnModal(Function(f)
+                                      If Not TypeOf f Is DalriTia.FormDownloadTime Then Return False
+                                      total = CType(f, DalriTia.FormDownloadTime).lblTotal.Text
+                                      f.Close()
+                                      Return True
+                                  End Function)
+        Try
+            OpenProject(app, lwc)
+            app.C1CmdSave.PerformClick()
+            app.C1CmdCheckTime.PerformClick()
+            ' The web page and its picture, written to the img folder beside it.
+            Assert.StartsWith("Total: 2 file(s)", total)
+        Finally
+            tm.Stop()
+            CloseApp(app)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The engine lists a picture the page names and that is not there in the load log: opening
+    ''' the project and going to that page show it; another page shows nothing and the log is gone.
+    ''' </summary>
+    <Fact>
+    Public Sub J48_TheLoadLogListsTheMissingPictureOfTheLoadedPage()
+        Dim lwc As String = ProjectWithTwoPages()
+        Dim folder As String = Path.GetDirectoryName(lwc)
+        HomeWithImage(lwc, "gone.png")
+        Dim shown As New List(Of String)
+        Dim tm As Timer = OnModal(Function(f)
+                                      If Not TypeOf f Is DalriTia.FormLoadLog Then Return False
+                                      shown.Add(String.Join("|", CType(f, DalriTia.FormLoadLog).ListMissing.Items.Cast(Of String)()))
+                                      f.Close()
+                                      Return False
+                                  End Function)
+        Dim app As TestFormApp = StartApp()
+        Try
+            OpenProject(app, lwc)
+            Assert.Equal({Path.Combine(folder, "gone.png")}, shown)
+            Dim pages As DalriTia.FormToolPages = app.m_FormBarPages
+            For Each page As String In {"page2.pag", "index.pag"}
+                pages.ListBoxPages.ClearSelected()
+                pages.ListBoxPages.SelectedItem = Path.Combine(folder, page)
+                ClickOn(pages.butGotoPage)
+                If page = "page2.pag" Then Assert.False(File.Exists(Path.Combine(folder, "WC7LOAD.LOG")))
+            Next
+            Assert.Equal(2, shown.Count)
+        Finally
+            tm.Stop()
+            CloseApp(app)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J49_ReloadTakesThePageBackFromItsFile()
+        Dim app As TestFormApp = StartApp()
+        Try
+            Dim d As DalriTia.FormDocument = OpenProject(app, NewProject())
+            Dim a As String = AddText(d)
+            app.ribHomeReload.PerformClick()
+            Assert.Null(Obj(d, a))
+        Finally
             CloseApp(app)
         End Try
     End Sub
@@ -576,6 +649,19 @@ Public Class DocumentTests
             Dim sel() As String = Nothing
             d.m_kernel.GetListNameSelect(sel)
             Assert.Equal(New String() {b}, sel)
+            ' Ctrl+click adds a node, and takes a selected one out (Ctrl held down with xdotool).
+            Cursor.Position = tree.ElementTreeView.PointToScreen(New Point(5, 5))
+            Process.Start("xdotool", "keydown ctrl").WaitForExit()
+            Try
+                Pump()
+                For Each n As String In {a, a}
+                    CallPrivate(tree.ElementTreeView, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tree.ElementTreeView.GetNodeByName(n), MouseButtons.Left, 1, 5, 5))
+                Next
+            Finally
+                Process.Start("xdotool", "keyup ctrl").WaitForExit()
+                Pump()
+            End Try
+            Assert.Equal(b, tree.ElementTreeView.SelectedNodes.Single().Name)
             ' Hide, lock, move up, find.
             Dim elem As LMHypKernelWrp10.CLMObject = Nothing
             d.m_kernel.GetObjectFromName(b, elem)

@@ -275,7 +275,10 @@ Public Class ElementTests
             CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, o.XRelativeToPage + 2, o.YRelativeToPage + 2, 0))
             CallPrivate(doc.panelPlay, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, o.XRelativeToPage + 2, o.YRelativeToPage + 2, 0))
             Assert.Equal(New String() {a}, Selected(doc))
-            ' A drag of its bottom-right corner (under the box) by (+50,+30) resizes it (grid snap aside).
+            ' A drag of its bottom-right corner (under the box) by (+50,+30) resizes it (grid snap aside),
+            ' and the panels hear of it as of a move.
+            Dim moved As Boolean = False
+            AddHandler doc.m_kernel.ElementMoved, Sub(z) moved = True
             Dim corner As New Point(o.XRelativeToPage + o.w, o.YRelativeToPage + o.h)
             CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, corner.X, corner.Y, 0))
             CallPrivate(doc.panelPlay, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, corner.X + 50, corner.Y + 30, 0))
@@ -283,6 +286,7 @@ Public Class ElementTests
             Assert.Equal(New String() {a}, Selected(doc))
             Assert.InRange(o.w, 240, 260)
             Assert.InRange(o.h, 80, 100)
+            Assert.True(moved)
             app.ribHomeSelectAll.PerformClick()
             Assert.Equal(Names(doc).Count, Selected(doc).Length)
         Finally
@@ -457,11 +461,22 @@ Public Class ElementTests
         Dim ans As New Answerer("page2.pag")
         Try
             Dim doc As DalriTia.FormDocument = OpenDoc(app)
-            Press(app, app.ribObjButton)
+            Dim o As CLMObject = Obj(doc, Press(app, app.ribObjButton))
             Idle(app)
             Assert.True(app.ribHomeLink.Enabled)
             app.ribHomeLink.PerformClick()
-            Assert.Contains("page2.pag", File.ReadAllText(SaveAndGet(app, doc)))
+            Dim page As String = SaveAndGet(app, doc)
+            Assert.Contains("page2.pag", File.ReadAllText(page))
+            ' A right-click on the linked element offers to follow its link, which opens the page.
+            File.Copy(page, Path.Combine(Path.GetDirectoryName(page), "page2.pag"))
+            Dim p As New Drawing.Point(o.XRelativeToPage + 5, o.YRelativeToPage + 5)
+            Cursor.Position = doc.panelPlay.PointToScreen(p)
+            CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0))
+            Pump()
+            Assert.True(doc.C1CmdFollowLink.Enabled)
+            doc.C1CmdFollowLink.PerformClick()
+            Pump()
+            Assert.Equal(Path.Combine(Path.GetDirectoryName(page), "page2.pag"), doc.m_kernel.GetCurrentPageFilename())
         Finally
             ans.Stop()
             CloseApp(app)

@@ -134,6 +134,53 @@ Public Class MobileTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A new project is made from the mobile template (.lmc); view in a browser and the preview show
+    ''' its page in the mobile viewer, copied beside the page; it is saved and opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub ANewProjectIsShownInTheMobileViewerSavedAndOpenedAgain()
+        If Not InMobileEdition("DalriTia.Tests.MobileTests.ANewProjectIsShownInTheMobileViewerSavedAndOpenedAgain") Then Return
+        Dim folder As String = Path.GetDirectoryName(NewProject())
+        Dim browser As String = Path.Combine(folder, "mybrowser.exe")
+        File.Copy(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "RSSEditor.exe"), browser)
+        Environment.SetEnvironmentVariable("DALRITIA_COMPANION_LOG", Path.Combine(folder, "started.txt"))
+        Dim app As TestFormApp = StartApp()
+        Dim tm As Timer = OnModal(Sub(f) ChooseFile(Path.Combine(folder, "Site.lmc"))(f))
+        Try
+            app.ribFileNewProject.PerformClick()
+            Pump()
+            tm.Stop()
+            Dim lmc As String = Path.Combine(folder, "Site", "Site.lmc")
+            Dim doc As DalriTia.FormDocument = CType(app.ActiveMdiChild, DalriTia.FormDocument)
+            Assert.Equal(lmc, doc.m_project.Filename)
+            Assert.True(File.Exists(Path.Combine(folder, "Site", "index.pag")))
+            Assert.False(File.Exists(Path.Combine(folder, "Site", "Project.lwc")))
+
+            app.ViewCurrentPageInBrowser(browser)
+            Dim started As String = Path.Combine(folder, "started.txt")
+            For i As Integer = 1 To 100
+                If File.Exists(started) Then Exit For
+                Pump()
+            Next
+            Assert.Contains("LMMobilePreview.html?link=file:", File.ReadAllText(started))
+            Assert.True(File.Exists(Path.Combine(doc.m_kernel.WebPath, "LMMobilePreview.html")))
+            doc.TabControl1.SelectedTab = doc.tabIE
+            Pump()
+            ' Navigate to the viewer ran (it is followed by showing the browser).
+            Assert.True(doc.AxWebBrowser.Visible)
+            doc.TabControl1.SelectedTab = doc.tabEdit
+            Pump()
+
+            Dim text As String = Press(app, app.ribObjText)
+            doc = SaveAndReopen(app, lmc)
+            Assert.NotNull(Obj(doc, text))
+        Finally
+            tm.Stop()
+            CloseApp(app)
+        End Try
+    End Sub
+
     ''' <summary>Acts on each modal dialog shown, from a timer.</summary>
     Private Shared Function OnModal(ByVal act As Action(Of Form)) As Timer
         Dim tm As New Timer With {.Interval = 150}
