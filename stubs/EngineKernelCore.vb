@@ -318,7 +318,9 @@ Namespace LMHypKernelWrp10
             Dim dir As String = If(m_projectDir <> "", m_projectDir, Path.GetDirectoryName(filename))
             Dim missing As New List(Of String)
             For Each o As CLMObject In m_objects
-                If o.Filename <> "" AndAlso Not File.Exists(Path.Combine(dir, o.Filename)) Then missing.Add(Path.Combine(dir, o.Filename))
+                If o.Filename = "" Then Continue For
+                Dim f As String = Path.Combine(dir, o.Filename)
+                If Not File.Exists(f) Then missing.Add(f)
             Next
             If missing.Count > 0 Then File.WriteAllLines(Path.Combine(dir, "WC7LOAD.LOG"), missing)
             m_undo.Clear()

@@ -161,4 +161,13 @@ Public Module AppHarness
                End Function
     End Function
 
+    ''' <summary>Lets the window run until cond holds or the time is up; answers cond.</summary>
+    Public Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal seconds As Integer = 15) As Boolean
+        Dim t As Date = Date.Now.AddSeconds(seconds)
+        While Not cond() And Date.Now < t
+            Pump(5)
+        End While
+        Return cond()
+    End Function
+
 End Module

@@ -30,6 +30,14 @@ Public Class ElementTests
         Return If(l, New String() {})
     End Function
 
+    ''' <summary>Right-clicks inside the element with the mouse over it, as the user does.</summary>
+    Private Shared Sub RightClickOn(ByVal doc As DalriTia.FormDocument, ByVal o As CLMObject)
+        Dim p As New Drawing.Point(o.XRelativeToPage + 5, o.YRelativeToPage + 5)
+        Cursor.Position = doc.panelPlay.PointToScreen(p)
+        CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0))
+        Pump()
+    End Sub
+
     Private Shared Function InPanel(ByVal app As TestFormApp, ByVal name As String) As Boolean
         Return app.m_FormBarListElements.UcObjectTree1.ElementTreeView.GetNodeByName(name) IsNot Nothing
     End Function
@@ -302,10 +310,7 @@ Public Class ElementTests
             Dim a As String = Press(app, app.ribObjBox)
             Dim o As CLMObject = Obj(doc, a)
             Clipboard.Clear()
-            Dim p As New Drawing.Point(o.XRelativeToPage + 5, o.YRelativeToPage + 5)
-            Cursor.Position = doc.panelPlay.PointToScreen(p)
-            CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0))
-            Pump()
+            RightClickOn(doc, o)
             Assert.Contains(doc.C1ContextMenuDoc.CommandLinks, Function(l) l.Command.Text.EndsWith(" " & a))
         Finally
             CloseApp(app)
@@ -469,10 +474,7 @@ Public Class ElementTests
             Assert.Contains("page2.pag", File.ReadAllText(page))
             ' A right-click on the linked element offers to follow its link, which opens the page.
             File.Copy(page, Path.Combine(Path.GetDirectoryName(page), "page2.pag"))
-            Dim p As New Drawing.Point(o.XRelativeToPage + 5, o.YRelativeToPage + 5)
-            Cursor.Position = doc.panelPlay.PointToScreen(p)
-            CallPrivate(doc.panelPlay, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0))
-            Pump()
+            RightClickOn(doc, o)
             Assert.True(doc.C1CmdFollowLink.Enabled)
             doc.C1CmdFollowLink.PerformClick()
             Pump()

@@ -159,10 +159,7 @@ Public Class MobileTests
 
             app.ViewCurrentPageInBrowser(browser)
             Dim started As String = Path.Combine(folder, "started.txt")
-            For i As Integer = 1 To 100
-                If File.Exists(started) Then Exit For
-                Pump()
-            Next
+            Assert.True(WaitFor(Function() File.Exists(started), 5))
             Assert.Contains("LMMobilePreview.html?link=file:", File.ReadAllText(started))
             Assert.True(File.Exists(Path.Combine(doc.m_kernel.WebPath, "LMMobilePreview.html")))
             doc.TabControl1.SelectedTab = doc.tabIE

@@ -61,14 +61,6 @@ Public Class WebTests
         Next
     End Sub
 
-    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal seconds As Integer = 15) As Boolean
-        Dim t As Date = Date.Now.AddSeconds(seconds)
-        While Not cond() And Date.Now < t
-            Pump(5)
-        End While
-        Return cond()
-    End Function
-
     Private Shared Function Text(ByVal file As String) As String
         Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
     End Function
