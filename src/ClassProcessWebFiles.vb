@@ -121,6 +121,7 @@ Public Class ClassProcessWebFiles
             FileOpen(nfile, file, OpenMode.Binary, OpenAccess.Read, OpenShare.LockWrite)
             Do While Not EOF(nfile)
                 If m_mustexit = True Then
+                    FileClose(nfile)
                     Exit Sub
                 End If
 
@@ -166,6 +167,7 @@ Public Class ClassProcessWebFiles
             Loop
             FileClose(nfile)
         Catch e As System.Exception
+            FileClose(nfile)
             MsgBox(e.Message)
             Exit Sub
         End Try
@@ -181,6 +183,7 @@ Public Class ClassProcessWebFiles
             FileOpen(nfile, file, OpenMode.Binary, OpenAccess.Read, OpenShare.LockWrite)
             Do While Not EOF(nfile)
                 If m_mustexit = True Then
+                    FileClose(nfile)
                     Exit Sub
                 End If
 
@@ -226,7 +229,7 @@ Public Class ClassProcessWebFiles
                     End Try
                     ' If the scan reaches the end of the text without a terminator, parsing of
                     ' this whole file stops and later references in it are not collected.
-                    If i >= n Then FileClose(nfile) : Exit Sub 'No correct end -> error
+                    If i > n Then FileClose(nfile) : Exit Sub 'No correct end -> error
 
                     ' Length i stops just before the terminator. For "./img/a.png" followed by a
                     ' quote, i = 11, which gives the 11-character path.
@@ -284,6 +287,7 @@ Public Class ClassProcessWebFiles
             Loop
             FileClose(nfile)
         Catch e As System.Exception
+            FileClose(nfile)
             MsgBox(e.Message)
             Exit Sub
         End Try
