@@ -305,8 +305,8 @@ Public Class ClassProcessWebFilesNew
 
         If tabFilesInfo.Length = 0 And subFolderInfo.Length = 0 Then
             Try
-                Me.m_countautodeletefolders = Me.m_countautodeletefolders + 1
                 startdir.Delete()
+                Me.m_countautodeletefolders = Me.m_countautodeletefolders + 1
             Catch ex As Exception
 
             End Try
@@ -319,13 +319,14 @@ Public Class ClassProcessWebFilesNew
     End Sub
 
     ''' <summary>
-    ''' Only the pages list and the other-files list are cleared here. Entries from an earlier call
-    ''' stay in the read-and-looked-for list and in the resized-name map.
+    ''' The three file lists are cleared here. Entries from an earlier call stay in the resized-name
+    ''' map.
     ''' </summary>
     Public Sub MountList()
 
         m_mustexit = False
         m_cfilesToParse.Clear()
+        m_cfilesToParseAndToFind.Clear()
         m_cfilesToFind.Clear()
 
         Dim dir As DirectoryInfo
