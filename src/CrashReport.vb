@@ -152,14 +152,15 @@ Partial Public Class CrashReport
             Dim request As WebRequest = state.Request
 
             ' End the Asynchronous getRequestStream request
-            Dim postStream As Stream = request.EndGetRequestStream(asynchronousResult)
+            Using postStream As Stream = request.EndGetRequestStream(asynchronousResult)
 
-            ' Add the post data to the web request
-            ' post data was passed in CrashReportState
-            Dim postData As String = state.PostData
-            Dim byteArray() As Byte = Text.Encoding.UTF8.GetBytes(postData)
-            postStream.Write(byteArray, 0, byteArray.Length)
-            postStream.Close()
+                ' Add the post data to the web request
+                ' post data was passed in CrashReportState
+                Dim postData As String = state.PostData
+                Dim byteArray() As Byte = Text.Encoding.UTF8.GetBytes(postData)
+                postStream.Write(byteArray, 0, byteArray.Length)
+                postStream.Close()
+            End Using
 
             ' Start the asynchronous getResponse
             Dim result As IAsyncResult = CType(request.BeginGetResponse(New AsyncCallback(AddressOf Me.GetResponseCallbackSendCrashReport), request), IAsyncResult)
@@ -173,15 +174,18 @@ Partial Public Class CrashReport
     Private Sub GetResponseCallbackSendCrashReport(ByVal asynchronousResult As IAsyncResult)
         Try
             Dim request As HttpWebRequest = CType(asynchronousResult.AsyncState, HttpWebRequest)
-            Dim response As HttpWebResponse = CType(request.EndGetResponse(asynchronousResult), HttpWebResponse)
-            Dim streamResponse As Stream = response.GetResponseStream()
-            Dim StreamRead As New StreamReader(streamResponse)
-            Dim responseString As String = StreamRead.ReadToEnd()
-            streamResponse.Close()
-            StreamRead.Close()
-            allDone.Set()
+            Using response As HttpWebResponse = CType(request.EndGetResponse(asynchronousResult), HttpWebResponse)
+                Using streamResponse As Stream = response.GetResponseStream()
+                    Using StreamRead As New StreamReader(streamResponse)
+                        Dim responseString As String = StreamRead.ReadToEnd()
+                        streamResponse.Close()
+                        StreamRead.Close()
+                        allDone.Set()
+                    End Using
+                End Using
 
-            response.Close()
+                response.Close()
+            End Using
         Catch
         End Try
     End Sub
