@@ -192,11 +192,12 @@ Public Class FormActivation2
         Dim iarr(512) As Char
         Dim td As System.IO.StreamReader = New System.IO.StreamReader(response.GetResponseStream(), System.Text.Encoding.Default)
         count = td.Read(iarr, 0, 512)
+        td.Close()
+        response.Close()
 
 
-        If (Not myRequest Is Nothing) Then
-            myRequest.Abort()
-            myRequest = Nothing
+        If (Not request Is Nothing) Then
+            request.Abort()
         End If
 
         Dim i As Integer
@@ -358,6 +359,7 @@ Public Class FormActivation2
             Print(i, htmlcode)
             FileClose(i)
         Catch
+            FileClose(i)
             MsgBox(Replace(m_ResMan.GetString("RES_ACTIVATION11"), "XXFILENAMEXX", sav.FileName), MsgBoxStyle.Critical, m_ResMan.GetString("RES_ERROR"))
             Exit Sub
         End Try
