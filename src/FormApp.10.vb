@@ -56,11 +56,11 @@ Partial Public Class FormApp
             Dim objclkelem As LMHypKernelWrp10.CLMObject
             Childact.m_kernel.GetObjectFromName(nameselect(0), objclkelem)
             objparent_selected = Nothing
-            objparent_selected = objclkelem.GetParentObject()
             If objclkelem Is Nothing Then
                 dispelems = False
                 GoTo lib1
             End If
+            objparent_selected = objclkelem.GetParentObject()
 
             Dim dispparent As Boolean = False
             Dim objparent_cur As LMHypKernelWrp10.CLMObject
@@ -70,7 +70,7 @@ Partial Public Class FormApp
                     Dim objcur As LMHypKernelWrp10.CLMObject
                     Childact.m_kernel.GetObjectFromName(namecur, objcur)
 
-                    If Not objcur.NeedTextToolbar Then
+                    If objcur IsNot Nothing AndAlso Not objcur.NeedTextToolbar Then
                         dispparent = True
                         Exit For
                     End If
@@ -81,7 +81,7 @@ Partial Public Class FormApp
                     For Each namecur In nameselect
                         Dim objcur As LMHypKernelWrp10.CLMObject
                         Childact.m_kernel.GetObjectFromName(namecur, objcur)
-                        objparent_cur = objcur.GetParentObject()
+                        objparent_cur = If(objcur Is Nothing, Nothing, objcur.GetParentObject())
                         ' Parents are compared by objectname. A selected element with no parent
                         ' hides the group.
                         If objparent_cur Is Nothing OrElse (objparent_cur.objectname <> objparent_selected.objectname) Then dispelems = False : Exit For
