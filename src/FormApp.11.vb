@@ -164,6 +164,9 @@ Partial Public Class FormApp
 
 
       If NSel = 1 Then
+         ribSelectFollowLink.Enabled = False
+         ribSelectLink.Enabled = False
+         ribHomeLink.Enabled = False
          Dim nameSel1() As String
          kernel.GetListNameSelect(nameSel1)
          If nameSel1(0) <> "" Then
