@@ -207,6 +207,8 @@ Partial Public Class FormApp
             id.m_project.LoadFile(ProjetName)
             ' A version of 0 ends the open here, before the form is shown.
             If id.m_project.Version = 0 Then
+                id.CleanAll()
+                id.Close()
                 Return
             End If
             id.MdiParent = Me
