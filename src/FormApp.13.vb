@@ -112,8 +112,8 @@ Partial Public Class FormApp
       msplitterPercent = Me.m_FormBarListElements.SplitContainer1.SplitterDistance / Me.m_FormBarListElements.SplitContainer1.Height
 
 
-      If (mstate = 1) Then
-          ' When maximized, RestoreBounds holds the normal-size rectangle, so the saved size is
+      If (mstate = 1) Or (Me.WindowState = FormWindowState.Minimized) Then
+          ' When maximized or minimized, RestoreBounds holds the normal-size rectangle, so the saved size is
           ' the one the window returns to. Width is Right - Left.
           m_preference.SetApplicationBound(mstate, Me.RestoreBounds.Left, Me.RestoreBounds.Top, Me.RestoreBounds.Right - Me.RestoreBounds.Left, Me.RestoreBounds.Bottom - Me.RestoreBounds.Top, msplitterPercent)
       Else
