@@ -30,6 +30,8 @@ Partial Public Class FormApp
     '/////////////
     ' Bouton ADD GROUP
     '/////////////
+    Private m_newGroupDoc As FormDocument
+
     Public Sub PopulateGroupMenu()
         ' Rebuilds the Add Group submenu from the active document's kernel each time it pops
         ' up. Any exception is swallowed, which can leave the menu partly rebuilt.
@@ -57,10 +59,12 @@ Partial Public Class FormApp
             ' Removing before adding keeps exactly one handler on C1CmdNewGroup however often
             ' the menu opens. The empty Catch covers a call with nothing to remove.
             Try
+                If m_newGroupDoc IsNot Nothing Then RemoveHandler C1CmdNewGroup.Click, AddressOf m_newGroupDoc.C1CmdNewGroup_Click
                 RemoveHandler C1CmdNewGroup.Click, AddressOf doc.C1CmdNewGroup_Click
             Catch
             End Try
             AddHandler C1CmdNewGroup.Click, AddressOf doc.C1CmdNewGroup_Click
+            m_newGroupDoc = doc
             kernel.GetListObjectName(tabObjectName)
             ' With no names returned, the menu holds only the new-group entry.
             If tabObjectName Is Nothing Then Exit Sub
