@@ -348,6 +348,7 @@ Partial Public Class FormApp
         ' graphics, with no scaling to margins. HasMorePages is never set, so every print job is
         ' exactly one page.
         e.Graphics.DrawImage(image, 0, 0)
+        image.Dispose()
     End Sub
 
 
