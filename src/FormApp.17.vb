@@ -118,6 +118,7 @@ Partial Public Class FormApp
         m_formAbout.m_Version = ProductVersion
         m_formAbout.m_ServicePack = "0"
         m_formAbout.ShowDialog(Me)
+        m_formAbout.Dispose()
     End Sub
 
     Private Sub updatesRbnBtn_Click(sender As System.Object, e As EventArgs) Handles updatesRbnBtn.Click
