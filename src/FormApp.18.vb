@@ -89,11 +89,9 @@ Partial Public Class FormApp
         Dim imginfo As ClassLibraries.LibImage = item.Data
         ' The thumbnail file is read again on every paint of this item. Data must be a LibImage,
         ' or the implicit conversion throws.
-        Dim img As Image = Image.FromFile(imginfo.Thumbnail)
-
-        Gallery_DrawItems(sender, e, img)
-        ' free memory
-        img = Nothing
+        Using img As Image = Image.FromFile(imginfo.Thumbnail)
+            Gallery_DrawItems(sender, e, img)
+        End Using
     End Sub
 
     '///////////////////////////////////////////////////////////////////////////////////////////////////
@@ -102,11 +100,9 @@ Partial Public Class FormApp
         Dim item As Elegant.Ui.GalleryItem = e.Item
         Dim imginfo As ClassLibraries.LibAnim = item.Data
         ' Data must be a LibAnim, and the thumbnail file is read on every paint, as for images.
-        Dim img As Image = Image.FromFile(imginfo.Thumbnail)
-
-        Gallery_DrawItems(sender, e, img)
-        ' free memory
-        img = Nothing
+        Using img As Image = Image.FromFile(imginfo.Thumbnail)
+            Gallery_DrawItems(sender, e, img)
+        End Using
     End Sub
 
     '///////////////////////////////////////////////////////////////////////////////////////////////////
@@ -169,6 +165,7 @@ Partial Public Class FormApp
         ' Stopping the timer and detaching the handler makes each timer fire once only.
         tickTimer.Stop()
         RemoveHandler tickTimer.Tick, AddressOf GalleryElementsClick
+        tickTimer.Dispose()
         tickTimer = Nothing
 
         If m_GalleryItemSelect Is Nothing Then Return
@@ -186,7 +183,7 @@ Partial Public Class FormApp
 
         m_GalleryItemSelect = e.Item
         ' The click acts 400 ms later through a one-shot timer owned by components, so it is
-        ' disposed with the form. Element and library clicks share m_GalleryItemSelect, so the
+        ' disposed after its tick or with the form. Element and library clicks share m_GalleryItemSelect, so the
         ' last click before the tick decides what is used.
         Dim tickTimer As New Timer(components)
         tickTimer.Interval = 400
@@ -202,6 +199,7 @@ Partial Public Class FormApp
         Dim tickTimer As Timer = CType(sender, Timer)
         tickTimer.Stop()
         RemoveHandler tickTimer.Tick, AddressOf GalleryLibrariesClick
+        tickTimer.Dispose()
         tickTimer = Nothing
 
         If m_GalleryItemSelect Is Nothing Then Return
@@ -232,6 +230,7 @@ Partial Public Class FormApp
         Dim tickTimer As Timer = CType(sender, Timer)
         tickTimer.Stop()
         RemoveHandler tickTimer.Tick, AddressOf GalleryPaletteClick
+        tickTimer.Dispose()
         tickTimer = Nothing
 
         If GalleryPalette.SelectedItem Is Nothing Then Return
@@ -309,6 +308,7 @@ Partial Public Class FormApp
         Dim bmp = New System.Drawing.Bitmap(250, 250, Imaging.PixelFormat.Format32bppArgb)
         c_gfx = Graphics.FromImage(bmp)
         i_cbmp.DrawBestFit(c_gfx, 0, 0, 250, 250)
+        c_gfx.Dispose()
         ' The source CBmp is cleared once drawn. Only the copy in bmp is kept.
         i_cbmp.Clear()
         i_cbmp = Nothing
@@ -449,7 +449,7 @@ Partial Public Class FormApp
                 currentGalleryItem = newitem
             Else
                 ' if an item is removed, then remove it from the gallery
-                If GalleryPalette.Items.Count <> m_palettes.m_paletteStyles.Count Then
+                If GalleryPalette.Items.Count <> m_palettes.m_paletteStyles.Count AndAlso GalleryPalette.Items(GalleryPalette.Items.Count - 1) IsNot currentGalleryItem Then
                     ' When the kernel matches a listed style, a surplus last entry is dropped so
                     ' the count returns to m_paletteStyles.Count.
                     GalleryPalette.Items.RemoveAt(GalleryPalette.Items.Count - 1)
