@@ -23,16 +23,17 @@ Partial Public Class FormApp
         gfx.FillRectangle(myBrush, 0, 0, 21, 32)
 
         'backcolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         gfx.FillRectangle(myBrush, 22, 0, 10, 21)
 
         'forecolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         gfx.FillRectangle(myBrush, 22, 22, 10, 5)
 
         'linkcolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         gfx.FillRectangle(myBrush, 22, 27, 10, 5)
+        myBrush.Dispose() : gfx.Dispose()
 
         Return bmpImage
 
@@ -652,8 +653,10 @@ Partial Public Class FormApp
                 Dim g As Graphics = Graphics.FromImage(winProjectImg)
                 Dim grPath As New GraphicsPath()
                 AddRoundRect(grPath, 0, 0, 254, 254, 15)
-                g.FillPath(New SolidBrush(Color.FromArgb(239, 246, 253)), grPath)
-                g.DrawPath(New Pen(Color.FromArgb(139, 160, 188)), grPath)
+                Using fillBrush As New SolidBrush(Color.FromArgb(239, 246, 253)), framePen As New Pen(Color.FromArgb(139, 160, 188))
+                    g.FillPath(fillBrush, grPath)
+                    g.DrawPath(framePen, grPath)
+                End Using
 
                 Try
                     If bmp.Active Then
@@ -661,6 +664,8 @@ Partial Public Class FormApp
                     End If
                 Catch
                 End Try
+                g.Dispose()
+                grPath.Dispose()
 
 
                 Me.ImageListRecent.Images.Add(winProjectImg)
