@@ -383,6 +383,7 @@ Partial Public Class FormApp
         Dim dlg As FormEditCode
         dlg = New FormEditCode(hypkernel)
         dlg.ShowDialog()
+        dlg.Dispose()
 
     End Sub
 
@@ -567,6 +568,7 @@ Partial Public Class FormApp
             ' leaves a one-pixel black border.
             g.FillRectangle(Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1, 30, 13)
             g.FillRectangle(br, e.Bounds.X + 2, e.Bounds.Y + 2, 28, 11)
+            br.Dispose()
 
         Catch expre As Exception
             MsgBox(expre.Message)
@@ -588,7 +590,9 @@ Partial Public Class FormApp
             If ribHomeGridColor.Enabled Then
                 g.FillRectangle(Brushes.AliceBlue, rectangle)
             Else
-                g.FillRectangle(New SolidBrush(Color.FromArgb(255, 229, 239, 250)), rectangle)
+                Using bDisabled As New SolidBrush(Color.FromArgb(255, 229, 239, 250))
+                    g.FillRectangle(bDisabled, rectangle)
+                End Using
             End If
 
             Dim fontColor As TextColor
@@ -607,6 +611,7 @@ Partial Public Class FormApp
             ' it with one pixel on each side. Height - 8 and height - 7 keep that same one-pixel
             ' margin vertically.
             g.FillRectangle(bColor, rectangle.X + 4, rectangle.Y + 4, WM_PAINT, rectangle.Height - 8)
+            If bColor IsNot Brushes.Gray Then bColor.Dispose()
             g.DrawRectangle(Pens.Black, rectangle.X + 3, rectangle.Y + 3, 16, rectangle.Height - 7)
 
         Catch expre As Exception
