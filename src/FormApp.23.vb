@@ -140,6 +140,7 @@ Partial Public Class FormApp
         fdoc.m_kernel.GetListNameSelect(elesel)
 
         If (elesel Is Nothing = True) Then
+            m_InEventParentAlignmentToolbar = False
             Return
         End If
 
@@ -570,7 +571,10 @@ Partial Public Class FormApp
             ' so the dialog can be shown.
             base += "Environnement"
             reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(base, False)
-            showDykCentering = reg.GetValue("NePasAfficherInfoCentering")
+            If reg Is Nothing = False Then
+                showDykCentering = reg.GetValue("NePasAfficherInfoCentering")
+                reg.Close()
+            End If
 
             Dim applyCentering As Boolean = True
             If showDykCentering = 0 Then
@@ -582,6 +586,7 @@ Partial Public Class FormApp
                 fdoc.m_kernel.GetListNameSelect(elesel)
 
                 If (elesel Is Nothing = True) Then
+                    m_InEventRelativeAlignmentToolbar = False
                     Return
                 End If
 
@@ -661,6 +666,8 @@ Partial Public Class FormApp
                     obj.prev_w = obj.w
                 Else
                     ' Turning full width off restores the width saved when it was switched on.
+                    x = obj.x
+                    y = obj.y
                     w = obj.prev_w
                 End If
                 obj.IsFullWidth = isfullwidth
@@ -713,7 +720,7 @@ Partial Public Class FormApp
             Dim val = ctrl.Value
             Dim x, y, w, h As Integer
 
-            If obj.IsMaximize = True Then Return
+            If obj.IsMaximize = True Then Continue For
             Try
                 ' Converts the element's box to full size with zero offsets. The full-size values
                 ' are then converted back with the toolbar value in place of the width, which
@@ -771,7 +778,7 @@ Partial Public Class FormApp
             Dim val = ctrl.Value
             Dim x, y, w, h As Integer
 
-            If obj.IsMaximize = True Then Return
+            If obj.IsMaximize = True Then Continue For
             Try
                 obj.CalculElementToFullSize(0, 0, 0, 0, x, y, w, h)
                 ' Same conversion as for width, but the toolbar value replaces the height.
