@@ -198,6 +198,8 @@ Partial Class FormApp
             strLayout = Space(25000)
             intSize = 25000
             GetPrivateProfileString("C1CmdHolder", "Layout", "", strLayout, intSize, strPath)
+            intSize = strLayout.IndexOf(ChrW(0))
+            If intSize >= 0 Then strLayout = strLayout.Substring(0, intSize)
             C1CmdHolder.Layout = strLayout
         Catch ex As Exception
             LMWebCreatorKernelRes10.VBHelpers.WriteInitLogMessage("LoadMenuLayout UA: " & ex.Message, False)
