@@ -96,6 +96,7 @@ Partial Public Class FormApp
 			' and the rest of this method is skipped.
 			Dim navbarIcon As Drawing.Icon = New Drawing.Icon(System.IO.Path.Combine(appIcon.Directory.FullName, "mobile.ico"))
 			aboutRbnBtn.DefaultLargeImage = navbarIcon.ToBitmap()
+			navbarIcon.Dispose()
 			' projectTab is no longer on the ribbon, but its caption still serves as the
 			' application button text.
 			ribFormApp.ApplicationButtonText = projectTab.Text
@@ -331,7 +332,9 @@ Partial Public Class FormApp
 			dpiScalingForm = New FormDYK_DPIScaling(m_bidonkernel)
 			REM Show the form
 			dpiScalingForm.ShowDialog(Me)
+			dpiScalingForm.Dispose()
 		End If
+		graph.Dispose()
 		' The left edge is recorded before the form is hidden and moved to -10000 while the panels
 		' are built.
 		gformAppLeft = Me.Left
@@ -484,6 +487,7 @@ Partial Public Class FormApp
 				If (dossierAntidote.Length > 0) AndAlso (File.Exists(dossierAntidote & "\antido32.exe")) Then
 					m_antidoteinstalled = True
 				End If
+				regKey.Close()
 			End If
 		Catch
 			REM If there is any exception to read the registry then just ignore it
