@@ -371,7 +371,7 @@ Partial Public Class FormApp
     ''' Bitmap.GetHbitmap stays allocated until it is passed here. Deleting a handle that is still
     ''' selected into a DC fails.
     ''' </summary>
-    Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Long) As Long
+    Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As IntPtr) As Integer
 
     ''' <summary>
     ''' lParam is declared as an Integer, so only messages whose lParam is a number or a handle fit
