@@ -549,7 +549,7 @@ Partial Public Class FormDocument
         Try
 
             ' The file selection run through the first property tab sits between the undo
-            ' marks. An exception skips UndoPropertyMarkEnd.
+            ' marks. UndoPropertyMarkEnd runs even when an exception occurs.
             m_kernel.UndoPropertyMarkBegin(False)
 
             Dim oof As Object = m_formapp.m_UcElement.TabControl1.TabPages(0).Controls(0)
@@ -558,15 +558,15 @@ Partial Public Class FormDocument
                 oof.butFNSelUp_Click(Nothing, Nothing)
 
             End If
+        Catch
+            'Exception occurs when non wav files are selected
+        Finally
             m_formapp.ribObjSound.Pressed = False
             m_formapp.ribObjSound.Invalidate()
             m_formapp.ribObjSound.Update()
             m_formapp.ribObjSound.Refresh()
 
             m_kernel.UndoPropertyMarkEnd(False)
-
-        Catch
-            'Exception occurs when non wav files are selected
         End Try
     End Sub
 
@@ -701,12 +701,12 @@ Partial Public Class FormDocument
 
                             If (derBitmap.Active()) Then
 
-                                ' Images over 2000 pixels in either side are resized to a
-                                ' width of 2000, with height scaled by height/width. For
+                                ' Images over 2000 pixels in either side are scaled so the
+                                ' longer side is 2000, keeping the aspect ratio. For
                                 ' example, 4000×3000 becomes 2000×1500.
                                 If derBitmap.Width > 2000 Or derBitmap.Height > 2000 Then
-                                    Dim y As Double = derBitmap.Height / derBitmap.Width
-                                    derBitmap.BitmapResize(2000, 2000 * y)
+                                    Dim y As Double = 2000 / Math.Max(derBitmap.Width, derBitmap.Height)
+                                    derBitmap.BitmapResize(derBitmap.Width * y, derBitmap.Height * y)
                                 End If
 
                                 ' Rebuilds the clipboard from the entry that CutClick stored
@@ -776,12 +776,12 @@ Partial Public Class FormDocument
 
                             If (derBitmap.Active()) Then
                                 If derBitmap.Width > 2000 Or derBitmap.Height > 2000 Then
-                                    Dim y As Double = derBitmap.Height / derBitmap.Width
-                                    derBitmap.BitmapResize(2000, 2000 * y)
+                                    Dim y As Double = 2000 / Math.Max(derBitmap.Width, derBitmap.Height)
+                                    derBitmap.BitmapResize(derBitmap.Width * y, derBitmap.Height * y)
                                 End If
 
                                 ' Same clipboard rebuild as Cut: the kernel's format entry is
-                                ' kept and a bitmap of at most 2000 pixels wide is added.
+                                ' kept and a bitmap of at most 2000 pixels on each side is added.
                                 Dim dataObj As DataObject = Clipboard.GetDataObject()
                                 Dim data_set As DataObject = New DataObject()
                                 Dim clipboardformatid As String
