@@ -191,6 +191,7 @@ Partial Public Class FormDocument
         Dim manageobj As LMPanel.OBJPanel
         manageobj = m_kernelmanage.GetManageObjectFromName(m_kernel, panelid0)
         If manageobj Is Nothing Then
+            m_kernel.UndoPropertyMarkEnd()
             Exit Sub
         End If
         ' For jQuery Mobile the panel floats with a 100 minimum height and gets no position.
@@ -332,7 +333,6 @@ Partial Public Class FormDocument
         ' Takes every object name; only selected ones are moved, filtered below.
         m_kernel.GetListObjectName(id)
         If id.Count <= 0 Then Return False
-        m_kernel.UndoPropertyMarkBegin(False)
 
         Dim oa As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName("Page", oa)
@@ -340,6 +340,7 @@ Partial Public Class FormDocument
         Dim obparent As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(parentname, obparent)
         If obparent Is Nothing Then Return False
+        m_kernel.UndoPropertyMarkBegin(False)
 
         Dim ob As LMHypKernelWrp10.CLMObject
         Dim realChange As Boolean = False
