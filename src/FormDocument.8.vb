@@ -268,7 +268,7 @@ Partial Public Class FormDocument
             Dim ListObjSelect() As String
             m_kernel.GetListNameSelect(ListObjSelect)
 
-            If ListObjSelect(0) = "" Then Exit Sub
+            If ListObjSelect Is Nothing OrElse ListObjSelect(0) = "" Then Exit Sub
 
             Dim obj As LMHypKernelWrp10.CLMObject
             m_kernel.GetObjectFromName(ListObjSelect(0), obj)
@@ -485,7 +485,7 @@ Partial Public Class FormDocument
     Sub C1CmdNextLink_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles C1CmdNextLink.Click
         Dim ListObjSelect() As String
         m_kernel.GetListNameSelect(ListObjSelect)
-        If ListObjSelect.Length = 0 Then Exit Sub
+        If ListObjSelect Is Nothing OrElse ListObjSelect.Length = 0 Then Exit Sub
 
         Dim obj As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
