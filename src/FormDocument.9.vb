@@ -39,6 +39,8 @@ Partial Public Class FormDocument
             m_kernel.GetObjectFromName(item, edtCurSel)
             If edtCurSel.dllname <> "LMPAGE.DLL" Then
                 edtCurSel.GetChildsName(allAncestors)
+            Else
+                allAncestors = New String() {}
             End If
             If bReadFirst = False Or edtCurSel.XRelativeToPage < itemX Then
                 itemX = edtCurSel.XRelativeToPage
