@@ -69,6 +69,7 @@ Partial Class FormDomainLogin
         Me.Button1.Size = New System.Drawing.Size(75, 23)
         Me.Button1.TabIndex = 4
         Me.Button1.Text = "OK"
+        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
@@ -78,6 +79,7 @@ Partial Class FormDomainLogin
         Me.Button2.Size = New System.Drawing.Size(75, 23)
         Me.Button2.TabIndex = 5
         Me.Button2.Text = "Cancel"
+        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Button2.UseVisualStyleBackColor = True
         '
         'FormDomainLogin
