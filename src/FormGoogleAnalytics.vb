@@ -40,7 +40,9 @@ Public Class FormGoogleAnalytics
         m_blnInitDone = True
     End Sub
     Private Sub FormGoogleAnalytiques_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        ButCancel_Click(Nothing, Nothing)
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then
+            ButCancel_Click(Nothing, Nothing)
+        End If
     End Sub
     Private Sub ButOK_Click(sender As Object, e As EventArgs) Handles ButOK.Click
         SaveWindowState()
@@ -85,6 +87,7 @@ Public Class FormGoogleAnalytics
             regkey.SetValue("X", Location.X)
             regkey.SetValue("Y", Location.Y)
         End If
+        regkey.Close()
     End Function
     Public Function LoadWindowState()
         If m_kernel Is Nothing Then Exit Function
@@ -107,7 +110,9 @@ Public Class FormGoogleAnalytics
         End If
         Me.StartPosition = regkey.GetValue("StartPosition", FormStartPosition.CenterParent)
         Me.Location = New System.Drawing.Point(regkey.GetValue("X", Me.Location.X), regkey.GetValue("Y", Me.Location.Y))
+        Me.Size = New System.Drawing.Size(regkey.GetValue("Width", Me.Width), regkey.GetValue("Height", Me.Height))
         Me.WindowState = regkey.GetValue("WindowState", FormWindowState.Normal)
+        regkey.Close()
         m_loadingReg = False
     End Function
 #End Region
