@@ -54,7 +54,13 @@ Public Class FormInstanceHunter
         Dim processes As IEnumerable(Of Process) = (From p As Process In Process.GetProcesses
                                        Where p.ProcessName.StartsWith(startWithWord) AndAlso p.Id <> currP.Id)
         For Each instance In processes
-            instance.Kill()
+            Try
+                instance.Kill()
+            Catch ex As System.ComponentModel.Win32Exception
+                ' Access denied or the process is already ending; go on with the rest.
+            Catch ex As InvalidOperationException
+                ' The process has already exited.
+            End Try
         Next
 
     End Sub
