@@ -19,7 +19,9 @@ Public Class FormLoad
         ' and Mid keeps "C:\App\".
         Dim dummy2 As Object = Mid(Application.ExecutablePath, 1, dummy1) + "logo mobile.jpg"
         If (ismobile) Then
-            PictureBox1.Image = Image.FromFile(dummy2)
+            Using img As Image = Image.FromFile(dummy2)
+                PictureBox1.Image = New Bitmap(img)
+            End Using
 
         End If
 
