@@ -93,20 +93,26 @@ Partial Public Class FormUpdateService
             Dim charBuffer As Char() = New [Char](1024) {}
             Dim count As Integer = requestState.StreamDecode.GetChars(requestState.BufferRead, 0, read, charBuffer, 0)
             Dim str As [String] = New [String](charBuffer, 0, count)
-            requestState.RequestData.Append(Encoding.ASCII.GetString(requestState.BufferRead, 0, read))
+            requestState.RequestData.Append(str)
             Dim asynchronousResult As IAsyncResult = responseStream.BeginRead(requestState.BufferRead, 0, 1024, New AsyncCallback(AddressOf ReadCallBack), requestState)
             Return
         Else
             If requestState.RequestData.Length > 1 Then
                 Dim stringContent As String
                 stringContent = requestState.RequestData.ToString()
-                array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
-                If array Is Nothing Then
-                    Return
-                End If
-                If array("success") Then
-                    RaiseEvent ShowUpdate()
-                End If
+                Try
+                    array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
+                    If array Is Nothing Then
+                        responseStream.Close()
+                        allDone.Set()
+                        Return
+                    End If
+                    If array("success") Then
+                        RaiseEvent ShowUpdate()
+                    End If
+                Catch
+                    'do nothing
+                End Try
             End If
             responseStream.Close()
             allDone.Set()
