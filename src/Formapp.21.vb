@@ -631,6 +631,7 @@ Partial Public Class FormApp
     Private Sub ribSelectAddToParent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribSelectAddToNewPanel.Click, ribSelectAddToParent.Click
         Dim childForm As FormDocument
         childForm = Me.ActiveMdiChild
+        If childForm Is Nothing Then Exit Sub
         childForm.AddObjectsInNewPanel()
     End Sub
     Private Sub ribSelectAddToParent_MouseOverChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribSelectAddToParent.MouseOverChanged
@@ -756,11 +757,14 @@ Partial Public Class FormApp
         If m_updatetoolbar Then Exit Sub
         Dim childForm As FormDocument
         childForm = Me.ActiveMdiChild
+        If childForm Is Nothing Then Exit Sub
         Dim listSel() As String
         Dim obj As LMHypKernelWrp10.CLMObject
         Dim state As String
         childForm.m_kernel.GetListNameSelect(listSel)
+        If listSel Is Nothing Then Exit Sub
         childForm.m_kernel.GetObjectFromName(listSel(0), obj)
+        If obj Is Nothing Then Exit Sub
         obj.GetTextToolbarState(3, state)
         If state = "1" Then
             state = "0"
@@ -778,11 +782,14 @@ Partial Public Class FormApp
         If m_updatetoolbar Then Exit Sub
         Dim childForm As FormDocument
         childForm = Me.ActiveMdiChild
+        If childForm Is Nothing Then Exit Sub
         Dim listSel() As String
         Dim obj As LMHypKernelWrp10.CLMObject
         Dim state As String
         childForm.m_kernel.GetListNameSelect(listSel)
+        If listSel Is Nothing Then Exit Sub
         childForm.m_kernel.GetObjectFromName(listSel(0), obj)
+        If obj Is Nothing Then Exit Sub
         obj.GetTextToolbarState(2, state)
         If state = "1" Then
             state = "0"
