@@ -663,11 +663,13 @@ Public Class LMElementTreeNode
     Private _lastMouseDown As DateTime = DateTime.Now
     Protected Overrides Sub OnBeforeExpand(ByVal e As TreeViewCancelEventArgs)
         e.Cancel = _preventExpandCollapse
+        MyBase.OnBeforeExpand(e)
         _preventExpandCollapse = False
     End Sub
 
     Protected Overrides Sub OnBeforeCollapse(ByVal e As TreeViewCancelEventArgs)
         e.Cancel = _preventExpandCollapse
+        MyBase.OnBeforeCollapse(e)
         _preventExpandCollapse = False
     End Sub
 
@@ -710,6 +712,7 @@ Public Class LMElementTreeNode
     End Sub
 
     Protected Overrides Sub OnLeave(e As EventArgs)
+        MyBase.OnLeave(e)
         If m_ignoreLosFocus Then
             Return
         End If
