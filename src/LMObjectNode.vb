@@ -133,10 +133,15 @@ Public Class LMObjectNode
         ' Example: level 2, normal mode, parent not the root gives 50, thumbX 130, text starts at
         ' 130+5+36 = 171 plus the measured width.
         textIndent = (Me.GetLevel * GetIndentation(groupMode))
-        If Parent Is GetRootNode() Then
+        If Parent Is GetRootNode() And (m_tree.m_isgroup(m_idx) = 0) Then
             thumbX = textIndent
         Else
-            thumbX = textIndent + 80
+            If groupMode Then
+                thumbX = textIndent + 55
+            Else
+                thumbX = textIndent + 80
+            End If
+            If m_kernel.isjQueryMobileVersion Then thumbX -= 25
         End If
         textIndent = thumbX + 5
         textIndent += width + 4
@@ -149,6 +154,9 @@ Public Class LMObjectNode
             End If
         End If
         textWidth += textIndent
+        graph.Dispose()
+        textFont.Dispose()
+        xtraInfoFont.Dispose()
         Return textWidth
     End Function
 
@@ -251,6 +259,7 @@ Public Class LMObjectNode
                     ' The tree cache keeps its own handle made by GetHbitmap. The retry below
                     ' loads from the thumbnail handle itself.
                     m_tree.m_hbitmaps(m_idx) = btp.GetHbitmap
+                    btp.Dispose()
                 Else
                     ' A zero thumbnail is stored as 0, so the next uncached read asks the object
                     ' again.
@@ -483,27 +492,37 @@ Public Class LMObjectNode
             ' The master of a multi-selection gets the darker blue, with a black border while the
             ' kernel reports a selection.
             If m_tree.m_names(m_idx) = selectionP AndAlso selectionG.Count > 1 Then
-                graf.FillRectangle(New SolidBrush(Color.FromArgb(25, 139, 252)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                Using fillBrush As New SolidBrush(Color.FromArgb(25, 139, 252))
+                    graf.FillRectangle(fillBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                End Using
                 If m_kernel.GetNSelect > 0 Then
                     graf.DrawRectangle(Pens.Black, bounds.X, bounds.Y, bounds.Width - 1, bounds.Height - 1)
                 End If
             Else
                 'bleu clair
-                graf.FillRectangle(New SolidBrush(Color.FromArgb(76, 164, 252)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                Using fillBrush As New SolidBrush(Color.FromArgb(76, 164, 252))
+                    graf.FillRectangle(fillBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                End Using
             End If
             textColor = SystemColors.HighlightText
         Else
             If m_tree.m_isgroup(m_idx) Then
-                graf.FillRectangle(New SolidBrush(Color.FromArgb(255, 255, 225)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
-                graf.DrawLine(New Pen(Color.FromArgb(128, 128, 112)), bounds.X, bounds.Y, bounds.X + bounds.Width, bounds.Y)
-                graf.DrawLine(New Pen(Color.FromArgb(128, 128, 112)), bounds.X, bounds.Y + bounds.Height - 1, bounds.X + bounds.Width, bounds.Y + bounds.Height - 1)
+                Using fillBrush As New SolidBrush(Color.FromArgb(255, 255, 225))
+                    graf.FillRectangle(fillBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                End Using
+                Using linePen As New Pen(Color.FromArgb(128, 128, 112))
+                    graf.DrawLine(linePen, bounds.X, bounds.Y, bounds.X + bounds.Width, bounds.Y)
+                    graf.DrawLine(linePen, bounds.X, bounds.Y + bounds.Height - 1, bounds.X + bounds.Width, bounds.Y + bounds.Height - 1)
+                End Using
             Else
                 If pair Then
                     'blanc
                     graf.FillRectangle(Brushes.White, bounds.X, bounds.Y, bounds.Width, bounds.Height)
                 Else
                     'teinte
-                    graf.FillRectangle(New SolidBrush(Color.FromArgb(239, 246, 253)), bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                    Using fillBrush As New SolidBrush(Color.FromArgb(239, 246, 253))
+                        graf.FillRectangle(fillBrush, bounds.X, bounds.Y, bounds.Width, bounds.Height)
+                    End Using
                 End If
             End If
             textColor = SystemColors.WindowText
@@ -523,6 +542,7 @@ Public Class LMObjectNode
             thumbBounds = New Rectangle(textIndent, thumbY, width, width)
             bitmap = Me.bmp
             If bitmap IsNot Nothing Then graf.DrawImage(bitmap, thumbBounds, 0, 0, bitmap.Width, bitmap.Height, GraphicsUnit.Pixel)
+            If bitmap IsNot Nothing Then bitmap.Dispose()
         Else
             width = 0
         End If
@@ -541,7 +561,7 @@ Public Class LMObjectNode
             n = Me.Text
             If matching Then
                 graf.FillRectangle(Brushes.Red, New Rectangle(textIndent - 3, thumbY + 1, vectorSize.Width + 6, vectorSize.Height + 1))
-                graf.DrawString(n, textFont, New SolidBrush(Color.White), textIndent, thumbY)
+                graf.DrawString(n, textFont, Brushes.White, textIndent, thumbY)
             Else
                 graf.DrawString(n, textFont, textBrush, textIndent, thumbY)
             End If
@@ -551,6 +571,7 @@ Public Class LMObjectNode
         Else
             If m_tree.m_isgroup(m_idx) Then
                 thumbY = bounds.Y + 1
+                textFont.Dispose()
                 textFont = New Font(m_kernel.GetEditFont, 9.0F, FontStyle.Bold)
             Else
                 thumbY = bounds.Y + 10
@@ -558,11 +579,14 @@ Public Class LMObjectNode
             n = Me.Text
             If matching Then
                 graf.FillRectangle(Brushes.Red, New Rectangle(textIndent - 3, thumbY + 1, vectorSize.Width + 6, vectorSize.Height + 1))
-                graf.DrawString(n, textFont, New SolidBrush(Color.White), textIndent, thumbY)
+                graf.DrawString(n, textFont, Brushes.White, textIndent, thumbY)
             Else
                 graf.DrawString(n, textFont, textBrush, textIndent, thumbY)
             End If
         End If
+        textFont.Dispose()
+        xtraInfoFont.Dispose()
+        textBrush.Dispose()
 
         If Not groupMode Then
             Dim pen As Object = New Pen(Color.FromArgb(193, 193, 193), 1)
@@ -594,6 +618,7 @@ Public Class LMObjectNode
                 End If
                 currentNode = currentNode.Parent
             End While
+            pen.Dispose()
         End If
 
         Dim wrapper As Integer = m_tree.m_isgroup(m_idx)
