@@ -115,6 +115,7 @@ Public Class UCObjectTree
             If m_bmp IsNot Nothing Then
                 g.DrawImage(m_bmp, 0, 0)
             End If
+            g.Dispose()
         Else
             SCTree.DefWndProc(m)
         End If
@@ -246,6 +247,7 @@ Public Class UCObjectTree
         Control.CheckForIllegalCrossThreadCalls = False
 
         AddHandler worker.DoWork, Sub(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+                                      Me.Invoke(New MethodInvoker(Sub()
                                       Try
                                           If mode <> ThumbnailRefreshOptions.None Then
                                               Dim namesel() As String = Nothing
@@ -264,6 +266,7 @@ Public Class UCObjectTree
                                       Catch ex As Exception
 
                                       End Try
+                                      End Sub))
                                   End Sub
         ' Once the background pass ends, the flags are cleared and the synchronous refresh runs
         ' again, so one more full pass always follows the background work.
@@ -331,6 +334,14 @@ Public Class UCObjectTree
             m_kernel.GetListObjectNameTree(m_names, m_checksedit, m_checkslock, m_hbitmaps, w, h, m_parents, m_groupnames, m_isgroup)
 
 
+            ' Returning here leaves the previous tree and node list as they were, because they are
+            ' only cleared further down.
+            If m_names Is Nothing Then
+                MsgBox(m_ResMan.GetString("RES_CORRUPTPAGE") & vbCrLf & vbCrLf & m_kernel.GetCurrentPageFilename(), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
+                Return
+
+            End If
+
             Dim i As Integer
             ' Each non-zero kernel handle is replaced by a new handle from GetHbitmap on a GDI+
             ' copy. A zero entry means no thumbnail and is left unchanged.
@@ -340,14 +351,6 @@ Public Class UCObjectTree
                     m_hbitmaps(i) = CType(b.GetHbitmap(), Integer)
                 End If
             Next i
-
-            ' Returning here leaves the previous tree and node list as they were, because they are
-            ' only cleared further down.
-            If m_names Is Nothing Then
-                MsgBox(m_ResMan.GetString("RES_CORRUPTPAGE") & vbCrLf & vbCrLf & m_kernel.GetCurrentPageFilename(), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
-                Return
-
-            End If
 
 
             m_kernel.GetObjectFromName(m_names(0), m_objetPage)
@@ -832,7 +835,9 @@ Public Class UCObjectTree
 
 
                         'Expand the node
-                        ExpandNodeBranch(namesel(0))
+                        If ExpandNodeBranch(namesel(0)) Is Nothing Then
+                            Exit While
+                        End If
 
                     End If
                 End While
@@ -859,7 +864,7 @@ Public Class UCObjectTree
                     'coz there is multiple selection, at least switch
                     namesel(0) = n.Text
                     namesel(j) = s
-                    Dim namesel1(0 To namesel.Count) As String
+                    Dim namesel1(0 To namesel.Count - 1) As String
 
                     Dim k As Integer
                     For k = 0 To namesel.Count - 1
@@ -922,9 +927,9 @@ Public Class UCObjectTree
             If (isVisible) Then
                 Dim current As LMObjectNode = CType(node.Parent, LMObjectNode)
                 ' Showing a node also shows every ancestor up to the node whose Text is PAGE (any
-                ' case), so a shown node never stays under a hidden parent. The walk depends on
-                ' such an ancestor existing.
-                While current.Text.ToUpper() <> "PAGE"
+                ' case), so a shown node never stays under a hidden parent. Without such an
+                ' ancestor the walk stops below the hidden root.
+                While current IsNot Nothing AndAlso current IsNot m_rootNode AndAlso current.Text.ToUpper() <> "PAGE"
                     current.IsVisible = isVisible
                     PaintSingleNode(current, False)
                     current = (CType(current.Parent, LMObjectNode))
