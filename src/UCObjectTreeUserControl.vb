@@ -110,8 +110,8 @@ Public Class UCObjectTreeUserControl
     End Sub
 
     ''' <summary>
-    ''' Only one background refresh runs at a time. RunWorkerCompleted clears m_refreshAgain without
-    ''' reading it, so a request made during a run leads to no further refresh.
+    ''' Only one background refresh runs at a time. A request made during a run sets m_refreshAgain,
+    ''' and RunWorkerCompleted then starts one more full refresh.
     ''' </summary>
     Dim m_isCurrentlyRefreshing As Boolean = False
     Dim m_refreshAgain As Boolean = False
@@ -129,13 +129,17 @@ Public Class UCObjectTreeUserControl
         ' completion handler still resets both flags.
         AddHandler worker.DoWork, Sub(sender, e)
                                       Try
-                                          RefreshVisibleNodes(mode, selectionsOnly)
+                                          Me.Invoke(Sub() RefreshVisibleNodes(mode, selectionsOnly))
                                       Catch exception As Exception
                                       End Try
                                   End Sub
         AddHandler worker.RunWorkerCompleted, Sub(sender, e)
+                                                  Dim again As Boolean = m_refreshAgain
                                                   m_refreshAgain = False
                                                   m_isCurrentlyRefreshing = False
+                                                  If again Then
+                                                      RefreshVisibleNodesAsync(ThumbnailRefreshOptions.AllItems, selectionsOnly)
+                                                  End If
                                               End Sub
         worker.RunWorkerAsync()
     End Sub
