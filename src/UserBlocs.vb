@@ -143,6 +143,7 @@ Public Class UserBlocs
             bmpi.Clear()
             bmpi = Nothing
             gr.DrawRectangle(Pens.Black, 0, 0, 199, 199)
+            gr.Dispose()
 
             'ajoute l'image
             lv.LargeImageList.Images.Add(dir, bitmap)
@@ -273,12 +274,15 @@ Public Class UserBlocs
             slg = Path.Combine(item.Tag.dir, "meta.txt")
             Dim inputfichier As Integer = FreeFile()
             FileOpen(inputfichier, slg, OpenMode.Binary, OpenAccess.Read, OpenShare.LockWrite)
-            Dim st As String
-            LineInput(inputfichier)
-            LineInput(inputfichier)
-            LineInput(inputfichier)
-            st = LineInput(inputfichier)
-            FileClose(inputfichier)
+            Dim st As String = ""
+            Try
+                LineInput(inputfichier)
+                LineInput(inputfichier)
+                LineInput(inputfichier)
+                st = LineInput(inputfichier)
+            Finally
+                FileClose(inputfichier)
+            End Try
             tab = st.Split(" ")
             ' Split is on single spaces, so extra spaces change the count and the values are then
             ' left as they were.
