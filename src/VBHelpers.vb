@@ -126,7 +126,7 @@ Friend Module VBHelpers
             browser = key.GetValue(Nothing).ToString.ToLower.Replace("""", "")
             ' Drops the arguments after the last .exe: "c:\apps\web.exe" -url %1 loses its quotes
             ' above, .exe starts at 11, so the first 15 characters c:\apps\web.exe are kept.
-            If Not browser.EndsWith("exe") Then
+            If Not browser.EndsWith("exe") AndAlso browser.LastIndexOf(".exe") >= 0 Then
                 browser = browser.Substring(0, browser.LastIndexOf(".exe") + 4)
             End If
 
