@@ -24,12 +24,13 @@ Public Class XCopyProgress
    End Sub
 
    Private Sub panFilename_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles panFilename.Paint
-      Dim SF As New StringFormat(StringFormatFlags.NoWrap)
+      Using SF As New StringFormat(StringFormatFlags.NoWrap), textBrush As New SolidBrush(Label1.ForeColor)
       ' Shortens long paths in the middle so the file name stays visible.
       SF.Trimming = StringTrimming.EllipsisPath
       e.Graphics.DrawString(m_filename,Label1.Font, _
-                            New SolidBrush(Label1.ForeColor), _
+                            textBrush, _
                             New RectangleF(0, 0, panFilename.Width, panFilename.Height), _
                             SF)
+      End Using
    End Sub
 End Class
