@@ -4,6 +4,7 @@ Imports System.IO
 Public Class BackupManager
     Dim m_frmProg As XCopyProgress
     Dim m_parentForm As System.Windows.Forms.Form
+    Dim m_dstRoot As String
 
     Public Sub New(parentForm As System.Windows.Forms.Form)
         MyBase.New()
@@ -27,16 +28,18 @@ Public Class BackupManager
         m_frmProg = New XCopyProgress
         ' XCopyBranch reads m_frmProg, so the form must exist before it runs.
         m_frmProg.Show(m_parentForm)
+        Try
+            'Copy the base path to this folder
+            m_dstRoot = fiTo.DirectoryName
+            XCopyBranch(fiFrom.DirectoryName, fiTo.DirectoryName)
 
-        'Copy the base path to this folder
-        XCopyBranch(fiFrom.DirectoryName, fiTo.DirectoryName)
-
-        'We'll return true if the user *didn't* cancel
-        SaveAs = Not m_frmProg.UserCancelled
-
-        'Done with the progress form
-        m_frmProg.Close()
-        m_frmProg = Nothing
+            'We'll return true if the user *didn't* cancel
+            SaveAs = Not m_frmProg.UserCancelled
+        Finally
+            'Done with the progress form
+            m_frmProg.Close()
+            m_frmProg = Nothing
+        End Try
 
         'Because we have been assuming that the destination is a FILE, while XCopyBranch deals with folders
         'we need to rename the file we just copied to match the user's file suggestion
@@ -44,7 +47,10 @@ Public Class BackupManager
         Dim fiNewFile As New System.IO.FileInfo(Path.Combine(fiTo.DirectoryName, fiFrom.Name))
         ' Example: C:\A\site.prj to D:\B\copy.prj copies C:\A into D:\B, then moves D:\B\site.prj
         ' to D:\B\copy.prj. This also runs after a cancel.
-        If fiNewFile.Exists AndAlso fiNewFile.FullName <> destFile Then fiNewFile.MoveTo(destFile)
+        If fiNewFile.Exists AndAlso fiNewFile.FullName <> fiTo.FullName Then
+            If File.Exists(destFile) Then File.Delete(destFile)
+            fiNewFile.MoveTo(destFile)
+        End If
     End Function
 
     ''' <summary>
@@ -104,6 +110,7 @@ Public Class BackupManager
 
         For Each diSub As DirectoryInfo In diSrc.GetDirectories
             ' Subfolders are handled after this folder's files, depth first.
+            If String.Equals(diSub.FullName, m_dstRoot, StringComparison.OrdinalIgnoreCase) Then Continue For
             result += XCopyBranch(diSub.FullName, Path.Combine(dst, diSub.Name))
         Next
         Return result
