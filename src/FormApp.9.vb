@@ -549,6 +549,7 @@ Partial Public Class FormApp
                         form.m_kernel.GetObjectFromName(name, selObject)
                         If selObject Is Nothing Then
                             visibilityChild = False
+                            Exit For
                         End If
                         If selObject.HasAutoHeight <> 1 Then
                             visibleautoheight = False
@@ -623,6 +624,7 @@ Partial Public Class FormApp
                         ' relative alignment support, or every flag has already gone false.
                         If Not AllCanModify Or (llinebreakvisible = False AndAlso notexttoolbar = True AndAlso lfloatvisible = False AndAlso lfloathvisible = False AndAlso lclearvisible = False) Then Exit For
                         form.m_kernel.GetObjectFromName(name, selObject)
+                        If selObject Is Nothing Then AllCanModify = False : Exit For
                         parentobject = CType(selObject.GetParentObject, CLMObject)
 
                         If selObject.NeedRelativeAlignmentToolbar = 0 Then
@@ -695,10 +697,10 @@ Partial Public Class FormApp
 
                     Dim parentObject As CLMObject = Nothing
 
-                    parentObject = CType(selObject.GetParentObject, CLMObject)
                     If selObject Is Nothing Then
                         visibilityChild = False
                     Else
+                        parentObject = CType(selObject.GetParentObject, CLMObject)
                         ' Any nonzero IsDockInParentAllowed shows the group, but only the value 1
                         ' enables it. Any other nonzero value shows the group disabled.
                         visibilityChild = selObject.IsDockInParentAllowed <> 0
