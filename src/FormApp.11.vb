@@ -551,6 +551,7 @@ Partial Public Class FormApp
          C1CmdRefreshObjects.Enabled = CanRegenerate
 
          If kernel.GetNSelect() = 1 Then
+            C1CmdFollowLink.Enabled = False
             Dim nameSelLink() As String
             kernel.GetListNameSelect(nameSelLink)
             If nameSelLink(0) <> "" Then
@@ -562,7 +563,6 @@ Partial Public Class FormApp
                      Dim LMB0 As LMHypKernelWrp10.CLMBranch
                      LMO0.GetBranch(0, LMB0)
                      If Not LMB0 Is Nothing Then
-                        ' If branch 0 is missing, C1CmdFollowLink keeps its previous state.
                         If LMB0.LinkTo.ToUpper.EndsWith(".PAG") Then
                            C1CmdFollowLink.Enabled = True
                         Else
