@@ -717,6 +717,7 @@ ehImageItem_Click:
         frm.m_Version = Me.ProductVersion
         frm.m_ServicePack = "0"
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub DidactItem_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles C1CmdDidact.Click
