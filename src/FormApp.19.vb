@@ -61,22 +61,23 @@ Partial Public Class FormApp
         coeff = ps.r(1) * 0.3 + ps.g(1) * 0.59 + ps.b(1) * 0.11
         col = Color.FromArgb(coeff, coeff, coeff)
 
-        gs = New System.Drawing.SolidBrush(col)
+        gs.Dispose() : gs = New System.Drawing.SolidBrush(col)
         gfx.FillRectangle(gs, 22, 0, 10, 21)
 
         'forecolor top right rectangle
         coeff = ps.r(2) * 0.3 + ps.g(2) * 0.59 + ps.b(2) * 0.11
         col = Color.FromArgb(coeff, coeff, coeff)
 
-        gs = New System.Drawing.SolidBrush(col)
+        gs.Dispose() : gs = New System.Drawing.SolidBrush(col)
         gfx.FillRectangle(gs, 22, 22, 10, 5)
 
         'linkcolor top right rectangle
         coeff = ps.r(3) * 0.3 + ps.g(3) * 0.59 + ps.b(3) * 0.11
         col = Color.FromArgb(coeff, coeff, coeff)
 
-        gs = New System.Drawing.SolidBrush(col)
+        gs.Dispose() : gs = New System.Drawing.SolidBrush(col)
         gfx.FillRectangle(gs, 22, 27, 10, 5)
+        gs.Dispose() : gfx.Dispose()
 
         Return bmpImage
 
@@ -96,16 +97,17 @@ Partial Public Class FormApp
         gfx.FillRectangle(myBrush, 0, 0, 32, 48)
 
         'backcolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         gfx.FillRectangle(myBrush, 33, 0, 15, 32)
 
         'forecolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         gfx.FillRectangle(myBrush, 33, 33, 15, 7)
 
         'linkcolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         gfx.FillRectangle(myBrush, 33, 41, 15, 7)
+        myBrush.Dispose() : gfx.Dispose()
 
         Return bmpImage
 
@@ -125,16 +127,17 @@ Partial Public Class FormApp
         gfx.FillRectangle(myBrush, 0, 0, 66, 100)
 
         'backcolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(1), ps.g(1), ps.b(1)))
         gfx.FillRectangle(myBrush, 67, 0, 31, 66)
 
         'forecolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(2), ps.g(2), ps.b(2)))
         gfx.FillRectangle(myBrush, 67, 67, 31, 15)
 
         'linkcolor top right rectangle
-        myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
+        myBrush.Dispose() : myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(ps.r(3), ps.g(3), ps.b(3)))
         gfx.FillRectangle(myBrush, 67, 85, 31, 15)
+        myBrush.Dispose() : gfx.Dispose()
 
         Return bmpImage
 
