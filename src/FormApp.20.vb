@@ -234,8 +234,10 @@ Partial Public Class FormApp
             Dim g = Graphics.FromImage(bm)
             Dim rrect = New Drawing2D.GraphicsPath
             Me.AddRoundRect(rrect, 0, 0, 254, 254, 15)
-            g.FillPath(New System.Drawing.SolidBrush(Color.FromArgb(239, 246, 253)), rrect)
-            g.DrawPath(New System.Drawing.Pen(Color.FromArgb(139, 160, 188)), rrect)
+            Using fillBrush As New SolidBrush(Color.FromArgb(239, 246, 253)), framePen As New Pen(Color.FromArgb(139, 160, 188))
+                g.FillPath(fillBrush, rrect)
+                g.DrawPath(framePen, rrect)
+            End Using
 
             ' A picture that fails to draw leaves an empty frame, but the project is still listed.
             Try
@@ -245,6 +247,8 @@ Partial Public Class FormApp
             Catch ex As Exception
 
             End Try
+            g.Dispose()
+            rrect.Dispose()
             ImageListBrowse.Images.Add(bm)
 
             Dim finfo As New FileInfo(project)
