@@ -652,6 +652,7 @@ Partial Public Class FormApp
         Dim objSel As String()
         ' At least one object must be selected. Only the first selected object receives the event.
         doc.m_kernel.GetListNameSelect(objSel)
+        If objSel Is Nothing Then Exit Sub
 
         Dim obj As CLMObject
         doc.m_kernel.GetObjectFromName(objSel(0), obj)
