@@ -607,6 +607,7 @@ Partial Public Class FormApp
                     ' Centering goes ahead only on a Yes answer. Any other result leaves the
                     ' document unchanged.
                     applyCentering = (dykCenter.ShowDialog(Me) = System.Windows.Forms.DialogResult.Yes)
+                    dykCenter.Dispose()
                 End If
             End If
 
@@ -855,6 +856,7 @@ Partial Public Class FormApp
         If m_updatetoolbar = True Then Exit Sub
 
         Dim fdoc As FormDocument = Me.ActiveMdiChild
+        If fdoc Is Nothing Then Exit Sub
 
         fdoc.AddSelectionToHigherContainerElement()
 
