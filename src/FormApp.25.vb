@@ -172,11 +172,14 @@ Partial Public Class FormApp
         If m_updatetoolbar Then Exit Sub
         Dim childForm As FormDocument
         childForm = Me.ActiveMdiChild
+        If childForm Is Nothing Then Exit Sub
         Dim listSel() As String
         Dim obj As LMHypKernelWrp10.CLMObject
         Dim state As String
         childForm.m_kernel.GetListNameSelect(listSel)
+        If listSel Is Nothing Then Exit Sub
         childForm.m_kernel.GetObjectFromName(listSel(0), obj)
+        If obj Is Nothing Then Exit Sub
         obj.GetTextToolbarState(1, state)
         If state = "1" Then
             state = "0"
@@ -315,6 +318,7 @@ Partial Public Class FormApp
             br = New SolidBrush(System.Drawing.Color.FromArgb(fontColor.r, fontColor.g, fontColor.b))
             g.FillRectangle(Brushes.Black, e.Bounds.X + 1, e.Bounds.Y + 1, 30, 13)
             g.FillRectangle(br, e.Bounds.X + 2, e.Bounds.Y + 2, 28, 11)
+            br.Dispose()
 
         Catch expre As Exception
             MsgBox(expre.Message)
@@ -333,7 +337,9 @@ Partial Public Class FormApp
             If ribTextColorCombo.Enabled Then
                 g.FillRectangle(Brushes.AliceBlue, rectangle)
             Else
-                g.FillRectangle(New SolidBrush(Color.FromArgb(255, 229, 239, 250)), rectangle)
+                Using bDisabled As New SolidBrush(Color.FromArgb(255, 229, 239, 250))
+                    g.FillRectangle(bDisabled, rectangle)
+                End Using
             End If
 
             Dim fontColor As TextColor
@@ -349,6 +355,7 @@ Partial Public Class FormApp
             End If
 
             g.FillRectangle(bColor, rectangle.X + 4, rectangle.Y + 4, WM_PAINT, rectangle.Height - 8)
+            If bColor IsNot Brushes.Gray Then bColor.Dispose()
             g.DrawRectangle(Pens.Black, rectangle.X + 3, rectangle.Y + 3, 16, rectangle.Height - 7)
 
         Catch expre As Exception
