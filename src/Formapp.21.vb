@@ -304,6 +304,7 @@ Partial Public Class FormApp
         End With
         myForm = New FormGoogleAnalytics(childForm.m_project, k)
         myForm.ShowDialog()
+        myForm.Dispose()
     End Sub
     Public Sub ribWebHeaders_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribWebHeaders.Click
         Dim myForm As FormTagHn
