@@ -125,7 +125,7 @@ Partial Public Class FormDocument
         ' geometry below.
         m_kernel.GetExtentSelection(x1, y1, x2, y2)
         m_kernel.GetListNameSelect(id)
-        If id.Count <= 0 Then Exit Sub
+        If id Is Nothing OrElse id.Count <= 0 Then Exit Sub
 
         Dim l_listobjs(id.Count - 1) As LMHypKernelWrp10.CLMObject
 
