@@ -511,10 +511,12 @@ Partial Public Class FormDocument
 
             Dim uc As Object
             ' The control is late-bound as Object, so butFNSelUp_Click is resolved at run time.
-            ' Any exception in this block is swallowed.
+            ' Any exception in this block is swallowed; the undo mark is closed all the same.
             uc = m_formapp.m_UcElement.TabControl1.TabPages(0).Controls(0)
             If uc IsNot Nothing Then uc.butFNSelUp_Click(Nothing, Nothing)
+        Catch
 
+        Finally
             ' The video ribbon button is released once the object is in place.
             m_formapp.ribObjVideo.Pressed = False
             m_formapp.ribObjVideo.Invalidate()
@@ -522,8 +524,6 @@ Partial Public Class FormDocument
             m_formapp.ribObjVideo.Refresh()
 
             m_kernel.UndoPropertyMarkEnd(False)
-        Catch
-
         End Try
     End Sub
 
