@@ -25,6 +25,7 @@ Partial Public Class FormDocument
         End If
 
         m_kernel.GetListNameSelect(listSelection)
+        If listSelection Is Nothing Then Exit Sub
         Dim itemX As Integer = 0
         Dim itemW As Integer = 0
         Dim itemY As Integer = 0
