@@ -443,9 +443,8 @@ Public Class ClassProcessWebFiles
         ' folders survives this run. An empty root can itself be deleted.
         If finfos.Length = 0 And sdirs.Length = 0 Then
             Try
-                ' Failed deletes are counted as well.
-                m_countautodeletefolders = m_countautodeletefolders + 1
                 startdir.Delete()
+                m_countautodeletefolders = m_countautodeletefolders + 1
             Catch e As Exception
             End Try
 
