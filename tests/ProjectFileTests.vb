@@ -13,6 +13,8 @@ Public Class ProjectFileTests
         File.WriteAllText(Path.Combine(src, "site.lwc"), "project")
         Directory.CreateDirectory(Path.Combine(src, "Web"))
         File.WriteAllText(Path.Combine(src, "Web", "index.pag"), "PAGE {")
+        ' An older copy.lwc already there is replaced.
+        File.WriteAllText(Path.Combine(dst, "copy.lwc"), "older")
         Using owner As New Form()
             Dim ok As Boolean = New DalriTia.BackupManager(owner).SaveAs(Path.Combine(src, "site.lwc"), Path.Combine(dst, "copy.lwc"))
             Assert.True(ok)

@@ -225,8 +225,14 @@ Public Class WebTests
     <Fact>
     Public Sub SiteOptimisationListsAndDeletesUnusedFilesAndEmptyFolders()
         Dim listed As New List(Of String)
+        Dim cleanUpListed As List(Of String) = Nothing
         Dim tm As Timer = Answer(Sub(f)
                                      If MessageText(f) IsNot Nothing Then ClickButton(f, "Yes") : Return
+                                     Dim fc As DalriTia.FormSiteOptimazation = TryCast(f, DalriTia.FormSiteOptimazation)
+                                     If fc IsNot Nothing AndAlso fc.ProgressBar1.Style = ProgressBarStyle.Blocks Then
+                                         cleanUpListed = fc.ListFiles.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList()
+                                         fc.Close()
+                                     End If
                                      Dim fo As DalriTia.FormSiteOptimazationNew = TryCast(f, DalriTia.FormSiteOptimazationNew)
                                      If fo Is Nothing Then Return
                                      If listed.Count = 0 And fo.butDelete.Enabled Then
@@ -252,6 +258,11 @@ Public Class WebTests
             Assert.False(File.Exists(Path.Combine(web, "img", "orphan.png")))
             Assert.True(File.Exists(Path.Combine(web, "img", "used.png")))
             Assert.False(Directory.Exists(Path.Combine(web, "empty")))
+            ' The clean-up command keeps a picture that a style sheet names in its very last characters.
+            File.WriteAllText(Path.Combine(web, "style.css"), "body { background: url(./img/bg.png)")
+            File.WriteAllText(Path.Combine(web, "img", "bg.png"), "x")
+            app.C1CmdCleanUp.PerformClick()
+            Assert.DoesNotContain(cleanUpListed, Function(n) n.Contains("bg.png"))
         Finally
             tm.Stop()
             CloseApp(app)
