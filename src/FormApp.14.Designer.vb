@@ -243,7 +243,7 @@ Partial Public Class FormApp
         Me.ribTextColorCombo.Editable = False
         Me.ribTextColorCombo.FormattingEnabled = False
         Me.ribTextColorCombo.Id = "33473643-9329-404a-82fa-c375c1f42159"
-        Me.ribTextColorCombo.ItemHeight = WM_PAINT
+        Me.ribTextColorCombo.ItemHeight = 15
         Me.ribTextColorCombo.Name = "ribTextColorCombo"
         Me.ToolTip1.SetToolTip(Me.ribTextColorCombo, resources.GetString("ribTextColorCombo.ToolTip"))
         '

@@ -144,8 +144,8 @@ Partial Public Class FormApp
         End If
 
         ' draw the text
-        Dim rect As New Rectangle(e.RelativeBounds.X + spacingLeft, e.RelativeBounds.Y + nImageBitHeight + spacingTop + spacingBetweenTextandImage - WM_PAINT, e.RelativeBounds.Width - (spacingLeft + spacingRight), e.RelativeBounds.Y + sender.ItemHeight - nImageBitHeight - (spacingTop + spacingBetweenTextandImage + spacingBelow))
-        ' This rectangle sits WM_PAINT (15) pixels above the one at 158. With bounds 300 high,
+        Dim rect As New Rectangle(e.RelativeBounds.X + spacingLeft, e.RelativeBounds.Y + nImageBitHeight + spacingTop + spacingBetweenTextandImage - 15, e.RelativeBounds.Width - (spacingLeft + spacingRight), e.RelativeBounds.Y + sender.ItemHeight - nImageBitHeight - (spacingTop + spacingBetweenTextandImage + spacingBelow))
+        ' This rectangle sits 15 pixels above the one at 158. With bounds 300 high,
         ' nImageBitHeight is 265, the tooltip starts at Y+256 and the logical name at Y+271.
         TextRenderer.DrawText(e.Graphics, item.TooltipText, sender.font, rect, Color.Black, Color.Transparent, flags)
 

@@ -581,10 +581,10 @@ Partial Public Class FormApp
             Dim g As Graphics
             Dim bColor As SolidBrush
 
-            ' The rectangle is inset 1 pixel at the top and left and leaves WM_PAINT (&HF, 15)
-            ' pixels plus the left padding free on the right. For example, a width of 100 with
+            ' The rectangle is inset 1 pixel at the top and left and leaves 15 pixels
+            ' plus the left padding free on the right. For example, a width of 100 with
             ' left padding 2 gives a rectangle 100 - 15 - 2 = 83 wide, starting at x = 3.
-            rectangle = New Rectangle(1 + ribHomeGridColor.Padding.Left, 1, ribHomeGridColor.Width - WM_PAINT - ribHomeGridColor.Padding.Left, ribHomeGridColor.Height - 2)
+            rectangle = New Rectangle(1 + ribHomeGridColor.Padding.Left, 1, ribHomeGridColor.Width - 15 - ribHomeGridColor.Padding.Left, ribHomeGridColor.Height - 2)
             g = e.Graphics
 
             If ribHomeGridColor.Enabled Then
@@ -610,7 +610,7 @@ Partial Public Class FormApp
             ' The swatch is 15 wide and starts at X+4. The 16-wide outline at X+3 therefore frames
             ' it with one pixel on each side. Height - 8 and height - 7 keep that same one-pixel
             ' margin vertically.
-            g.FillRectangle(bColor, rectangle.X + 4, rectangle.Y + 4, WM_PAINT, rectangle.Height - 8)
+            g.FillRectangle(bColor, rectangle.X + 4, rectangle.Y + 4, 15, rectangle.Height - 8)
             If bColor IsNot Brushes.Gray Then bColor.Dispose()
             g.DrawRectangle(Pens.Black, rectangle.X + 3, rectangle.Y + 3, 16, rectangle.Height - 7)
 

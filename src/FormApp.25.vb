@@ -331,7 +331,7 @@ Partial Public Class FormApp
             Dim g As Graphics
             Dim bColor As SolidBrush
 
-            rectangle = New Rectangle(1 + ribTextColorCombo.Padding.Left, 1, ribTextColorCombo.Width - WM_PAINT - ribTextColorCombo.Padding.Left, ribTextColorCombo.Height - 2)
+            rectangle = New Rectangle(1 + ribTextColorCombo.Padding.Left, 1, ribTextColorCombo.Width - 15 - ribTextColorCombo.Padding.Left, ribTextColorCombo.Height - 2)
             g = e.Graphics
 
             If ribTextColorCombo.Enabled Then
@@ -354,7 +354,7 @@ Partial Public Class FormApp
                 bColor = CType(Brushes.Gray, SolidBrush)
             End If
 
-            g.FillRectangle(bColor, rectangle.X + 4, rectangle.Y + 4, WM_PAINT, rectangle.Height - 8)
+            g.FillRectangle(bColor, rectangle.X + 4, rectangle.Y + 4, 15, rectangle.Height - 8)
             If bColor IsNot Brushes.Gray Then bColor.Dispose()
             g.DrawRectangle(Pens.Black, rectangle.X + 3, rectangle.Y + 3, 16, rectangle.Height - 7)
 

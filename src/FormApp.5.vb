@@ -758,7 +758,7 @@ Partial Public Class FormApp
         Me.GallerySounds.ItemHeight = 135
         Me.GallerySounds.ItemWidth = 125
         Me.GallerySounds.LargeImages.Images.AddRange(New Elegant.Ui.ControlImage() {New Elegant.Ui.ControlImage("Normal", CType(resources.GetObject("GallerySounds.LargeImages.Images"), System.Drawing.Image))})
-        Me.GallerySounds.MaximumItemsInRowCount = WM_PAINT
+        Me.GallerySounds.MaximumItemsInRowCount = 15
         Me.GallerySounds.Name = "GallerySounds"
         Me.GallerySounds.Popup.KeepPopupsWithOffsetPlacementWithinPlacementArea = False
         Me.GallerySounds.Popup.PlacementMode = Elegant.Ui.PopupPlacementMode.TopAttachedToRight
