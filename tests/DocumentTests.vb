@@ -93,7 +93,7 @@ Public Class DocumentTests
 
 #Region "Project"
     <Fact>
-    Public Sub J8_NewProjectIsCopiedFromTheTemplateAndOpened()
+    Public Sub NewProjectIsCopiedFromTheTemplateAndOpened()
         Dim folder As String = Path.GetDirectoryName(NewProject())
         Dim app As TestFormApp = StartApp()
         Dim tm As Timer = OnModal(ChooseFile(Path.Combine(folder, "Site.lwc")))
@@ -113,7 +113,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J9_ProjectsOpenFromTheCommandLineTheRecentListAndBrowse()
+    Public Sub ProjectsOpenFromTheCommandLineTheRecentListAndBrowse()
         Dim a As String = NewProject(), b As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -153,7 +153,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J10_SaveWritesTheChangedPage()
+    Public Sub SaveWritesTheChangedPage()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -170,7 +170,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J11_SaveAsCopiesTheProjectAndOpensTheCopy()
+    Public Sub SaveAsCopiesTheProjectAndOpensTheCopy()
         Dim lwc As String = NewProject()
         Dim target As String = Path.Combine(Path.GetDirectoryName(NewProject()) & "-copy", "Copy.lwc")
         Directory.CreateDirectory(Path.GetDirectoryName(target))
@@ -200,7 +200,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J12_CloseAsksAndSavesTheChangedPage()
+    Public Sub CloseAsksAndSavesTheChangedPage()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -218,7 +218,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J13_ExitAsksSavesTheChangedPageAndCloses()
+    Public Sub ExitAsksSavesTheChangedPageAndCloses()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -271,7 +271,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J14_ProjectPropertiesAreSavedInTheProjectFile()
+    Public Sub ProjectPropertiesAreSavedInTheProjectFile()
         Dim lwc As String = ProjectWithTwoPages()
         Dim app As TestFormApp = StartApp()
         Try
@@ -303,7 +303,7 @@ Public Class DocumentTests
     ''' handler draws it for the printer.
     ''' </summary>
     <Fact>
-    Public Sub J15_PrintDrawsThePage()
+    Public Sub PrintDrawsThePage()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -330,7 +330,7 @@ Public Class DocumentTests
 
 #Region "Pages"
     <Fact>
-    Public Sub J17_PagesPanelListsFindsAndGoesToAPage()
+    Public Sub PagesPanelListsFindsAndGoesToAPage()
         Dim lwc As String = ProjectWithTwoPages()
         Dim page2 As String = Path.Combine(Path.GetDirectoryName(lwc), "page2.pag")
         Dim app As TestFormApp = StartApp()
@@ -358,7 +358,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J20_DeletePageRemovesItsFile()
+    Public Sub DeletePageRemovesItsFile()
         Dim lwc As String = ProjectWithTwoPages()
         Dim page2 As String = Path.Combine(Path.GetDirectoryName(lwc), "page2.pag")
         Dim app As TestFormApp = StartApp()
@@ -394,7 +394,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J21_RenamePageMovesItsFile()
+    Public Sub RenamePageMovesItsFile()
         Dim lwc As String = ProjectWithTwoPages()
         Dim folder As String = Path.GetDirectoryName(lwc)
         Dim app As TestFormApp = StartApp()
@@ -444,7 +444,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J23_PagesSwitchFromTheRibbonAndTheManagePagesDialog()
+    Public Sub PagesSwitchFromTheRibbonAndTheManagePagesDialog()
         Dim lwc As String = ProjectWithTwoPages()
         Dim folder As String = Path.GetDirectoryName(lwc)
         Dim app As TestFormApp = StartApp()
@@ -478,7 +478,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J46_PageWeightCountsThePageAndThePictureInItsFolder()
+    Public Sub PageWeightCountsThePageAndThePictureInItsFolder()
         Dim lwc As String = NewProject()
         Dim pics As String = Path.Combine(Path.GetDirectoryName(lwc), "pics")
         Directory.CreateDirectory(pics)
@@ -509,7 +509,7 @@ Public Class DocumentTests
     ''' the project and going to that page show it; another page shows nothing and the log is gone.
     ''' </summary>
     <Fact>
-    Public Sub J48_TheLoadLogListsTheMissingPictureOfTheLoadedPage()
+    Public Sub TheLoadLogListsTheMissingPictureOfTheLoadedPage()
         Dim lwc As String = ProjectWithTwoPages()
         Dim folder As String = Path.GetDirectoryName(lwc)
         HomeWithImage(lwc, "gone.png")
@@ -539,7 +539,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J49_ReloadTakesThePageBackFromItsFile()
+    Public Sub ReloadTakesThePageBackFromItsFile()
         Dim app As TestFormApp = StartApp()
         Try
             Dim d As DalriTia.FormDocument = OpenProject(app, NewProject())
@@ -554,7 +554,7 @@ Public Class DocumentTests
 
 #Region "View"
     <Fact>
-    Public Sub J36_GridIsDrawnInItsColourAndSize()
+    Public Sub GridIsDrawnInItsColourAndSize()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -588,7 +588,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J37_PanelsLayoutIsSavedAndRestoredAndTheViewCommandsWork()
+    Public Sub PanelsLayoutIsSavedAndRestoredAndTheViewCommandsWork()
         Dim lwc As String = NewProject()
         ' The menu layout's folder joined with "\": under Mono, one folder of that whole name in the home.
         Dim stray As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DALSATIX\" & Path.GetFileName(Application.ExecutablePath) & "\"
@@ -629,7 +629,7 @@ Public Class DocumentTests
 
 #Region "Elements and blocks"
     <Fact>
-    Public Sub J33_ElementsPanelFollowsThePageBothWays()
+    Public Sub ElementsPanelFollowsThePageBothWays()
         Dim lwc As String = NewProject()
         Dim app As TestFormApp = StartApp()
         Try
@@ -688,7 +688,7 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub J34_BlocksAreSavedInsertedDroppedRenamedAndDeleted()
+    Public Sub BlocksAreSavedInsertedDroppedRenamedAndDeleted()
         Dim lwc As String = NewProject()
         Dim blocs As String = Path.Combine(Path.GetDirectoryName(lwc), "Blocs")
         Dim app As TestFormApp = StartApp()

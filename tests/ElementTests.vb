@@ -95,7 +95,7 @@ Public Class ElementTests
         End Sub
     End Class
 
-    ' ---- J24 palette, C1 commands and gallery ----
+    ' ---- palette, C1 commands and gallery ----
 
     <Fact>
     Public Sub EachPaletteItemInsertsItsElementOnThePageInThePanelAndInTheSavedPage()
@@ -191,7 +191,7 @@ Public Class ElementTests
         End Try
     End Sub
 
-    ' ---- J18, J19 pages ----
+    ' ---- pages ----
 
     <Fact>
     Public Sub EachNewPageEntryMakesAPageAndShowsIt()
@@ -270,7 +270,7 @@ Public Class ElementTests
         End Try
     End Sub
 
-    ' ---- J25, J26, J27 selection, clipboard, undo ----
+    ' ---- selection, clipboard, undo ----
 
     <Fact>
     Public Sub SelectResizeAndSelectAll()
@@ -399,7 +399,7 @@ Public Class ElementTests
         End Try
     End Sub
 
-    ' ---- J28, J29, J30, J31 arranging, groups, links, properties ----
+    ' ---- arranging, groups, links, properties ----
 
     <Fact>
     Public Sub AlignSizeEnlargeAndOrderTheSelection()
@@ -506,7 +506,7 @@ Public Class ElementTests
         End Try
     End Sub
 
-    ' ---- J32 text formatting ----
+    ' ---- text formatting ----
 
     <Fact>
     Public Sub TheTextRibbonFormatsTheSelectedTextAndShowsItsState()
@@ -575,7 +575,7 @@ Public Class ElementTests
         End Try
     End Sub
 
-    ' ---- J35 palette ----
+    ' ---- palette ----
 
     <Fact>
     Public Sub AChosenPaletteStyleColoursThePageAndANewText()

@@ -166,7 +166,7 @@ Public Class NetworkTests
         Assert.Equal(Today(), New LMHypAppWRP10.CLMPreference().GetSetting(DalriTia.FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, ""))
     End Sub
 
-    ' ---- J6 startup announcement ----
+    ' ---- startup announcement ----
 
     <Fact>
     Public Sub AnAnnouncementNewerThanTheLastCheckIsShownAndTheDateSaved()
@@ -242,7 +242,7 @@ Public Class NetworkTests
         End Try
     End Sub
 
-    ' ---- J7 update check ----
+    ' ---- update check ----
 
     ''' <summary>
     ''' Runs the check as the main window does (on the thread pool), with a window of the program open (the check sends
@@ -277,7 +277,7 @@ Public Class NetworkTests
                                        End Function))
     End Sub
 
-    ' ---- J4 crash report ----
+    ' ---- crash report ----
 
     <Fact>
     Public Sub AnUnhandledErrorKeepsRunningOnContinueAndItsReportReachesTheServer()
@@ -291,7 +291,7 @@ Public Class NetworkTests
         Assert.False(String.IsNullOrEmpty(received.Version))
     End Sub
 
-    ' ---- J2 activation probe ----
+    ' ---- activation probe ----
 
     <Fact>
     Public Sub TheActivationProbeIsRefused()
