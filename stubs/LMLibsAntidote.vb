@@ -1,6 +1,6 @@
 ' Stand-in for LMAntidoteWRP10 (the maker's bridge to an outside grammar checker), which can't
 ' be had here, nor the checker it drives. The program makes these two objects through COM by
-' CLSID (FormApp.3.Designer.vb LoadLMAntidote: Marshal.GetTypeFromCLSID + Activator): there is
+' CLSID (FormApp.WindowPlacement.vb LoadLMAntidote: Marshal.GetTypeFromCLSID + Activator): there is
 ' no COM here, so that fails, is logged, and the objects stay Nothing; the classes carry the same
 ' CLSIDs as Guid attributes. Made directly (New), the manager counts the texts handed to it and
 ' the application tells that no checker is installed.

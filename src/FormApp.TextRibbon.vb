@@ -4,7 +4,7 @@ Partial Public Class FormApp
     Inherits System.Windows.Forms.Form
 
 #Region "App : Ribbon : Palette of elements"
-    ' Each item inserts its element as the items of FormApp.22.vb do: a click counts only after a
+    ' Each item inserts its element as the items of FormApp.HomeRibbon.vb do: a click counts only after a
     ' mouse press on the item (ribObjMouseDown), or when raised with e = Nothing (the gallery).
 
     Private Sub ribObjText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjText.Click
@@ -48,7 +48,7 @@ Partial Public Class FormApp
     End Sub
 
     ''' <summary>
-    ''' The body of the items of FormApp.22.vb: the guard, then the document's insert, then the focus.
+    ''' The body of the items of FormApp.HomeRibbon.vb: the guard, then the document's insert, then the focus.
     ''' </summary>
     Private Sub InsertFromPalette(ByVal e As System.EventArgs, ByVal insert As Action(Of FormDocument))
         If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
