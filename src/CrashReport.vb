@@ -71,7 +71,7 @@ Partial Public Class CrashReport
         boArg1 = False
         appExePath = "WebCreatorPro7.exe"
 
-        Dim Bo7 As Boolean
+        Dim mobile As Boolean
 
         boArg1 = True
         appExePath = "MobileCreator2.exe"
@@ -79,8 +79,8 @@ Partial Public Class CrashReport
         remres = New Resources.ResourceManager("DalriTia.strings", Me.GetType().Assembly)
         ' The name check ignores case. With boArg1 True, an executable ending in PRO7.EXE gets the
         ' mobilecreator resources, and any other executable gets webcreator.
-        Bo7 = Application.ExecutablePath.ToUpper.EndsWith("PRO7.EXE")
-        If Bo7 Then
+        mobile = Application.ExecutablePath.ToUpper.EndsWith("PRO7.EXE")
+        If mobile Then
             If boArg1 Then
                 envires = New Resources.ResourceManager("DalriTia.mobilecreator", Me.GetType().Assembly)
             Else
@@ -100,7 +100,7 @@ Partial Public Class CrashReport
         startbatch = Application.ExecutablePath.Replace(appExePath, "Batch\WebCreatorPro5.exe")
 
 
-        If Bo7 Then
+        If mobile Then
             If boArg1 Then
                 ' Only this branch reads RES_REGKEY with the en-US culture; the others use the
                 ' current UI culture.

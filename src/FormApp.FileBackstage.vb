@@ -591,9 +591,9 @@ Partial Public Class FormApp
         Dim bmpLarge As Image
         Dim bmp24 As Image
         Dim bmp16 As Image
-        Dim b1 As Elegant.Ui.Button
-        Dim b2 As Elegant.Ui.Button
-        Dim b3 As Elegant.Ui.Button
+        Dim browserButton As Elegant.Ui.Button
+        Dim removeEntry As Elegant.Ui.Button
+        Dim editEntry As Elegant.Ui.Button
         Dim bq As Elegant.Ui.Button
 
         ' This relies on the three fixed buttons being last in the collection, which the
@@ -614,8 +614,8 @@ Partial Public Class FormApp
         End While
 
 
-        Dim pm1 As New PopupMenu
-        Dim pm2 As New PopupMenu
+        Dim removePopup As New PopupMenu
+        Dim editPopup As New PopupMenu
 
         For i = 0 To m_preference.GetBrowserCount - 1
             m_preference.GetBrowser(i, label, path)
@@ -650,33 +650,33 @@ Partial Public Class FormApp
             bmp24 = bmp.GetThumbnailImage(24, 24, AddressOf CallbackBidon, IntPtr.Zero)
             bmp16 = bmp.GetThumbnailImage(16, 16, AddressOf CallbackBidon, IntPtr.Zero)
 
-            b1 = New Elegant.Ui.Button
-            b1.Text = label
-            b1.Tag = path
-            b1.DefaultLargeImage = bmpLarge
-            b1.DefaultSmallImage = bmp16
-            AddHandler b1.Click, AddressOf ribBrowser2_Click
-            browserGrp.Controls.Add(b1)
+            browserButton = New Elegant.Ui.Button
+            browserButton.Text = label
+            browserButton.Tag = path
+            browserButton.DefaultLargeImage = bmpLarge
+            browserButton.DefaultSmallImage = bmp16
+            AddHandler browserButton.Click, AddressOf ribBrowser2_Click
+            browserGrp.Controls.Add(browserButton)
 
             ' Each browser also gets a remove entry, an edit entry and a quick access button. All
             ' of them carry the executable path in Tag.
-            b2 = New Elegant.Ui.Button()
-            b2.Text = label
-            b2.Tag = path
-            b2.DefaultSmallImage = bmp24
+            removeEntry = New Elegant.Ui.Button()
+            removeEntry.Text = label
+            removeEntry.Tag = path
+            removeEntry.DefaultSmallImage = bmp24
 
-            b2.InformativenessFixedLevel = "Elegant.Ui.RibbonGroupButtonInformativenessLevel:SmallImageWithText"
-            AddHandler b2.Click, AddressOf BrowserDelete_Click
-            pm1.Items.Add(b2)
+            removeEntry.InformativenessFixedLevel = "Elegant.Ui.RibbonGroupButtonInformativenessLevel:SmallImageWithText"
+            AddHandler removeEntry.Click, AddressOf BrowserDelete_Click
+            removePopup.Items.Add(removeEntry)
 
 
-            b3 = New Elegant.Ui.Button()
-            b3.Text = label
-            b3.Tag = path
-            b3.DefaultSmallImage = bmp24
-            b3.InformativenessFixedLevel = "Elegant.Ui.RibbonGroupButtonInformativenessLevel:SmallImageWithText"
-            AddHandler b3.Click, AddressOf BrowserEdit_Click
-            pm2.Items.Add(b3)
+            editEntry = New Elegant.Ui.Button()
+            editEntry.Text = label
+            editEntry.Tag = path
+            editEntry.DefaultSmallImage = bmp24
+            editEntry.InformativenessFixedLevel = "Elegant.Ui.RibbonGroupButtonInformativenessLevel:SmallImageWithText"
+            AddHandler editEntry.Click, AddressOf BrowserEdit_Click
+            editPopup.Items.Add(editEntry)
 
             bq = New Elegant.Ui.Button()
             bq.Text = label
@@ -689,8 +689,8 @@ Partial Public Class FormApp
         Next
 
         ' Both popups are built fresh on each refresh, replacing the previous entries.
-        ribWebRemoveBrowser.Popup = pm1
-        ribWebEditBrowser.Popup = pm2
+        ribWebRemoveBrowser.Popup = removePopup
+        ribWebEditBrowser.Popup = editPopup
         ' SendToBack moves the three fixed browser buttons to the end of browserGrp.Controls. The
         ' removal loop at the top always removes index 0 while more than three controls remain, so
         ' it deletes only the per-browser buttons left by the previous refresh.

@@ -354,16 +354,16 @@ Partial Public Class FormApp
         ' Passer en revue les palettes de styles chargées pour en constituer les vignettes et les enregistrer dans la galerie prévue à cet effet
         For Each style2 In m_palettes.m_paletteStyles
             ' Générer une image en fonction des couleurs
-            Dim i343PaletteImage As System.Drawing.Image = CreateImageFromPaletteStye32x32(style2)
+            Dim paletteImage As System.Drawing.Image = CreateImageFromPaletteStye32x32(style2)
 
             ' Créer une instance d'élément de galerie et l'affecter à la Galerie ad'hoc
-            Dim item343 = New GalleryItem(i343PaletteImage, style2.m_styleName, style2.m_section)
+            Dim paletteItem = New GalleryItem(paletteImage, style2.m_styleName, style2.m_section)
 
 
             ' Associer l'objet image à la galerie appropriée
-            item343.Data = style2
+            paletteItem.Data = style2
 
-            GalleryPalette.Items.Add(item343)
+            GalleryPalette.Items.Add(paletteItem)
         Next
 
     End Sub

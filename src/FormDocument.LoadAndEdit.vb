@@ -552,10 +552,10 @@ Partial Public Class FormDocument
             ' marks. UndoPropertyMarkEnd runs even when an exception occurs.
             m_kernel.UndoPropertyMarkBegin(False)
 
-            Dim oof As Object = m_formapp.m_UcElement.TabControl1.TabPages(0).Controls(0)
-            If oof IsNot Nothing Then
+            Dim uc As Object = m_formapp.m_UcElement.TabControl1.TabPages(0).Controls(0)
+            If uc IsNot Nothing Then
 
-                oof.butFNSelUp_Click(Nothing, Nothing)
+                uc.butFNSelUp_Click(Nothing, Nothing)
 
             End If
         Catch

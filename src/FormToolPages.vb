@@ -1037,8 +1037,8 @@ Public Class FormToolPages
 
         Dim searchedCount As Integer = 0
         For fnd = fnd To ListBoxPages.Items.Count - 1
-            Dim zz = InStrRev(ListBoxPages.Items(fnd), System.IO.Path.DirectorySeparatorChar)
-            Dim filenameNoPath As String = Mid(ListBoxPages.Items(fnd), zz + 1, Len(ListBoxPages.Items(fnd)) - zz)
+            Dim lastSeparator = InStrRev(ListBoxPages.Items(fnd), System.IO.Path.DirectorySeparatorChar)
+            Dim filenameNoPath As String = Mid(ListBoxPages.Items(fnd), lastSeparator + 1, Len(ListBoxPages.Items(fnd)) - lastSeparator)
 
             If InStr(filenameNoPath.ToLower, txtFind.Text.ToLower) > 0 Then
                 ' In a MultiExtended list, -1 clears every selected item, so only the match stays

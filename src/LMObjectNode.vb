@@ -452,7 +452,7 @@ Public Class LMObjectNode
         Dim width As Integer = 32
         Dim vectorSize As SizeF
         Dim n As String
-        Dim twaS As String
+        Dim selectedName As String
         Dim indentSize As Integer
         Dim thumbX As Integer
         Dim thumbY As Integer
@@ -466,12 +466,12 @@ Public Class LMObjectNode
         m_kernel.GetListNameSelect(selectionG)
         If selectionG IsNot Nothing Then
             selectionP = selectionG(0)
-            For Each twaS In selectionG
-                If twaS = Text Then
+            For Each selectedName In selectionG
+                If selectedName = Text Then
                     selected = True
                     Exit For
                 End If
-            Next twaS
+            Next selectedName
         End If
 
         levelIndent = (Me.GetLevel * indentSize)

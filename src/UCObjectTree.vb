@@ -172,7 +172,7 @@ Public Class UCObjectTree
     End Sub
 
 
-    Public Overrides Sub MoveSelectedObjectsToParent(ByVal p1 As String)
+    Public Overrides Sub MoveSelectedObjectsToParent(ByVal parentName As String)
         ReloadAll()
     End Sub
     Public Overrides Function CanShowContextMenu() As Boolean

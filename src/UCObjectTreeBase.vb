@@ -36,7 +36,7 @@ Public Class UCObjectTreeBase
     Public Overridable Sub RemoveObjects(names As String())
     End Sub
 
-    Public Overridable Sub MoveSelectedObjectsToParent(p1 As String)
+    Public Overridable Sub MoveSelectedObjectsToParent(parentName As String)
 
     End Sub
 
