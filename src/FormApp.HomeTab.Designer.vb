@@ -456,7 +456,7 @@ Partial Public Class FormApp
         Me.ribHeight.Id = "db9ab5e0-ddd0-4214-954c-6652c3f4c2b3"
         Me.ribHeight.Maximum = New Decimal(New Integer() {100000, 0, 0, 0})
         Me.ribHeight.Name = "ribHeight"
-        Me.ribHeight.TextEditorWidth = VK_RIGHT
+        Me.ribHeight.TextEditorWidth = 39
         Me.ToolTip1.SetToolTip(Me.ribHeight, resources.GetString("ribHeight.ToolTip"))
         '
         'ribWidth
@@ -466,7 +466,7 @@ Partial Public Class FormApp
         Me.ribWidth.Id = "bb7494a8-7628-43c1-bae2-c47f0fab2d01"
         Me.ribWidth.Maximum = New Decimal(New Integer() {100000, 0, 0, 0})
         Me.ribWidth.Name = "ribWidth"
-        Me.ribWidth.TextEditorWidth = VK_RIGHT
+        Me.ribWidth.TextEditorWidth = 39
         Me.ToolTip1.SetToolTip(Me.ribWidth, resources.GetString("ribWidth.ToolTip"))
         '
         'RibbonGroupParentAlignment

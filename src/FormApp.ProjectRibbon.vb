@@ -478,12 +478,11 @@ Partial Public Class FormApp
         'get the custom item
         Dim item As Elegant.Ui.GalleryItem = e.Item
 
-        ' WM_SETCURSOR is &H20, so every gallery image is scaled to 32 by 32 pixels whatever its
-        ' own size, and changing that constant changes this layout. The image is centered with
-        ' CInt((Width - 32) / 2): a width of 100 gives 34, and 101 gives 34.5, which CInt rounds
-        ' to even, so also 34.
-        Dim imgWidth As Integer = WM_SETCURSOR
-        Dim imgHeight As Integer = WM_SETCURSOR
+        ' Every gallery image is scaled to 32 by 32 pixels whatever its own size. The image is
+        ' centered with CInt((Width - 32) / 2): a width of 100 gives 34, and 101 gives 34.5,
+        ' which CInt rounds to even, so also 34.
+        Dim imgWidth As Integer = 32
+        Dim imgHeight As Integer = 32
         Dim imgLeftMargin As Integer = 5
         Dim imgRightMargin As Integer = 5
         Dim imgTopMargin As Integer = 3

@@ -23,10 +23,10 @@ Partial Public Class FormApp
     Private Sub Gallery32x32_DrawItem(ByVal sender As Object, ByVal e As Elegant.Ui.GalleryDrawItemEventArgs) Handles GalleryPalette.DrawItem
         ' get the item
         Dim item As Elegant.Ui.GalleryItem = e.Item
-        ' nImageBitWidth and nImageBitHeight reuse WM_SETCURSOR (&H20 = 32), so palette swatches
-        ' are drawn 32x32. Both are typed Object, so the arithmetic below is late bound.
-        Dim nImageBitWidth As Object = WM_SETCURSOR
-        Dim nImageBitHeight As Object = WM_SETCURSOR
+        ' Palette swatches are drawn 32x32. Both sizes are typed Object, so the arithmetic below is
+        ' late bound.
+        Dim nImageBitWidth As Object = 32
+        Dim nImageBitHeight As Object = 32
 
         Dim spacingLeft = 5
         Dim spacingTop = 3

@@ -302,12 +302,12 @@ Partial Public Class FormDocument
 
                 ' The right edge is tested against the form width, and the bottom edge against the
                 ' client height.
-                If posscr.X > Me.Width - MakeSpacingEqualHorizontal Then
+                If posscr.X > Me.Width - 10 Then
                     x_scroll = x_scroll - scrollstep
 
                 End If
 
-                If posscr.Y > Me.ClientRectangle.Height - MakeSpacingEqualHorizontal Then
+                If posscr.Y > Me.ClientRectangle.Height - 10 Then
                     y_scroll = y_scroll - scrollstep
 
                 End If

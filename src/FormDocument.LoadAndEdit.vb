@@ -672,7 +672,7 @@ Partial Public Class FormDocument
 
 
             If selectone Then
-                lkobject.RaiseTextToolbarEvent(FormDocument.DecreaseSpacingHorizontal, "")
+                lkobject.RaiseTextToolbarEvent(TTB_CUT, "")
                 Me.Cursor = Cursors.Default
                 Return
 
@@ -755,7 +755,7 @@ Partial Public Class FormDocument
             ' With one element selected and its text focused, Copy goes to the text toolbar
             ' event and copies nothing else.
             If selectone Then
-                lkobject.RaiseTextToolbarEvent(FormDocument.RemoveSpacingHorizontal, "")
+                lkobject.RaiseTextToolbarEvent(TTB_COPY, "")
                 Me.Cursor = Cursors.Default
                 Return
 
