@@ -111,7 +111,7 @@ Public Class ClassLibraries
         Dim item As LibObject = TryCast(data, LibObject)
         If item Is Nothing OrElse String.IsNullOrEmpty(item.Directory) Then Exit Sub
         kernel.PasteFromRepository(atTopLeft, x, y, "REPOSITORY:" & item.Directory)
-        Dim app As FormApp = TryCast(Application.OpenForms.OfType(Of FormApp)().FirstOrDefault(), FormApp)
+        Dim app As FormApp = Application.OpenForms.OfType(Of FormApp)().FirstOrDefault()
         If app IsNot Nothing AndAlso app.m_FormBarListElements IsNot Nothing Then
             app.m_FormBarListElements.UcObjectTree1.ReloadAll()
         End If

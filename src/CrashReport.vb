@@ -91,7 +91,7 @@ Partial Public Class CrashReport
         End If
 
         ' CInt(True) is -1 in Visual Basic, so the last argument is -1 here.
-        Me.m_globalkernelDocument.Initialise(CType(System.Windows.Forms.Form.ActiveForm, Object), envires.GetString("RES_APPREGBASEKEY"), remres.GetString("RES_ENVIRONMENT"), remres.GetString("RES_CDROM"), Application.ExecutablePath, envires.GetString("RES_APPNAME"), envires.GetString("RES_COMNAME"), envires.GetString("RES_WRPNAME"), remres.GetString("RES_HELPFILE"), 0, CInt(boArg1))
+        Me.m_globalkernelDocument.Initialise(System.Windows.Forms.Form.ActiveForm, envires.GetString("RES_APPREGBASEKEY"), remres.GetString("RES_ENVIRONMENT"), remres.GetString("RES_CDROM"), Application.ExecutablePath, envires.GetString("RES_APPNAME"), envires.GetString("RES_COMNAME"), envires.GetString("RES_WRPNAME"), remres.GetString("RES_HELPFILE"), 0, CInt(boArg1))
 
 
         Me.m_globalkernelDocument.GetKernel(Me.m_globalkernel)
@@ -163,7 +163,7 @@ Partial Public Class CrashReport
             End Using
 
             ' Start the asynchronous getResponse
-            Dim result As IAsyncResult = CType(request.BeginGetResponse(New AsyncCallback(AddressOf Me.GetResponseCallbackSendCrashReport), request), IAsyncResult)
+            request.BeginGetResponse(New AsyncCallback(AddressOf Me.GetResponseCallbackSendCrashReport), request)
         Catch
         End Try
     End Sub

@@ -718,7 +718,7 @@ Partial Public Class FormApp
 
         'find the parent
         Do While obj.IsCanbeParent = False
-            obj = CType(obj.GetParentObject, CLMObject)
+            obj = obj.GetParentObject
         Loop
 
         ' Raised for the whole change so other handlers can tell these property changes come from

@@ -115,9 +115,7 @@ Partial Public Class FormApp
         ' input record and must follow any change to the layout of usSendInputInfo_MouseEvent.
         Dim MyMouseInput As usMouseInput = New usMouseInput(0, 2)
         Dim MySendInputMouseInfo_Left As usSendInputInfo_MouseEvent = New usSendInputInfo_MouseEvent(MyMouseInput)
-        Dim MySendInputMouseInfo_Right(0) As usSendInputInfo_MouseEvent
-        MySendInputMouseInfo_Right(0) = MySendInputMouseInfo_Left
-        SendInput(1, MySendInputMouseInfo_Right(0), 28)
+        SendInput(1, MySendInputMouseInfo_Left, 28)
     End Sub
 
     ''' <summary>

@@ -625,7 +625,7 @@ Partial Public Class FormApp
                         If Not AllCanModify Or (llinebreakvisible = False AndAlso notexttoolbar = True AndAlso lfloatvisible = False AndAlso lfloathvisible = False AndAlso lclearvisible = False) Then Exit For
                         form.m_kernel.GetObjectFromName(name, selObject)
                         If selObject Is Nothing Then AllCanModify = False : Exit For
-                        parentobject = CType(selObject.GetParentObject, CLMObject)
+                        parentobject = selObject.GetParentObject
 
                         If selObject.NeedRelativeAlignmentToolbar = 0 Then
                             AllCanModify = False
@@ -700,7 +700,7 @@ Partial Public Class FormApp
                     If selObject Is Nothing Then
                         visibilityChild = False
                     Else
-                        parentObject = CType(selObject.GetParentObject, CLMObject)
+                        parentObject = selObject.GetParentObject
                         ' Any nonzero IsDockInParentAllowed shows the group, but only the value 1
                         ' enables it. Any other nonzero value shows the group disabled.
                         visibilityChild = selObject.IsDockInParentAllowed <> 0

@@ -294,20 +294,17 @@ Public Class FormToolPages
         tx = e.Bounds.X + 2
         ty = e.Bounds.Y + 2
         If Not (pinfo.thumb Is Nothing) Then
-            Dim tx1 As Integer, ty1 As Integer, w1 As Integer, h1 As Integer
-            tx1 = tx : ty1 = ty
-            w1 = hb : h1 = w1
             If IsCurrentPage Then
                 ' For the current page, a grey square is filled at (tx, ty) and the image is drawn
                 ' 2 px up and left of it. The grey shows along the right and bottom edges.
                 Dim MyBrush As New SolidBrush(Color.FromArgb(150, 150, 150))
-                e.Graphics.FillRectangle(MyBrush, tx1, ty1, h1, w1)
-                Dim theImageRect As New Rectangle(tx1 - 2, ty1 - 2, h1, w1)
+                e.Graphics.FillRectangle(MyBrush, tx, ty, hb, hb)
+                Dim theImageRect As New Rectangle(tx - 2, ty - 2, hb, hb)
                 If CheckPreview.Checked = True Then
                     e.Graphics.DrawImage(pinfo.thumb, theImageRect, 0, 0, pinfo.thumb.Width, pinfo.thumb.Height, GraphicsUnit.Pixel)
                 End If
             Else
-                Dim theImageRect As New Rectangle(tx1, ty1, h1, w1)
+                Dim theImageRect As New Rectangle(tx, ty, hb, hb)
                 If CheckPreview.Checked = True Then
                     e.Graphics.DrawImage(pinfo.thumb, theImageRect, 0, 0, pinfo.thumb.Width, pinfo.thumb.Height, GraphicsUnit.Pixel)
                 End If

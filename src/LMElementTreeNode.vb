@@ -75,7 +75,7 @@ Public Class LMElementNode
 
     Public Function GetParentName() As String
         Dim ret As String = ""
-        Dim objWrp As CLMObject = CType(m_objectwrp.GetParentObject(), CLMObject)
+        Dim objWrp As CLMObject = m_objectwrp.GetParentObject()
         If Not objWrp Is Nothing Then
             ret = objWrp.objectname
         End If
@@ -133,7 +133,7 @@ Public Class LMElementNode
     End Function
 
     Public Overloads Function GetParentObject() As CLMObject
-        Return CType(m_objectwrp.GetParentObject(), CLMObject)
+        Return m_objectwrp.GetParentObject()
     End Function
 
     ''' <summary>
@@ -338,7 +338,7 @@ Public Class LMElementNode
             Return False
         End If
 
-        Dim objParent As CLMObject = CType(obj.GetParentObject(), CLMObject)
+        Dim objParent As CLMObject = obj.GetParentObject()
         Dim tabChildren() As String = Nothing
         objParent.GetChildsName(tabChildren)
 
@@ -385,7 +385,7 @@ Public Class LMElementNode
             Return False
         End If
 
-        Dim objParent As CLMObject = CType(obj.GetParentObject(), CLMObject)
+        Dim objParent As CLMObject = obj.GetParentObject()
         Dim tabChildren() As String = Nothing
         objParent.GetChildsName(tabChildren)
 
