@@ -656,7 +656,7 @@ Partial Public Class FormApp
 
         Dim obj As CLMObject
         doc.m_kernel.GetObjectFromName(objSel(0), obj)
-        obj.RaiseTextToolbarEvent(19, 0)
+        obj.RaiseTextToolbarEvent(TTB_RESETTEXT, 0)
     End Sub
 
 

@@ -35,7 +35,7 @@ Partial Public Class FormApp
         ''' Input type 0 is the Win32 INPUT_MOUSE code, marking the payload as mouse input.
         ''' </summary>
         Sub New(ByVal mouseInputValue As usMouseInput)
-            InputTypeCode = 0
+            InputTypeCode = INPUT_MOUSE
 
             MouseInput = mouseInputValue
 

@@ -113,7 +113,7 @@ Partial Public Class FormApp
     Public Sub SimulateClick()
         ' One mouse input is sent. The last SendInput argument is the byte size of a single
         ' input record and must follow any change to the layout of usSendInputInfo_MouseEvent.
-        Dim MyMouseInput As usMouseInput = New usMouseInput(0, 2)
+        Dim MyMouseInput As usMouseInput = New usMouseInput(0, MOUSEEVENTF_LEFTDOWN)
         Dim MySendInputMouseInfo_Left As usSendInputInfo_MouseEvent = New usSendInputInfo_MouseEvent(MyMouseInput)
         SendInput(1, MySendInputMouseInfo_Left, 28)
     End Sub

@@ -61,7 +61,7 @@ Partial Public Class FormApp
         If k Is Nothing Then Return Nothing
         If k.ScnPath = "" Then Return Nothing
         ' The mode is set before GetCurrentHTMLName is asked for the file name.
-        childForm.m_document.SetMode(2)
+        childForm.m_document.SetMode(FormDocument.CREATE)
         k.GetCurrentHTMLName(filename)
         Dim inf As FileInfo = New FileInfo(filename)
 
@@ -726,7 +726,7 @@ Partial Public Class FormApp
                     physicalName = ConvertToPhysicalFontName(ribTextFontCombo.Text)
                     ' m_InEventTextToolbar is True only while RaiseTextToolbarEvent runs.
                     m_InEventTextToolbar = True
-                    obj.RaiseTextToolbarEvent(5, CStr(physicalName))
+                    obj.RaiseTextToolbarEvent(TTB_FONT, CStr(physicalName))
                     m_InEventTextToolbar = False
                     ribTextFontCombo.Text = ConvertToLogicalFontName(CStr(physicalName))
                     found = True
@@ -773,7 +773,7 @@ Partial Public Class FormApp
             state = "1"
         End If
         m_InEventTextToolbar = True
-        obj.RaiseTextToolbarEvent(3, state)
+        obj.RaiseTextToolbarEvent(TTB_UNDERLINE, state)
         m_InEventTextToolbar = False
     End Sub
     ''' <summary>
@@ -798,7 +798,7 @@ Partial Public Class FormApp
             state = "1"
         End If
         m_InEventTextToolbar = True
-        obj.RaiseTextToolbarEvent(2, state)
+        obj.RaiseTextToolbarEvent(TTB_ITALIC, state)
         m_InEventTextToolbar = False
     End Sub
 #End Region

@@ -187,7 +187,7 @@ Partial Public Class FormApp
             state = "1"
         End If
         m_InEventTextToolbar = True
-        obj.RaiseTextToolbarEvent(1, state)
+        obj.RaiseTextToolbarEvent(TTB_BOLD, state)
         m_InEventTextToolbar = False
     End Sub
 
@@ -279,7 +279,7 @@ Partial Public Class FormApp
         obj.GetTextToolbarState(6, state)
         If state = size Then Exit Sub
         m_InEventTextToolbar = True
-        obj.RaiseTextToolbarEvent(6, size)
+        obj.RaiseTextToolbarEvent(TTB_FONTSIZE, size)
         m_InEventTextToolbar = False
     End Sub
 
@@ -297,7 +297,7 @@ Partial Public Class FormApp
         obj.GetTextToolbarState(4, state)
         If state = rgb Then Exit Sub
         m_InEventTextToolbar = True
-        obj.RaiseTextToolbarEvent(4, rgb)
+        obj.RaiseTextToolbarEvent(TTB_COLOR, rgb)
         m_InEventTextToolbar = False
     End Sub
 

@@ -69,7 +69,7 @@ Partial Public Class FormDocument
             m_kernel.GetListNameSelect(tabname)
             m_kernel.GetObjectFromName(tabname(0), lkobject)
             If lkobject IsNot Nothing AndAlso lkobject.IsTextFocused Then
-                lkobject.RaiseTextToolbarEvent(14, "")
+                lkobject.RaiseTextToolbarEvent(TTB_PASTE, "")
                 Me.Cursor = Cursors.Default
                 Return
             End If

@@ -317,7 +317,7 @@ Partial Public Class FormDocument
         Else
             sParam = "1"
         End If
-        obj.RaiseTextToolbarEvent(1, sParam)
+        obj.RaiseTextToolbarEvent(TTB_BOLD, sParam)
 
     End Sub
 
@@ -336,7 +336,7 @@ Partial Public Class FormDocument
         Else
             sParam = "1"
         End If
-        obj.RaiseTextToolbarEvent(2, sParam)
+        obj.RaiseTextToolbarEvent(TTB_ITALIC, sParam)
 
     End Sub
 
@@ -355,7 +355,7 @@ Partial Public Class FormDocument
         Else
             sParam = "1"
         End If
-        obj.RaiseTextToolbarEvent(3, sParam)
+        obj.RaiseTextToolbarEvent(TTB_UNDERLINE, sParam)
 
     End Sub
 
@@ -374,7 +374,7 @@ Partial Public Class FormDocument
         Else
             sParam = "1"
         End If
-        obj.RaiseTextToolbarEvent(7, sParam)
+        obj.RaiseTextToolbarEvent(TTB_BULLET, sParam)
 
     End Sub
 
@@ -393,7 +393,7 @@ Partial Public Class FormDocument
         Else
             sParam = "1"
         End If
-        obj.RaiseTextToolbarEvent(8, sParam)
+        obj.RaiseTextToolbarEvent(TTB_BULLETNUM, sParam)
 
     End Sub
 
@@ -407,7 +407,7 @@ Partial Public Class FormDocument
 
         ' Code 9 carries the alignment: "0" left, "1" centered, "2" right, "3" justified, as set
         ' by these four handlers.
-        obj.RaiseTextToolbarEvent(9, "0")
+        obj.RaiseTextToolbarEvent(TTB_ALIGNMENT, "0")
 
     End Sub
 
@@ -419,7 +419,7 @@ Partial Public Class FormDocument
         Dim obj As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
 
-        obj.RaiseTextToolbarEvent(9, "1")
+        obj.RaiseTextToolbarEvent(TTB_ALIGNMENT, "1")
 
     End Sub
 
@@ -431,7 +431,7 @@ Partial Public Class FormDocument
         Dim obj As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
 
-        obj.RaiseTextToolbarEvent(9, "2")
+        obj.RaiseTextToolbarEvent(TTB_ALIGNMENT, "2")
 
     End Sub
 
@@ -443,7 +443,7 @@ Partial Public Class FormDocument
         Dim obj As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
 
-        obj.RaiseTextToolbarEvent(9, "3")
+        obj.RaiseTextToolbarEvent(TTB_ALIGNMENT, "3")
 
     End Sub
 
@@ -456,7 +456,7 @@ Partial Public Class FormDocument
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
 
         ' Code 10 carries the indent direction: "0" for left and "1" for right.
-        obj.RaiseTextToolbarEvent(10, "0")
+        obj.RaiseTextToolbarEvent(TTB_TABULATE, "0")
 
     End Sub
 
@@ -468,7 +468,7 @@ Partial Public Class FormDocument
         Dim obj As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
 
-        obj.RaiseTextToolbarEvent(10, "1")
+        obj.RaiseTextToolbarEvent(TTB_TABULATE, "1")
 
     End Sub
 
@@ -491,7 +491,7 @@ Partial Public Class FormDocument
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
         If obj Is Nothing Then Exit Sub
 
-        obj.RaiseTextToolbarEvent(18, Nothing)
+        obj.RaiseTextToolbarEvent(TTB_NEXTLINK, Nothing)
     End Sub
 
 
@@ -568,7 +568,7 @@ Partial Public Class FormDocument
         Dim obj As LMHypKernelWrp10.CLMObject
         m_kernel.GetObjectFromName(ListObjSelect(0), obj)
 
-        obj.RaiseTextToolbarEvent(19, CStr(0))
+        obj.RaiseTextToolbarEvent(TTB_RESETTEXT, CStr(0))
 
     End Sub
 

@@ -171,14 +171,14 @@ Partial Public Class FormDocument
             'EDITION
             Me.ContextMenu = ContextMenu1
             If (m_document IsNot Nothing) Then
-                m_document.SetMode(2)
+                m_document.SetMode(CREATE)
             End If
             EnableControlsForPreviewMode(True)
         ElseIf (TabControl1.TabPages(TabControl1.SelectedIndex) Is tabIE) Then
 
             'PREVIEW
             Me.ContextMenu = Nothing
-            m_document.SetMode(2)
+            m_document.SetMode(CREATE)
             m_kernel.GetCurrentHTMLName(WebPage)
 
             Try
@@ -382,7 +382,7 @@ Partial Public Class FormDocument
                 System.IO.File.Delete(strLoadLogFilename)
             End If
 
-            m_document.SetMode(2)
+            m_document.SetMode(CREATE)
 
             ' An empty Pagename loads the project's first page.
             If Pagename = "" Then
@@ -830,7 +830,7 @@ Partial Public Class FormDocument
             End If
             ' A focused text element receives toolbar event 16 instead of being deleted.
             If selectone Then
-                kobject.RaiseTextToolbarEvent(16, "")
+                kobject.RaiseTextToolbarEvent(TTB_DELETE, "")
                 Return
 
             End If

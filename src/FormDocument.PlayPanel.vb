@@ -135,8 +135,8 @@ Partial Public Class FormDocument
         Select Case m.Msg
             Case WM_QUERYUISTATE
                 m.Result = IntPtr.Zero
-            ' Message 7 moves focus to panelPlay, then to the kernel when one is attached.
-            Case 7
+            ' WM_SETFOCUS moves focus to panelPlay, then to the kernel when one is attached.
+            Case WM_SETFOCUS
                 panelPlay.Focus()
                 If m_kernel IsNot Nothing Then
                     m_kernel.SetFocus()

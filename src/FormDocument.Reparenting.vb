@@ -29,7 +29,7 @@ Partial Public Class FormDocument
                 txtflag = ob.IsTextFocused
             End If
             If txtflag = True Then
-                ob.RaiseTextToolbarEvent(17, "")
+                ob.RaiseTextToolbarEvent(TTB_SELECTALL, "")
                 Exit Sub
             End If
         End If
