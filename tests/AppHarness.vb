@@ -96,12 +96,13 @@ Public Module AppHarness
         Dim runner As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "xunit.consolePRO7.exe")
         File.Copy(Application.ExecutablePath, runner, True)
         File.Copy(Application.ExecutablePath & ".config", runner & ".config", True)
-        Dim psi As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName,
-            """" & runner & """ """ & GetType(AppHarness).Assembly.Location & """ -noappdomain -method """ & testName & """") With {
+        ' The copy runs on an X display of its own, so that it never waits on this process for the
+        ' clipboard this process holds, nor meets the pointer or the windows of an earlier test.
+        Dim psi As New ProcessStartInfo("xvfb-run", "-a """ & Process.GetCurrentProcess().MainModule.FileName & """ """ &
+            runner & """ """ & GetType(AppHarness).Assembly.Location & """ -noappdomain -method """ & testName & """") With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         Using p As Process = Process.Start(psi)
             Dim output As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
-            ' The copy may ask this process for the clipboard it holds: its messages go on meanwhile.
             Dim started As DateTime = DateTime.Now
             Do Until p.WaitForExit(1)
                 Application.DoEvents()
