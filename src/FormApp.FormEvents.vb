@@ -113,8 +113,8 @@ Partial Public Class FormApp
 
 
       If (mstate = 1) Or (Me.WindowState = FormWindowState.Minimized) Then
-          ' When maximized or minimized, RestoreBounds holds the normal-size rectangle, so the saved size is
-          ' the one the window returns to. Width is Right - Left.
+          ' When maximized or minimized, RestoreBounds holds the normal-size rectangle, so the saved
+          ' size is the one the window returns to. Width is Right - Left.
           m_preference.SetApplicationBound(mstate, Me.RestoreBounds.Left, Me.RestoreBounds.Top, Me.RestoreBounds.Right - Me.RestoreBounds.Left, Me.RestoreBounds.Bottom - Me.RestoreBounds.Top, msplitterPercent)
       Else
           m_preference.SetApplicationBound(mstate, Me.Left, Me.Top, Me.Right - Me.Left, Me.Bottom - Me.Top, msplitterPercent)

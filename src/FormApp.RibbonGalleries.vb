@@ -183,8 +183,8 @@ Partial Public Class FormApp
 
         m_GalleryItemSelect = e.Item
         ' The click acts 400 ms later through a one-shot timer owned by components, so it is
-        ' disposed after its tick or with the form. Element and library clicks share m_GalleryItemSelect, so the
-        ' last click before the tick decides what is used.
+        ' disposed after its tick or with the form. Element and library clicks share
+        ' m_GalleryItemSelect, so the last click before the tick decides what is used.
         Dim tickTimer As New Timer(components)
         tickTimer.Interval = 400
         tickTimer.Enabled = True

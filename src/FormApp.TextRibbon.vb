@@ -4,8 +4,9 @@ Partial Public Class FormApp
     Inherits System.Windows.Forms.Form
 
 #Region "App : Ribbon : Palette of elements"
-    ' Each item inserts its element as the items of FormApp.HomeRibbon.vb do: a click counts only after a
-    ' mouse press on the item (ribObjMouseDown), or when raised with e = Nothing (the gallery).
+    ' Each item inserts its element as the items of FormApp.HomeRibbon.vb do: a click counts only
+    ' after a mouse press on the item (ribObjMouseDown), or when raised with e = Nothing (the
+    ' gallery).
 
     Private Sub ribObjText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ribObjText.Click
         InsertFromPalette(e, Sub(doc) doc.MenuItemAddText_Click(Nothing, Nothing))
@@ -48,7 +49,8 @@ Partial Public Class FormApp
     End Sub
 
     ''' <summary>
-    ''' The body of the items of FormApp.HomeRibbon.vb: the guard, then the document's insert, then the focus.
+    ''' The body of the items of FormApp.HomeRibbon.vb: the guard, then the document's insert, then
+    ''' the focus.
     ''' </summary>
     Private Sub InsertFromPalette(ByVal e As System.EventArgs, ByVal insert As Action(Of FormDocument))
         If e IsNot Nothing And Not (m_ribObjMouseDown) Then Exit Sub
