@@ -159,7 +159,6 @@ Partial Public Class CrashReport
                 Dim postData As String = state.PostData
                 Dim byteArray() As Byte = Text.Encoding.UTF8.GetBytes(postData)
                 postStream.Write(byteArray, 0, byteArray.Length)
-                postStream.Close()
             End Using
 
             ' Start the asynchronous getResponse
@@ -178,14 +177,10 @@ Partial Public Class CrashReport
                 Using streamResponse As Stream = response.GetResponseStream()
                     Using StreamRead As New StreamReader(streamResponse)
                         Dim responseString As String = StreamRead.ReadToEnd()
-                        streamResponse.Close()
-                        StreamRead.Close()
-                        allDone.Set()
                     End Using
                 End Using
-
-                response.Close()
             End Using
+            allDone.Set()
         Catch
         End Try
     End Sub

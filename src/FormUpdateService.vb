@@ -102,12 +102,7 @@ Partial Public Class FormUpdateService
                 stringContent = requestState.RequestData.ToString()
                 Try
                     array = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(stringContent)
-                    If array Is Nothing Then
-                        responseStream.Close()
-                        allDone.Set()
-                        Return
-                    End If
-                    If array("success") Then
+                    If array IsNot Nothing AndAlso array("success") Then
                         RaiseEvent ShowUpdate()
                     End If
                 Catch
