@@ -19,7 +19,7 @@ Partial Public Class FormUpdateService
 
     Public Shared allDone As New ManualResetEvent(False)
 
-    Public Const UPDATE_API_URL As String = "http://announcements.example/update"
+    Public Const UPDATE_API_URL As String = "https://announcements.example/update"
 
     Public Const STRING_BOOLEAN_TRUE As String = "True"
     Public Const STRING_BOOLEAN_FALSE As String = "False"
