@@ -236,7 +236,7 @@ Public Class FormAnnouncement
             ' The date is saved only after the response has been read and parsed. A failed request
             ' or invalid JSON leaves it unchanged, so the next startup asks the server again. The
             ' format must match the ParseExact pattern used when reading it back.
-            m_preference.SaveSetting(FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, today.ToString("yyyy-MM-dd"))
+            m_preference.SaveSetting(FormAnnouncement.STRING_ANNOUNCEMENT_LAST_CHECK_DATE_REGISTRY, today.ToString("yyyy-MM-dd", DateTimeFormatInfo.InvariantInfo))
 
 
             '' we can show it to the user

@@ -184,8 +184,15 @@ Public Class NetworkTests
                                                           linkUrl = CStr(announcement.m_announcement("linkUrl"))
                                                           shown.Set()
                                                       End Sub
-            Task.Run(AddressOf announcement.CheckAnnounces)
-            Assert.True(shown.WaitOne(5000))
+            ' Under a Buddhist-era culture too, the check date is saved in the Gregorian calendar.
+            Dim culture As Globalization.CultureInfo = Globalization.CultureInfo.DefaultThreadCurrentCulture
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("th-TH")
+            Try
+                Task.Run(AddressOf announcement.CheckAnnounces)
+                Assert.True(shown.WaitOne(5000))
+            Finally
+                Globalization.CultureInfo.DefaultThreadCurrentCulture = culture
+            End Try
 
             Assert.True(isNew)
             Assert.Contains("Fresh news", New WebClient().DownloadString(linkUrl))
