@@ -111,7 +111,7 @@ Public Class FormSiteMap
                     Dim fi As New FileInfo(System.IO.Path.Combine(m_path, rel.Replace("/", System.IO.Path.DirectorySeparatorChar)))
                     w.WriteStartElement("url", SITEMAP_NS)
                     w.WriteElementString("loc", SITEMAP_NS, baseUrl & Uri.EscapeUriString(rel))
-                    w.WriteElementString("lastmod", SITEMAP_NS, fi.LastWriteTimeUtc.ToString("yyyy-MM-dd"))
+                    w.WriteElementString("lastmod", SITEMAP_NS, fi.LastWriteTimeUtc.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))
                     w.WriteElementString("changefreq", SITEMAP_NS, CStr(CboFrequency.SelectedItem))
                     ' The site's start page (index.*) at the root ranks first.
                     Dim priority As String = "0.5"

@@ -317,7 +317,13 @@ Public Class WebTests
                                          generated = True
                                          Dim d As DalriTia.FormSiteMap = CType(f, DalriTia.FormSiteMap)
                                          d.TxtBaseUrl.Text = "http://www.example.com/"
-                                         d.BeginInvoke(New Action(AddressOf d.ButGenerate.PerformClick))
+                                         ' Under a Buddhist-era culture too, the dates are written in the Gregorian calendar.
+                                         d.BeginInvoke(New Action(Sub()
+                                                                      Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                                                                      Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("th-TH")
+                                                                      d.ButGenerate.PerformClick()
+                                                                      Threading.Thread.CurrentThread.CurrentCulture = culture
+                                                                  End Sub))
                                      End If
                                  End Sub)
         Dim app As TestFormApp = StartApp()
@@ -370,6 +376,7 @@ Public Class WebTests
             Assert.True(File.Exists(Path.Combine(k.WebPath, "img", "shop.png")))
             app.ribWebSitemap.PerformClick()
             Assert.Contains("<loc>http://www.example.com/index.html</loc>", Text(Path.Combine(k.WebPath, "sitemap.xml")))
+            Assert.Contains("<lastmod>" & Date.UtcNow.Year & "-", Text(Path.Combine(k.WebPath, "sitemap.xml")))
         Finally
             tm.Stop()
             CloseApp(app)
