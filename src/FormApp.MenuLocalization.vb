@@ -461,27 +461,27 @@ Partial Public Class FormApp
       Catch
         Return False
       End Try
-      ' The probe name is appended with no separator, so the path must end with a backslash.
-      ' "C:\Tmp\" probes "C:\Tmp\~a0a0.tmp", while "C:\Tmp" would probe "C:\Tmp~a0a0.tmp" in the
-      ' parent folder instead. FreeFile supplies the next unused file number for FileOpen.
-      Dim FileHandle As Integer = FreeFile()
-      Try
-        ' Opening in Binary mode creates the probe file, so a folder that was created but cannot
-        ' be written to fails here. The exclusive lock also makes the open fail if another
-        ' handle already holds that file.
-        FileOpen(FileHandle, [path] & "~a0a0.tmp", OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.LockReadWrite, -1)
-        FileClose(FileHandle)
-      Catch
-        Return False
-      End Try
-      ' The probe is deleted only when it is found. A missing probe after closing gives False.
-      Dim fif As New FileInfo([path] & "~a0a0.tmp")
-      If fif.Exists Then
-        fif.Delete()
-        Return True
-      End If
     End If
-    ' Reached for an existing folder or when the probe file is missing.
+    ' The probe name is appended with no separator, so the path must end with a backslash.
+    ' "C:\Tmp\" probes "C:\Tmp\~a0a0.tmp", while "C:\Tmp" would probe "C:\Tmp~a0a0.tmp" in the
+    ' parent folder instead. FreeFile supplies the next unused file number for FileOpen.
+    Dim FileHandle As Integer = FreeFile()
+    Try
+      ' Opening in Binary mode creates the probe file, so a folder, new or existing, that cannot
+      ' be written to fails here. The exclusive lock also makes the open fail if another
+      ' handle already holds that file.
+      FileOpen(FileHandle, [path] & "~a0a0.tmp", OpenMode.Binary, OpenAccess.ReadWrite, OpenShare.LockReadWrite, -1)
+      FileClose(FileHandle)
+    Catch
+      Return False
+    End Try
+    ' The probe is deleted only when it is found. A missing probe after closing gives False.
+    Dim fif As New FileInfo([path] & "~a0a0.tmp")
+    If fif.Exists Then
+      fif.Delete()
+      Return True
+    End If
+    ' Reached when the probe file is missing.
     Return False
   End Function
 

@@ -109,6 +109,8 @@ Public Class StartTests
             Assert.NotNull(app.m_FormBarPages)
             Assert.True(app.m_clistelements.Visible)
             Assert.True(app.m_ctpages.Visible Or app.m_cblocs.Visible)
+            ' The temp folder check also probes a folder that is there already.
+            Assert.True(app.VerifyTempDir(Path.GetTempPath()))
         Finally
             CloseApp(app)
         End Try
