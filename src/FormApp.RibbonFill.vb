@@ -454,7 +454,7 @@ Partial Public Class FormApp
                         visibility = False
                         Exit For
                     End If
-                    If selObject.HeaderFooter = 0 Then
+                    If selObject IsNot Nothing AndAlso selObject.HeaderFooter = 0 Then
                         allHF = False
                     End If
                 Next
