@@ -1130,6 +1130,7 @@ Public Class FormToolPages
                 m_bmpcache = System.Drawing.Bitmap.FromHbitmap(New System.IntPtr(hbitmap))
                 m_bmpcache.MakeTransparent(Color.Magenta)
                 m_hbitmap = hbitmap
+                m_hbmpcache = m_hbitmap
                 Return m_bmpcache
             End Get
             Set(ByVal Value As System.Drawing.Bitmap)
