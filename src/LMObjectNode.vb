@@ -462,7 +462,6 @@ Public Class LMObjectNode
         selected = False
         indentSize = GetIndentation(groupMode)
 
-        matching = False
         m_kernel.GetListNameSelect(selectionG)
         If selectionG IsNot Nothing Then
             selectionP = selectionG(0)
