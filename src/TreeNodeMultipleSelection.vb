@@ -25,10 +25,10 @@ Public Class TreeNodeMultipleSelection
             Return m_coll
         End Get
         Set(value As List(Of TreeNode))
-            ' Unpaint before the list is cleared or replaced, or the old nodes keep their
-            ' highlight color.
+            ' Unpaint before the list is replaced, or the old nodes keep their highlight color. A new
+            ' list is taken rather than clearing the old one, which may be the given list itself.
             RemovePaintFromNodes()
-            m_coll.Clear()
+            m_coll = New List(Of TreeNode)()
             SelectedNode = Nothing
 
             If value IsNot Nothing Then
@@ -186,6 +186,7 @@ Public Class TreeNodeMultipleSelection
             End If
 
             m_coll.Add(e.Node)
+            paintSelectedNodes()
         End If
     End Sub
 

@@ -662,6 +662,12 @@ Public Class DocumentTests
                 Pump()
             End Try
             Assert.Equal(b, tree.ElementTreeView.SelectedNodes.Single().Name)
+            ' A plain click selects the node alone and highlights it; the selection read and set
+            ' back stays.
+            CallPrivate(tree.ElementTreeView, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tree.ElementTreeView.GetNodeByName(b), MouseButtons.Left, 1, 5, 5))
+            Assert.Equal(SystemColors.Highlight, tree.ElementTreeView.GetNodeByName(b).BackColor)
+            tree.ElementTreeView.SelectedNodes = tree.ElementTreeView.SelectedNodes
+            Assert.Equal(b, tree.ElementTreeView.SelectedNodes.Single().Name)
             ' Hide, lock, move up, find.
             Dim elem As LMHypKernelWrp10.CLMObject = Nothing
             d.m_kernel.GetObjectFromName(b, elem)
