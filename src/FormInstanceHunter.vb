@@ -42,9 +42,22 @@ Public Class FormInstanceHunter
         ' The current process matches the prefix too, so it is excluded by Id. StartsWith is
         ' case-sensitive: "WebCreatorPro" matches, "webcreator" does not.
         Dim list As List(Of String) = (From p As Process In Process.GetProcesses
-                                       Where p.ProcessName.StartsWith(startWithWord) AndAlso p.Id <> currP.Id
-                                       Select p.ProcessName).ToList
+                                       Let name As String = RunningName(p)
+                                       Where name.StartsWith(startWithWord) AndAlso p.Id <> currP.Id
+                                       Select name).ToList
         Return list
+    End Function
+
+    ''' <summary>
+    ''' The process's name, or an empty one when it has ended since the list was taken (Mono reads
+    ''' the name from the live process).
+    ''' </summary>
+    Private Shared Function RunningName(ByVal p As Process) As String
+        Try
+            Return p.ProcessName
+        Catch ex As InvalidOperationException
+            Return String.Empty
+        End Try
     End Function
 
     Protected Sub KillRunningProcess()
@@ -52,7 +65,7 @@ Public Class FormInstanceHunter
         Dim startWithWord As String = If(isMobile, mcStartWithWord, wcStartWithWord)
         ' The processes are queried again at click time, not taken from the list shown.
         Dim processes As IEnumerable(Of Process) = (From p As Process In Process.GetProcesses
-                                       Where p.ProcessName.StartsWith(startWithWord) AndAlso p.Id <> currP.Id)
+                                       Where RunningName(p).StartsWith(startWithWord) AndAlso p.Id <> currP.Id)
         For Each instance In processes
             Try
                 instance.Kill()

@@ -98,6 +98,17 @@ Public Class StartTests
         Finally
             If Not p.HasExited Then p.Kill()
         End Try
+        ' Processes that end while the list is taken are passed over.
+        Dim churn As Process = Process.Start("sh", "-c ""while true; do /bin/true; done""")
+        Try
+            For i As Integer = 1 To 200
+                Dim hunter As New DalriTia.FormInstanceHunter()
+                CallPrivate(hunter, "KillRunningProcess")
+                hunter.Dispose()
+            Next
+        Finally
+            churn.Kill()
+        End Try
     End Sub
 
     <Fact>
